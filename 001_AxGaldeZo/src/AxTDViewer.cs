@@ -2065,7 +2065,7 @@ namespace AxGaldeZo
         /// use Width, Height, Bounds or a Control-typed reference. w and h are shorts, so neither
         /// can exceed 32767.
         /// </summary>
-        public virtual void Size(short w, short h)
+        public new virtual void Size(short w, short h)
         {
             if ((this.ocx == null))
             {

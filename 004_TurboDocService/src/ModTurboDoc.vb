@@ -96,7 +96,7 @@ Module ModTurboDoc
 
             oDataRow = oDataTable.Rows(0)
 
-            If ((Not C2Bool(oDataRow("WebAttivo"))) <> 0) Then
+            If C2Bool(oDataRow("WebAttivo")) = 0 Then
                 Throw New Exception("Il tipo documento '" & TipoDocumento & "' non è attivo per il Web")
 
             End If
@@ -545,7 +545,7 @@ Module ModTurboDoc
             iNumProt = IIf(IsDBNull(dtbTmp.Rows(0)("NUMPROTOCOLLO")), 0, dtbTmp.Rows(0)("NUMPROTOCOLLO"))
             GetNumProtocollo = iNumProt + 1
         Catch ex As Exception
-            GetNumProtocollo = 1
+            GetNumProtocollo = -1
         Finally
             If Not dtbTmp Is Nothing Then
                 dtbTmp = Nothing
@@ -866,7 +866,7 @@ Module ModTurboDoc
 
             rowList = dtbList.Rows(0)
 
-            If ((Not C2Bool(rowList("AttivaWeb"))) <> 0) Then
+            If C2Bool(rowList("AttivaWeb")) = 0 Then
                 Throw New Exception("Lista non attiva per il WEB")
             End If
 
@@ -1227,7 +1227,7 @@ Module ModTurboDoc
             Query = Query & " WHERE TipoDoc='" & Replace(sTipoDoc, "'", "''") & "'"
             oConnection.ExecuteSql(Query, dtbStorico)
             If dtbStorico.Rows.Count > 0 Then
-                iMaxID = dtbStorico.Rows(0)("MAXID")
+                iMaxID = C2Int(dtbStorico.Rows(0)("MAXID"))
             End If
             GetLastIDStoricoQualifica = iMaxID
         Catch ex As Exception
@@ -1300,7 +1300,7 @@ Module ModTurboDoc
             Else
                 SQLCommand = "SELECT TipoDoc,IDDoc,StatoDoc,NumProt,Causale,NumDoc,DataDoc, "
                 SQLCommand = SQLCommand & "DataReg,Importo,CodCliFor,DenomCliFor,IndexDuplicato,Volume,NomeFileImg,NoteDoc,FileASCII AS ImgFile"
-                SQLCommand = SQLCommand & " FROM TmpQualifica LEFT JOIN ArchiviImg ON TmpQualifica.IDDoc = ArchiviImg.IDDocumento"
+                SQLCommand = SQLCommand & " FROM TmpQualifica LEFT JOIN ArchivioImg ON TmpQualifica.IDDoc = ArchivioImg.IDDocumento"
                 SQLCommand = SQLCommand & " WHERE TipoDoc='" & Replace(sTipoDoc, "'", "''") & "'"
             End If
 
@@ -1777,6 +1777,8 @@ Module ModTurboDoc
             oConnection.ExecuteSql(Query, 0)
             For iIndexStorico = 0 To oTblDocument.Rows.Count - 1
                 drwStorico = oTblDocument.Rows(iIndexStorico)
+                iIDDocumento = drwStorico("IDDocument")
+                iIDStoricoImg = C2Int(drwStorico("IndexStorico"))
 
                 Query = "INSERT INTO Storico_Qualifica_Dett ("
                 Query = Query & "IDStorico,TipoDoc, IDDoc, NumProt, StatoDoc, Causale, NumDoc, DataDoc,"
@@ -1784,26 +1786,27 @@ Module ModTurboDoc
                 Query = Query & " VALUES ("
                 Query = Query & "" & iIDStorico & ", "
                 Query = Query & "'" & Replace(sTipoDoc, "'", "''") & "', "
-                Query = Query & "" & CLng(drwStorico("IDDoc")) & ", "
+                Query = Query & "" & iIDDocumento & ", "
                 Query = Query & "" & CLng(drwStorico("NumProt")) & ", "
-                Query = Query & "" & CLng(drwStorico("StatoDoc")) & ", "
+                Query = Query & "" & IIf(drwStorico("Sospeso"), StatoDocumento.DocumentoSospeso, StatoDocumento.DocumentoParcheggiato) & ", "
                 Query = Query & "'" & ApiciQuerySql(drwStorico("Causale").ToString()) & "', "
                 Query = Query & "'" & ApiciQuerySql(drwStorico("NumDoc").ToString()) & "', "
                 Query = Query & "'" & ApiciQuerySql(FormattaData(drwStorico("DataDoc").ToString(), DateTime.MinValue)) & "',"
                 Query = Query & "'" & ApiciQuerySql(FormattaData(drwStorico("DataReg").ToString(), DateTime.MinValue)) & "', "
                 Query = Query & "'" & ApiciQuerySql(drwStorico("Importo").ToString()) & "', "
-                Query = Query & "'" & ApiciQuerySql(drwStorico("CodCliFor").ToString()) & "', "
-                Query = Query & "'" & ApiciQuerySql(drwStorico("DenomCliFor").ToString()) & "', "
+                Query = Query & "'" & ApiciQuerySql(drwStorico("CodiceCliFor").ToString()) & "', "
+                Query = Query & "'" & ApiciQuerySql(drwStorico("Denominazione").ToString()) & "', "
                 Query = Query & "" & CLng(drwStorico("IndexDuplicato")) & ", "
                 Query = Query & "" & CLng(drwStorico("Volume")) & ", "
-                Query = Query & "'" & ApiciQuerySql(drwStorico("NomeFileImg")) & "', "
+                Query = Query & "'" & ApiciQuerySql(drwStorico("NomeFile")) & "', "
                 Query = Query & "'" & Replace(drwStorico("NoteDoc").ToString(), "'", "''") & "'"
                 Query = Query & ")"
 
                 oConnection.ExecuteSql(Query, 0)
                 'inserisco l'immagine corrispondente
                 bImgStorico = False
-                Dim sTemp As String = drwStorico("OperazioneFile").ToString()
+                ' A row that comes from a saved history copies its image from that history.
+                Dim sTemp As String = IIf(iIDStoricoImg > 0, "C", "")
 
                 If sTemp = "C" Then
                     bImgStorico = True
@@ -1816,16 +1819,21 @@ Module ModTurboDoc
 
                 If bImgStorico Then
                     'estraggo l'img della fattura
-                    Query = "SELECT * FROM Storico_Qualifica_Img WHERE IDStorico=" & iIDStoricoImg & " AND iIDDocumento= " & iIDDocumento
+                    Query = "SELECT * FROM Storico_Qualifica_Img WHERE IDStorico=" & iIDStoricoImg & " AND IDDocumento= " & iIDDocumento
                     oConnection.ExecuteSql(Query, dtb)
                     If dtb.Rows.Count > 0 Then
                         drw = dtb.Rows(0)
-                        NomeFileTmp = drw("NomeFile")
-                        ContenutoFileTmp = drw("FileASCII")
+                        NomeFileTmp = drw("NomeFileImg")
+                        ContenutoFileTmp = drw("ImgFile")
                     End If
                 Else
                     NomeFileTmp = drwStorico("NomeFile")
-                    ContenutoFileTmp = drwStorico("FileASCII")
+                    'estraggo l'img del documento
+                    Dim oAdapter As New OleDb.OleDbDataAdapter("SELECT FileASCII FROM ArchivioImg WHERE IDDocumento=?", oConnection.ConnectionDB)
+                    Dim oDsImg As New DataSet()
+                    oAdapter.SelectCommand.Parameters.AddWithValue("IDDocumento", iIDDocumento)
+                    oAdapter.Fill(oDsImg, "ArchivioImg")
+                    If oDsImg.Tables(0).Rows.Count > 0 AndAlso Not IsDBNull(oDsImg.Tables(0).Rows(0)("FileASCII")) Then ContenutoFileTmp = oDsImg.Tables(0).Rows(0)("FileASCII")
                 End If
 
                 If Not ContenutoFileTmp Is Nothing Then
@@ -1849,19 +1857,19 @@ Module ModTurboDoc
                 QueryTMP1 = QueryTMP1 & "DataReg,Importo,CodCliFor,DenomCliFor,IndexDuplicato,Volume,NomeFileImg,NoteDoc) "
                 QueryTMP1 = QueryTMP1 & " VALUES ("
                 QueryTMP1 = QueryTMP1 & "'" & Replace(sTipoDoc, "'", "''") & "', "
-                QueryTMP1 = QueryTMP1 & "" & CLng(drwStorico("IDDoc")) & ", "
+                QueryTMP1 = QueryTMP1 & "" & iIDDocumento & ", "
                 QueryTMP1 = QueryTMP1 & "" & CLng(drwStorico("NumProt")) & ", "
-                QueryTMP1 = QueryTMP1 & "" & CLng(drwStorico("StatoDoc")) & ", "
+                QueryTMP1 = QueryTMP1 & "" & IIf(drwStorico("Sospeso"), StatoDocumento.DocumentoSospeso, StatoDocumento.DocumentoParcheggiato) & ", "
                 QueryTMP1 = QueryTMP1 & "'" & ApiciQuerySql(Trim(drwStorico("Causale"))) & "', "
                 QueryTMP1 = QueryTMP1 & "'" & ApiciQuerySql(Trim(drwStorico("NumDoc"))) & "', "
                 QueryTMP1 = QueryTMP1 & "'" & ApiciQuerySql(FormattaData(Trim(drwStorico("DataDoc").ToString()), DateTime.MinValue)) & "',"
                 QueryTMP1 = QueryTMP1 & "'" & ApiciQuerySql(FormattaData(Trim(drwStorico("DataReg").ToString()), DateTime.MinValue)) & "', "
                 QueryTMP1 = QueryTMP1 & "'" & ApiciQuerySql(Trim(drwStorico("Importo"))) & "', "
-                QueryTMP1 = QueryTMP1 & "'" & ApiciQuerySql(Trim(drwStorico("CodCliFor"))) & "', "
-                QueryTMP1 = QueryTMP1 & "'" & ApiciQuerySql(Trim(drwStorico("DenomCliFor"))) & "', "
+                QueryTMP1 = QueryTMP1 & "'" & ApiciQuerySql(Trim(drwStorico("CodiceCliFor"))) & "', "
+                QueryTMP1 = QueryTMP1 & "'" & ApiciQuerySql(Trim(drwStorico("Denominazione"))) & "', "
                 QueryTMP1 = QueryTMP1 & "" & CLng(drwStorico("IndexDuplicato")) & ", "
                 QueryTMP1 = QueryTMP1 & "" & CLng(drwStorico("Volume")) & ", "
-                QueryTMP1 = QueryTMP1 & "'" & ApiciQuerySql(drwStorico("NomeFileImg")) & "', "
+                QueryTMP1 = QueryTMP1 & "'" & ApiciQuerySql(drwStorico("NomeFile")) & "', "
                 QueryTMP1 = QueryTMP1 & "'" & ApiciQuerySql(Trim(drwStorico("NoteDoc"))) & "'"
                 QueryTMP1 = QueryTMP1 & ")"
                 sTmpQura = IIf(sTmpQura <> "", sTmpQura & ";", "") & QueryTMP1

@@ -217,7 +217,7 @@ Module ModUtility
         Select Case type.ToString
             ' Only strings are quoted; numbers are written bare, and unreadable numbers become 0.
             Case "System.String" : Return "'" & Apici(sValue) & "'"
-            Case "System.Double", "System.Single", "System.Decimal" : Return C2Dbl(sValue)
+            Case "System.Double", "System.Single", "System.Decimal" : Return oConnection.GetSQLFloat(sValue)
             Case "System.Int16", "System.Int32", "System.Int64" : Return C2Lng(sValue)
             Case "System.DateTime" : Return oConnection.GetSQLDateTime(sValue)
             Case "System.Boolean" : Return oConnection.GetSQLBool(sValue)
@@ -236,7 +236,7 @@ Module ModUtility
         Try
 
 
-            PathDir = "C:\TmpFile\"
+            PathDir = If(System.Configuration.ConfigurationSettings.AppSettings("PathTmpFile"), "C:\TmpFile\")
 
             PathFile = PathDir & "tmpExcel.xls"
             MsgBox_EX(PathFile)
@@ -292,7 +292,7 @@ Module ModUtility
                 MsgBox_EX("")
                 .ActiveCell.Worksheet.SaveAs(PathFile)
             End With
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oExcel)
+            If System.Runtime.InteropServices.Marshal.IsComObject(oExcel) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oExcel)
             oExcel = Nothing
 
             ' Ends every process named EXCEL so the saved file is no longer held open, then waits

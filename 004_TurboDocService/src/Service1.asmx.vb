@@ -21,6 +21,7 @@ Public Class Service
     Dim sServerConnection As String
     Dim sUsernameConnection As String
     Dim sPasswordConnection As String
+    Dim sAuthenticationKey As String
 
     'Debug
     Dim bDebug As Boolean
@@ -33,6 +34,7 @@ Public Class Service
         sServerConnection = System.Configuration.ConfigurationSettings.AppSettings("ServerConnection").ToString
         sUsernameConnection = System.Configuration.ConfigurationSettings.AppSettings("UsernameConnection").ToString
         sPasswordConnection = System.Configuration.ConfigurationSettings.AppSettings("PasswordConnection").ToString
+        sAuthenticationKey = C2Str(System.Configuration.ConfigurationSettings.AppSettings("AuthenticationKey"))
 
         bDebug = C2Bool(System.Configuration.ConfigurationSettings.AppSettings("Debug")) <> 0
         bEventLog = C2Bool(System.Configuration.ConfigurationSettings.AppSettings("EventLog")) <> 0
@@ -374,7 +376,7 @@ Public Class Service
             sSql = sSql & "NumProt,"
             sSql = sSql & "DataProt,"
             sSql = sSql & "NumDoc,"
-            If IsDate(DataDoc) Then sSql = sSql & "DataDoc,"
+            If IsDate(StrutturaCampi(3).ValueDocument) Then sSql = sSql & "DataDoc,"
             sSql = sSql & "campokey1,"
             sSql = sSql & "campokey2,"
             sSql = sSql & "campokey3,"
@@ -492,7 +494,6 @@ Public Class Service
 
             If bDebug Then
                 sErrDebug = sErrDebug & vbCrLf & "END"
-                Throw New Exception(sErrDebug)
             End If
 
             '*** OPERAZIONE COMPLETATA CON SUCCESSO ***
@@ -1083,8 +1084,9 @@ Public Class Service
                     For Each DCol In dTable.Columns
                         If dRow.Item(DCol.ColumnName).ToString = "" Then
                             sValue(i) = SQLGetDefaultValue(DCol.DataType, DCol.MaxLength, 10, 2)
+                            sValue(i) = IIf(sValue(i) = "CONTINUE", "NULL", "'" & sValue(i) & "'")
                         Else
-                            sValue(i) = SQLGetValue(DCol.DataType, Apici(dRow.Item(DCol.ColumnName).ToString), sConnection)
+                            sValue(i) = SQLGetValue(DCol.DataType, dRow.Item(DCol.ColumnName).ToString, sConnection)
                         End If
                         i = i + 1
                     Next
@@ -1229,7 +1231,7 @@ Public Class Service
 
             'Creo l'istanza di EXCEL
             Try
-                oApp = Server.CreateObject("Excel.Application")
+                oApp = CreateObject("Excel.Application")
             Catch ex As Exception
                 oApp = Nothing
             End Try
@@ -1317,7 +1319,7 @@ Public Class Service
 
     Private Function CheckAuthenticationKey(ByVal sKey As String) As Boolean
         Try
-            If UCase(sKey) <> "YOUR_AUTHENTICATION_KEY" Then Throw New Exception("Autenticazione fallita")
+            If UCase(sKey) <> UCase(sAuthenticationKey) Then Throw New Exception("Autenticazione fallita")
             CheckAuthenticationKey = True
         Catch ex As Exception
             CheckAuthenticationKey = False
@@ -1425,6 +1427,7 @@ Public Class Service
             End If
             GetFilesHash = sArrCodici
         Catch ex As Exception
+            sError = ex.Message
             GetFilesHash = Nothing
         End Try
     End Function
@@ -1495,10 +1498,10 @@ Public Class Service
             'Apro la connessione
             If Not sConnection.OpenConnection() Then Throw New Exception(sConnection.DescriptionError)
 
+            If Not SalvaStoricoQualifica(sConnection, UserTurboDoc, sTipoDoc, sTipoStorico, sCommentoQ, oTblDocument, sDescError) Then Throw New Exception(sDescError)
+
             'Chiudo la connessione
             sConnection.CloseConnection()
-
-            If Not SalvaStoricoQualifica(sConnection, UserTurboDoc, sTipoDoc, sTipoStorico, sCommentoQ, oTblDocument, sDescError) Then Throw New Exception(sDescError)
 
             '*** OPERAZIONE COMPLETATA CON SUCCESSO ***
             Return True

@@ -48,6 +48,18 @@ namespace GaldeZo
         public virtual extern void DrawRectangle([In()] float lx, [In()] float ly, [In()] float lWidth, [In()] float lHeight);
         [DispId(1610809381)]
         public virtual extern void ClosePDF();
+
+        // Properties
+        [DispId(1745027073)]
+        public virtual extern bool OnlySplit { set; }
+        [DispId(1745027072)]
+        public virtual extern bool ShowCampi { get; set; }
+
+        // Event accessors of __TelsaVo_Event
+        public virtual extern void add_CatturaTesto(__TelsaVo_CatturaTestoEventHandler handler);
+        public virtual extern void remove_CatturaTesto(__TelsaVo_CatturaTestoEventHandler handler);
+        public virtual extern void add_CatturaMatrice(__TelsaVo_CatturaMatriceEventHandler handler);
+        public virtual extern void remove_CatturaMatrice(__TelsaVo_CatturaMatriceEventHandler handler);
     }
 
     /// Structure PostIt
@@ -188,6 +200,56 @@ namespace GaldeZo
         public virtual extern void EliminaPaginaEx([In(), Out(), MarshalAs(UnmanagedType.Struct)] ref object iNumPagina);
         [DispId(1610809396)]
         public virtual extern void SelectMultiPage([In(), Out(), MarshalAs(UnmanagedType.BStr)] ref string sLstPage);
+
+        // Properties
+        [DispId(1073938445)]
+        public virtual extern bool bMultiSelBelveTor { get; set; }
+        [DispId(1745027086)]
+        public virtual extern short GetMinViewerViewer { get; }
+        [DispId(1745027085)]
+        public virtual extern short GetWidthViewer { get; }
+        [DispId(1745027084)]
+        public virtual extern bool CtrlIsPress { get; set; }
+        [DispId(1745027083)]
+        public virtual extern bool ShiftIsPress { get; set; }
+        [DispId(1745027082)]
+        public virtual extern short TotPageFile { get; }
+        [DispId(1745027081)]
+        public virtual extern short ZoomViewer { get; set; }
+        [DispId(1745027080)]
+        public virtual extern short ThumbsWidth { get; set; }
+        [DispId(1745027079)]
+        public virtual extern short NumPageThumbs { get; set; }
+        [DispId(1745027078)]
+        public virtual extern short FirstPageDoc { get; set; }
+        [DispId(1745027077)]
+        public virtual extern short LastPageDoc { get; set; }
+        [DispId(1745027076)]
+        public virtual extern PDFStyle ThumbsPosition { get; set; }
+        [DispId(1745027075)]
+        public virtual extern bool ThumbsVisible { get; set; }
+        [DispId(1745027074)]
+        public virtual extern string Stampante { set; }
+        [DispId(1745027073)]
+        public virtual extern BelveTor ObjThumbs { get; }
+        [DispId(1745027072)]
+        public virtual extern ZALVETOPro ObjPDFPro { get; }
+
+        // Event accessors of __PDFUltimate_Event
+        public virtual extern void add_SetFirstLastPageDoc(__PDFUltimate_SetFirstLastPageDocEventHandler handler);
+        public virtual extern void remove_SetFirstLastPageDoc(__PDFUltimate_SetFirstLastPageDocEventHandler handler);
+        public virtual extern void add_AfterLoadPage(__PDFUltimate_AfterLoadPageEventHandler handler);
+        public virtual extern void remove_AfterLoadPage(__PDFUltimate_AfterLoadPageEventHandler handler);
+        public virtual extern void add_StartLoadThums(__PDFUltimate_StartLoadThumsEventHandler handler);
+        public virtual extern void remove_StartLoadThums(__PDFUltimate_StartLoadThumsEventHandler handler);
+        public virtual extern void add_StopLoadThums(__PDFUltimate_StopLoadThumsEventHandler handler);
+        public virtual extern void remove_StopLoadThums(__PDFUltimate_StopLoadThumsEventHandler handler);
+        public virtual extern void add_AfterUpdateStuttDoc(__PDFUltimate_AfterUpdateStuttDocEventHandler handler);
+        public virtual extern void remove_AfterUpdateStuttDoc(__PDFUltimate_AfterUpdateStuttDocEventHandler handler);
+        public virtual extern void add_ResizeThumbs(__PDFUltimate_ResizeThumbsEventHandler handler);
+        public virtual extern void remove_ResizeThumbs(__PDFUltimate_ResizeThumbsEventHandler handler);
+        public virtual extern void add_AfterPageThumbsSelected(__PDFUltimate_AfterPageThumbsSelectedEventHandler handler);
+        public virtual extern void remove_AfterPageThumbsSelected(__PDFUltimate_AfterPageThumbsSelectedEventHandler handler);
     }
 
     /// CoClass TDOCRClass
@@ -266,6 +328,22 @@ namespace GaldeZo
         /// </summary>
         [DispId(1610809414)]
         public virtual extern bool InfoZona([In(), Out()] ref short iIndexZona, [In(), Out(), MarshalAs(UnmanagedType.VariantBool)] ref bool bExistZona, [In(), Out()] ref ShapeZona objShape);
+
+        // Event accessors of __TDOCR_Event
+        public virtual extern void add_CatturaTesto(__TDOCR_CatturaTestoEventHandler handler);
+        public virtual extern void remove_CatturaTesto(__TDOCR_CatturaTestoEventHandler handler);
+        public virtual extern void add_CatturaMatrice(__TDOCR_CatturaMatriceEventHandler handler);
+        public virtual extern void remove_CatturaMatrice(__TDOCR_CatturaMatriceEventHandler handler);
+        public virtual extern void add_AfterAddZone(__TDOCR_AfterAddZoneEventHandler handler);
+        public virtual extern void remove_AfterAddZone(__TDOCR_AfterAddZoneEventHandler handler);
+        public virtual extern void add_AfterRemoveZone(__TDOCR_AfterRemoveZoneEventHandler handler);
+        public virtual extern void remove_AfterRemoveZone(__TDOCR_AfterRemoveZoneEventHandler handler);
+        public virtual extern void add_AfterPageChange(__TDOCR_AfterPageChangeEventHandler handler);
+        public virtual extern void remove_AfterPageChange(__TDOCR_AfterPageChangeEventHandler handler);
+        public virtual extern void add_ActiveZoneChange(__TDOCR_ActiveZoneChangeEventHandler handler);
+        public virtual extern void remove_ActiveZoneChange(__TDOCR_ActiveZoneChangeEventHandler handler);
+        public virtual extern void add_VIOCRClick(__TDOCR_VIOCRClickEventHandler handler);
+        public virtual extern void remove_VIOCRClick(__TDOCR_VIOCRClickEventHandler handler);
     }
 
     /// <summary>

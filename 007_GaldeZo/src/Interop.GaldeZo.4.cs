@@ -229,6 +229,42 @@ namespace GaldeZo
         [System.Runtime.InteropServices.DispIdAttribute(1610809455)]
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         public virtual extern void AggStrutDoc(ref short Pagina);
+
+        // Event accessors of __BelveTor_Event
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void add_SelezioneDaKey(__BelveTor_SelezioneDaKeyEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void remove_SelezioneDaKey(__BelveTor_SelezioneDaKeyEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void add_Cliccato(__BelveTor_CliccatoEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void remove_Cliccato(__BelveTor_CliccatoEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void add_BeforeRuotato(__BelveTor_BeforeRuotatoEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void remove_BeforeRuotato(__BelveTor_BeforeRuotatoEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void add_BeforeRuotatoBackground(__BelveTor_BeforeRuotatoBackgroundEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void remove_BeforeRuotatoBackground(__BelveTor_BeforeRuotatoBackgroundEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void add_Ruotato(__BelveTor_RuotatoEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void remove_Ruotato(__BelveTor_RuotatoEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void add_KeyDown(__BelveTor_KeyDownEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void remove_KeyDown(__BelveTor_KeyDownEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void add_Eliminato(__BelveTor_EliminatoEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void remove_Eliminato(__BelveTor_EliminatoEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void add_AfterLoadRange(__BelveTor_AfterLoadRangeEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void remove_AfterLoadRange(__BelveTor_AfterLoadRangeEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void add_DblCliccato(__BelveTor_DblCliccatoEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void remove_DblCliccato(__BelveTor_DblCliccatoEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void add_ProgressLoadFile(__BelveTor_ProgressLoadFileEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void remove_ProgressLoadFile(__BelveTor_ProgressLoadFileEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void add_AfterPageSelected(__BelveTor_AfterPageSelectedEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void remove_AfterPageSelected(__BelveTor_AfterPageSelectedEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void add_AfterPageUnSelected(__BelveTor_AfterPageUnSelectedEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void remove_AfterPageUnSelected(__BelveTor_AfterPageUnSelectedEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void add_AfterPageHighlight(__BelveTor_AfterPageHighlightEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void remove_AfterPageHighlight(__BelveTor_AfterPageHighlightEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void add_TagsDopoSposta(__BelveTor_TagsDopoSpostaEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void remove_TagsDopoSposta(__BelveTor_TagsDopoSpostaEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void add_CtrlPress(__BelveTor_CtrlPressEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void remove_CtrlPress(__BelveTor_CtrlPressEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void add_ShiftPress(__BelveTor_ShiftPressEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void remove_ShiftPress(__BelveTor_ShiftPressEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void add_AfterUpdateStrutDoc(__BelveTor_AfterUpdateStrutDocEventHandler handler);
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] public virtual extern void remove_AfterUpdateStrutDoc(__BelveTor_AfterUpdateStrutDocEventHandler handler);
     }
     
     /// <summary>

@@ -884,12 +884,12 @@ internal sealed partial class __TDViewer_EventProvider : __TDViewer_Event, Syste
     }
 
     /// <summary>
-    /// Runs Finalize directly, then suppresses finalization so the garbage collector does not run
+    /// Runs Finalize through reflection, then suppresses finalization so the garbage collector does not run
     /// it a second time.
     /// </summary>
     public void Dispose()
     {
-        this.Finalize();
+        typeof(object).GetMethod("Finalize", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(this, null);
         System.GC.SuppressFinalize(this);
     }
 }

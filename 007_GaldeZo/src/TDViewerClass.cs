@@ -469,5 +469,127 @@ namespace GaldeZo
             [In] float ly,
             [In] float lWidth,
             [In] float lHeight);
+
+        // Properties
+        [DispId(1745027119)]
+        public virtual extern object ObjViewer { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027118)]
+        public virtual extern int hWnd { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027117)]
+        public virtual extern System.Array StreamFile { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027116)]
+        public virtual extern bool LenteEsterna { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027115)]
+        public virtual extern object TopForm { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027114)]
+        public virtual extern object LeftForm { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027113)]
+        public virtual extern object LeftViewer { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027112)]
+        public virtual extern object TopViewer { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027111)]
+        public virtual extern object WidthViewer { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027110)]
+        public virtual extern object HeightViewer { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027109)]
+        public virtual extern object Zoom { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027108)]
+        public virtual extern short ZoomLente { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027107)]
+        public virtual extern bool SelAreaAnteprima { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027106)]
+        public virtual extern bool ShowAnteprimaSelArea { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027105)]
+        public virtual extern bool ProtIVAIsActive { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027103)]
+        public virtual extern bool AttivaLente { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027102)]
+        public virtual extern short PagPerFoglio { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027101)]
+        public virtual extern int SettaParent { [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027100)]
+        public virtual extern int PaintZoomFactor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027099)]
+        public virtual extern int ScaleWidth { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027098)]
+        public virtual extern int ScaleHeight { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027097)]
+        public virtual extern int InfoHeight { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027096)]
+        public virtual extern int InfoWidth { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027095)]
+        public virtual extern object VScrollInfo { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027094)]
+        public virtual extern object HScrollInfo { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027093)]
+        public virtual extern int GetHWND { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027092)]
+        public virtual extern int GetClientDC { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027091)]
+        public virtual extern float SrcWidth { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027090)]
+        public virtual extern float SrcHeight { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027089)]
+        public virtual extern short TotPagine { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027088)]
+        public virtual extern short Pagina { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027087)]
+        public virtual extern bool UsaPanning { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027086)]
+        public virtual extern bool UsaGriglia { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027085)]
+        public virtual extern string getFName { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027084)]
+        public virtual extern short GetTIFF { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027083)]
+        public virtual extern object GetPicture { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027082)]
+        public virtual extern float BitmapWidth { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027081)]
+        public virtual extern float BitmapHeight { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027080)]
+        public virtual extern short Rotazione { [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027079)]
+        public virtual extern object TipoFileToSave { [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027078)]
+        public virtual extern short BitmapBits { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027077)]
+        public virtual extern object MousePointer { [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027076)]
+        public virtual extern short BitmapListIndex { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027075)]
+        public virtual extern object Bitmap_ { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027074)]
+        public virtual extern bool AttivaRighello { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1745027073)]
+        public virtual extern short GetMaxItemPostIt { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(1745027072)]
+        public virtual extern short GetMaxItemProtIva { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+
+        // Event accessors of __TDViewer_Event
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_MouseMove(__TDViewer_MouseMoveEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_MouseMove(__TDViewer_MouseMoveEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_MouseDown(__TDViewer_MouseDownEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_MouseDown(__TDViewer_MouseDownEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_MouseUp(__TDViewer_MouseUpEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_MouseUp(__TDViewer_MouseUpEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_RigaColonna(__TDViewer_RigaColonnaEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_RigaColonna(__TDViewer_RigaColonnaEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_AnnotationMove(__TDViewer_AnnotationMoveEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_AnnotationMove(__TDViewer_AnnotationMoveEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_PostItModificato(__TDViewer_PostItModificatoEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_PostItModificato(__TDViewer_PostItModificatoEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_PDFPageChange(__TDViewer_PDFPageChangeEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_PDFPageChange(__TDViewer_PDFPageChangeEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_AfterPageRotate(__TDViewer_AfterPageRotateEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_AfterPageRotate(__TDViewer_AfterPageRotateEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_SelAreaStop(__TDViewer_SelAreaStopEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_SelAreaStop(__TDViewer_SelAreaStopEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_RefreshAnteprimaLente(__TDViewer_RefreshAnteprimaLenteEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_RefreshAnteprimaLente(__TDViewer_RefreshAnteprimaLenteEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_AfterLenteClosed(__TDViewer_AfterLenteClosedEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_AfterLenteClosed(__TDViewer_AfterLenteClosedEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_AfterProtocolloIvaIsMoved(__TDViewer_AfterProtocolloIvaIsMovedEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_AfterProtocolloIvaIsMoved(__TDViewer_AfterProtocolloIvaIsMovedEventHandler handler);
     }
 }

@@ -209,5 +209,48 @@ namespace GaldeZo
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(0x600300af)]
         void ViewPagina([In()] [Out()] ref bool bNascondiPage);
+
+        // Properties
+        [DispId(1745027112)] bool ShowAnteprimaSelArea { get; set; }
+        [DispId(1745027111)] short GetMinWidthViewer { get; }
+        [DispId(1745027110)] bool DebugOCX { set; }
+        [DispId(1745027109)] bool AttivaLente { get; set; }
+        [DispId(1745027108)] bool LenteEsterna { set; }
+        [DispId(1745027107)] bool SelAreaAnteprima { get; set; }
+        [DispId(1745027106)] System.Array StreamFile { get; }
+        [DispId(1745027105)] bool GestLockPageMove { set; }
+        [DispId(1745027104)] bool GestZoneDoc { set; }
+        [DispId(1745027103)] bool GetsDocVisible { set; }
+        [DispId(1745027102)] bool GetsDocEnable { set; }
+        [DispId(1745027101)] bool LockPageMove { get; set; }
+        [DispId(1745027100)] bool Lente { set; }
+        [DispId(1745027099)] bool SelArea { set; }
+        [DispId(1745027098)] bool PostIt { set; }
+        [DispId(1745027097)] bool Sostituisci { set; }
+        [DispId(1745027096)] bool Salva { set; }
+        [DispId(1745027095)] bool Stampa { set; }
+        [DispId(1745027094)] bool MnuDocCompleti { set; }
+        [DispId(1745027093)] bool MnuDocConProtocollo { set; }
+        [DispId(1745027092)] bool Esporta { set; }
+        [DispId(1745027091)] bool Ruota { set; }
+        [DispId(1745027090)] bool PosFileLocked { set; }
+        [DispId(1745027089)] short PosVScrollValue { set; }
+        [DispId(1745027088)] short PosHScrollValue { set; }
+        [DispId(1745027087)] string Stampante { set; }
+        [DispId(1745027086)] int NumTotPageDoc { get; }
+        [DispId(1745027085)] bool ReadFirstLastPage { set; }
+        [DispId(1745027084)] short Rotazione { set; }
+        [DispId(1745027083)] short CurPageDoc { get; set; }
+        [DispId(1745027082)] short FirstPageDoc { get; set; }
+        [DispId(1745027081)] short LastPageDoc { get; set; }
+        [DispId(1745027080)] object MinWidth { get; }
+        [DispId(1745027079)] object MInHeight { get; }
+        [DispId(1745027078)] TipoVisMenu NumQuadrateStart { set; }
+        [DispId(1745027077)] TipoVisMenu VisMenu { get; set; }
+        [DispId(1745027076)] string FileName { get; }
+        [DispId(1745027075)] string LastPthImg { get; }
+        [DispId(1745027074)] object PDF { get; }
+        [DispId(1745027073)] short GetStatoZoom { get; set; }
+        [DispId(1745027072)] short lZoom { get; set; }
     }
 }

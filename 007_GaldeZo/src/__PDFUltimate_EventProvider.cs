@@ -648,12 +648,12 @@ namespace GaldeZo
         }
 
         /// <summary>
-        /// Runs Finalize directly, then SuppressFinalize keeps the garbage collector from calling
+        /// Runs Finalize through reflection, then SuppressFinalize keeps the garbage collector from calling
         /// it a second time.
         /// </summary>
         public void Dispose()
         {
-            this.Finalize();
+            typeof(object).GetMethod("Finalize", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(this, null);
             System.GC.SuppressFinalize(this);
         }
     }

@@ -152,12 +152,12 @@ namespace EvdeLor
                     }
                     // The connections are redirected before SetDataSource, so the supplied DataSet
                     // is bound against tables that already point at the schema file.
-                    ConnettiTabelleXSD(_NomeFileXSD);
+                    ConnettiTabelleXSD(crReportDocument, _NomeFileXSD);
                     if (crReportDocument.Subreports.Count > 0)
                     {
                         foreach (ReportDocument srpt in crReportDocument.Subreports)
                         {
-                            ConnettiTabelleXSD(_NomeFileXSD);
+                            ConnettiTabelleXSD(srpt, _NomeFileXSD);
                         }
                     }
                     // Saving happens only when the connections have been updated, so a saved
@@ -171,19 +171,19 @@ namespace EvdeLor
                             return false;
                         }
                         strPath = Path.GetDirectoryName(sSalvaReportAS);
-                        // When sSalvaReportAS has no directory part, the assembly's location is
-                        // used as a fallback for the existence check.
-                        if (strPath == "") strPath = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase);
+                        // When sSalvaReportAS has no directory part, the report is saved in the
+                        // assembly's folder.
+                        if (strPath == "") strPath = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location);
 
                         if (!Directory.Exists(strPath))
                         {
-                            Directory.CreateDirectory(Path.GetDirectoryName(sSalvaReportAS));
+                            Directory.CreateDirectory(strPath);
                         }
                         // If saving fails, only sError is set and the method goes on, so the
                         // caller can get true together with a non-empty sError.
                         try
                         {
-                            crReportDocument.SaveAs(sSalvaReportAS);
+                            crReportDocument.SaveAs(Path.Combine(strPath, Path.GetFileName(sSalvaReportAS)));
                         }
                         catch (Exception ex)
                         {
@@ -256,7 +256,7 @@ namespace EvdeLor
                     else
                     {
                         strPath = Path.GetDirectoryName(sNomeFileExport);
-                        if (strPath == "") strPath = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase);
+                        if (strPath == "") strPath = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location);
                         if (!Directory.Exists(strPath))
                         {
                             Directory.CreateDirectory(strPath);
@@ -393,10 +393,10 @@ namespace EvdeLor
         /// <summary>
         /// Redirige le connessioni delle tabelle su un nuovo xsd passato come parametro
         /// </summary>
-        private void ConnettiTabelleXSD(String sXSDFile)
+        private void ConnettiTabelleXSD(ReportDocument rpt, String sXSDFile)
         {
             //Aggiorno la Connessioni delle origini dati (datasource)
-            foreach (IConnectionInfo ConnInfo in crReportDocument.DataSourceConnections)
+            foreach (IConnectionInfo ConnInfo in rpt.DataSourceConnections)
             {
                 // Every data source connection of the document is pointed at the schema file, with
                 // empty logon credentials.
@@ -405,7 +405,7 @@ namespace EvdeLor
             }
 
             //Aggiorno le connessioni delle tabelle
-            Tables tabelle = crReportDocument.Database.Tables;
+            Tables tabelle = rpt.Database.Tables;
             foreach (Table tabella in tabelle)
             {
                 TableLogOnInfo logInfo = tabella.LogOnInfo;

@@ -48,4 +48,14 @@ namespace EvdeLor
         string sDefaultPrinter { get; set; }
 
     }
+
+    /// <summary>
+    /// The COM source interface named by CMainDispatch's ComSourceInterfaces. CMainDispatch raises no
+    /// events, so it has no members.
+    /// </summary>
+    [Guid("0B6F2C84-5D1E-4A7B-9C3F-8E21D4A6B790")]
+    [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
+    public interface CMainDispatch_Events
+    {
+    }
 }

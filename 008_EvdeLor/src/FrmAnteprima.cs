@@ -175,13 +175,15 @@ namespace EvdeLor
                     if (!NewDocumentToPrint.IsValid)
                         NewDocumentToPrint.PrinterName = sOldPrinterName;
 
-                    // Each margin is the larger of the printer's default margin and the floor set
-                    // above. For example, a default left of 100 keeps 250, and a default of 400
-                    // replaces it.
-                    pgMargins.leftMargin = NewDocumentToPrint.DefaultPageSettings.Margins.Left < pgMargins.leftMargin ? pgMargins.leftMargin : NewDocumentToPrint.DefaultPageSettings.Margins.Left;
-                    pgMargins.rightMargin = NewDocumentToPrint.DefaultPageSettings.Margins.Right < pgMargins.rightMargin ? pgMargins.rightMargin : NewDocumentToPrint.DefaultPageSettings.Margins.Right;
-                    pgMargins.topMargin = NewDocumentToPrint.DefaultPageSettings.Margins.Top < pgMargins.topMargin ? pgMargins.topMargin : NewDocumentToPrint.DefaultPageSettings.Margins.Top; ;
-                    pgMargins.bottomMargin = NewDocumentToPrint.DefaultPageSettings.Margins.Bottom < pgMargins.bottomMargin ? pgMargins.bottomMargin : NewDocumentToPrint.DefaultPageSettings.Margins.Bottom; ;
+                    // Each margin is the larger of the printer's default margin, turned from
+                    // hundredths of an inch into the report's twips (x 14.4), and the floor set
+                    // above. For example, a default left of 10 (144 twips) keeps 250, and a
+                    // default of 100 (1440 twips) replaces it.
+                    var prnMargins = NewDocumentToPrint.DefaultPageSettings.Margins;
+                    pgMargins.leftMargin = Math.Max(pgMargins.leftMargin, prnMargins.Left * 144 / 10);
+                    pgMargins.rightMargin = Math.Max(pgMargins.rightMargin, prnMargins.Right * 144 / 10);
+                    pgMargins.topMargin = Math.Max(pgMargins.topMargin, prnMargins.Top * 144 / 10);
+                    pgMargins.bottomMargin = Math.Max(pgMargins.bottomMargin, prnMargins.Bottom * 144 / 10);
                 }
 
                 // The margins are applied even when no printer could be resolved.

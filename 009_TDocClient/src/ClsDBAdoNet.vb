@@ -1,3 +1,5 @@
+Namespace DBAdoNet
+
 Public Class ClsDBAdoNet
 
 #Region " Enum di stato "
@@ -437,6 +439,44 @@ Public Class ClsDBAdoNet
     End Function
 
     ''' <summary>
+    ''' Aggiorna i record di una determinata tabella che soddisfano la condizione sWhere
+    ''' </summary>
+    ''' <param name="sTableName">Nome della tabella</param>
+    ''' <param name="sFieldName">Vettore contenente il nome dei campi della tabella da valorizzare</param>
+    ''' <param name="oFieldValue">Vettore contenenti il valore dei campi da valorizzare (esiste il valore speciale "CONTINUE" => il rispettivo campo non verrà valorizzato)</param>
+    ''' <param name="sWhere">Condizione dei record da aggiornare (senza WHERE)</param>
+    ''' <returns>True se il dato viene aggiornato correttamente</returns>
+    Public Function UpdateRow(ByVal sTableName As String, ByVal sFieldName() As String, ByVal oFieldValue() As Object, ByVal sWhere As String) As Boolean
+
+        Dim oCommand As OleDb.OleDbCommand
+        Dim iCont As Integer
+        Dim sStrSql As String = ""
+
+        Try
+
+            oCommand = New OleDb.OleDbCommand()
+            oCommand.Connection = oConnectionDB
+
+            For iCont = 0 To UBound(sFieldName)
+                If C2Str(oFieldValue(iCont)) = "CONTINUE" Then Continue For
+
+                ' Each value goes as a positional parameter, in the order of the SET list.
+                sStrSql = sStrSql & IIf(sStrSql <> "", ",", "") & sFieldName(iCont) & "=?"
+                oCommand.Parameters.AddWithValue(sFieldName(iCont), oFieldValue(iCont))
+            Next
+
+            oCommand.CommandText = "UPDATE " & sTableName & " SET " & sStrSql & IIf(C2Str(sWhere) <> "", " WHERE " & sWhere, "")
+            oCommand.ExecuteNonQuery()
+
+            Return True
+        Catch ex As Exception
+            sDescriptionError = Err.Description
+
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
     ''' La funzione converte un vaolore float in formato SQL asseg. al database in uso
     ''' </summary>
     ''' <param name="vValue">Valore da formattare di tipo float</param>
@@ -651,3 +691,5 @@ Public Class ClsDBAdoNet
 #End Region
 
 End Class
+
+End Namespace

@@ -639,20 +639,20 @@ Public Class FrmCampiAggiuntivi
         Dim oConfig As New ConfigList.ClsConfigList
         Dim ConnList As New DBConnection.ClsDBConnection
         Dim ConnApp As New DBConnection.ClsDBConnection
-        Dim oInitQuery As New StrList.ClsList
+        Dim oInitQuery As New peltaRel.StrList.ClsList
         Dim Res As ListNet.ClsListNet.DialogLisResult
 
         Dim oSetting As New ListSetting.ClsSettingList
         Try
             ShowList = False
             oSetting.ToolsQuery = False
-            oSetting.ViewStyleEditorSql = ListSetting.ClsSettingList.ListViewEditorSql.editor_classic
+            oSetting.ViewStyleEditorSql = ListSetting.ClsSettingList.ListViewEditorSql.Standard
             oSetting.AlternatingRows = True       'Di Default 
             oSetting.ShowRowDividerGrid = True    'Di Default 
             oSetting.HighlightWordFind = False     'Di Default 
             oSetting.ZoomList = 100                   'Di Default 
             oSetting.FilterWithDropdown = False         'Di Default 
-            oSetting.ViewStyleList = ListSetting.ClsSettingList.ListViewStyle.vs_classic 'Di Default 
+            oSetting.ViewStyleList = ListSetting.ClsSettingList.ListViewStyle.ViewNormal 'Di Default 
             oSetting.ConfigColumns = False      'Di Default   
             oSetting.EnabledConfigColumns = False    'Di Default 
             oSetting.EnabledGroup = False            'Di Default 
@@ -683,20 +683,20 @@ Public Class FrmCampiAggiuntivi
 
             oConfig.Parent = Me               'obbligatoria
             oConfig.Multiscelta = False       'imposta la lista in multiscelta
-            oConfig.ListType = ConfigList.ClsConfigList.TypeList.List_Runtime          'obbligatoria    'tipo di lista    che vogliamo richiamare
+            oConfig.ListType = ConfigList.ClsConfigList.TypeList.ViewData          'obbligatoria    'tipo di lista    che vogliamo richiamare
             oConfig.ParamList = oInitQuery   'obbligatoria con le impostazioni precedenti
             oConfig.SettingList = oSetting   'Opzionale con le impostazioni del form
 
             Res = oList.ShowList(oConfig, ConnList, ConnApp)
 
             Select Case Res
-                Case ListNet.ClsListNet.DialogLisResult.Accepted
+                Case ListNet.ClsListNet.DialogLisResult.Confirm
                     oItemListResult = oList.ItemListResult
                     ShowList = True
-                Case ListNet.ClsListNet.DialogLisResult.Errors
+                Case ListNet.ClsListNet.DialogLisResult.ErrorList
                     MsgBox(CStr(oList.ErrorNumber) + " - " + oList.ErrorDescription, MsgBoxStyle.Critical)
                     ShowList = False
-                Case ListNet.ClsListNet.DialogLisResult.Aborted
+                Case ListNet.ClsListNet.DialogLisResult.Cancel
                     oItemListResult = Nothing
                     ShowList = False
             End Select

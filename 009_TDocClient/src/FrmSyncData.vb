@@ -210,14 +210,14 @@ Public Class FrmSyncData
                         Else
                             oRow.Cells(3).Value = "Non Sincronizzata"
                             oRow.Cells(4).Value = "Errore nel salvataggio dei dati su file XML"
-                            oRow.DefaultCellStyle.BackColor = Color.PaleGreen
+                            oRow.DefaultCellStyle.BackColor = Color.PaleVioletRed
                         End If
                     Else
                         ' Only a failed service call sets bError. The loop still continues, so
                         ' every selected row gets a status and colour before the error is raised.
                         bError = True
                         oRow.Cells(3).Value = "Non Sincronizzata"
-                        oRow.Cells(4).Value = sTmp
+                        oRow.Cells(4).Value = sError
                         oRow.DefaultCellStyle.BackColor = Color.PaleVioletRed
                     End If
                     iPos = iPos + 1

@@ -12,8 +12,6 @@ Partial Public Class Main
     Public WithEvents cmdElimina As System.Windows.Forms.Button
     Public WithEvents CmdRipristina As System.Windows.Forms.Button
 
-    Private Property MemTipoSearch As String
-
     ''' <summary>
     ''' One-shot refocus: returns keyboard focus to the last remembered field in BoxDocument, or to
     ''' GrdFiles when none can be restored.

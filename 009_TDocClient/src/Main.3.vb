@@ -53,6 +53,13 @@ Partial Public Class Main
                 If e.Control And e.Alt Then
                     CmdConfigura.Visible = Not (CmdConfigura.Visible)
                 End If
+            Case Keys.F2
+                CmdF2.PerformClick()
+            Case Keys.F3
+                CmdF3.PerformClick()
+            Case Keys.F8
+                ' F8 goes on to the next row found by the last search, or opens the search.
+                If Rec Is Nothing Then ApriFormRicerche() Else FindRowForSearch(OriginalRow, GeneralFromF8)
             Case Keys.F4
                 If GrdFiles.Focused Then
                     ' Field text boxes are named "txt" plus FldIndex by LoadControlTextBox. If
@@ -128,8 +135,8 @@ Partial Public Class Main
             LoadDefaultsetting()
             SaveSetting()
         End If
-        UpgradeSetting()
         CaricaSettaggiDati()
+        UpgradeSetting()
 
         ' Carico la struttura della tabella dei Documenti 
         If Not bExecuteInBackground Then
@@ -199,7 +206,8 @@ Partial Public Class Main
         Try
             i = 0
             k = 0
-            arPath = Split(sLstFile, "|", -1, CompareMethod.Text)
+            ' The program writes its paths with ""; a path given on Linux comes with "/".
+            arPath = Split(Replace(sLstFile, "/", ""), "|", -1, CompareMethod.Text)
             k = arPath.Length
             If k < 1 Then Throw New Exception("Attenzione parametri non validi")
 
@@ -210,7 +218,7 @@ Partial Public Class Main
             CollTableDatabase = Nothing
             CollTableDatabase = New Collection
 
-            Lst = 8
+            Lst = 7
             ReDim ArFieldTable(Lst)
             ArFieldTable(0) = "Sca"
             ArFieldTable(1) = "Sel"
@@ -231,7 +239,7 @@ Partial Public Class Main
                 If bDefaultField Then
                     Lst = Lst + 1
                     ReDim Preserve ArFieldTable(Lst)
-                    ArFieldTable(Lst) = TrattaTextField(CollFieldSrc.FldLabel, False)
+                    ArFieldTable(Lst) = TrattaTextField(CollFieldSrc.FldLabel, True)
                 End If
             Next
 
@@ -298,17 +306,19 @@ Partial Public Class Main
                             Next
 
                             ' Verifico Duplicazione Elementi già inseriti
+                            Dim bCopia As Boolean = True
                             If Not RecordExistsInXML(oDB, NomeFileDB, ArFieldTable) Then
                                 ' Fields added to the configuration after the register was created
-                                ' get their column here, before the row is inserted. Type names
+                                ' get their column (under the same encoded name as the others) here,
+                                ' before the row is inserted. Type names
                                 ' map to CLR types, e.g. "Date" becomes System.DateTime and
                                 ' "Boolean" becomes System.Boolean.
                                 For Each Field As ModConfig.StrField In CollFieldDocument
-                                    If Not oDB.Tables("Documenti").Columns.Contains(Field.FldLabel) Then
+                                    If Not oDB.Tables("Documenti").Columns.Contains(TrattaTextField(Field.FldLabel, True)) Then
                                         If Not Field.FldTipo = "" Then
-                                            oDB.Tables("Documenti").Columns.Add(TrattaTextField(Field.FldLabel, False), Type.GetType("System." & Replace(Field.FldTipo, "Date", "DateTime")))
+                                            oDB.Tables("Documenti").Columns.Add(TrattaTextField(Field.FldLabel, True), Type.GetType("System." & Replace(Field.FldTipo, "Date", "DateTime")))
                                         Else
-                                            oDB.Tables("Documenti").Columns.Add(TrattaTextField(Field.FldLabel, False))
+                                            oDB.Tables("Documenti").Columns.Add(TrattaTextField(Field.FldLabel, True))
                                         End If
                                     End If
                                 Next
@@ -336,10 +346,12 @@ Partial Public Class Main
                                     End Select
                                     frmC = Nothing
                                 End If
+                                ' A file already registered is copied again only on Yes (1) or Yes
+                                ' to all (2); any other answer lists it in the closing message.
+                                bCopia = (FileEsiste = 1 Or FileEsiste = 2)
                             End If
-                            ' Only 1 and 2 copy the file into the DocSendTo folder. Any other
-                            ' value lists the file in the closing message instead.
-                            If FileEsiste = 1 Or FileEsiste = 2 Then
+                            ' A new file is always copied into the DocSendTo folder.
+                            If bCopia Then
                                 ' Copio il file nel path destinazione 
                                 FileCopy(sFilePDF, ConfigExe.PathPDFSendTo & GetNomeFile(sFilePDF, False))
                                 i = i + 1

@@ -91,7 +91,7 @@ Partial Public Class Main
                 Exit Sub
             End If
 
-            If VerificaDuplicati(oTblDocument) = False Then
+            If oTblDocument Is Nothing OrElse VerificaDuplicati(oTblDocument) = False Then
                 Me.Close()
                 Exit Sub
             End If
@@ -496,11 +496,8 @@ Partial Public Class Main
 
             sPathDati = FormattaDirectory(Windows.Forms.Application.StartupPath)
 
-            ret = True
-            If OpenDatabase_XML(sPathDati & XMLCLIENTDB, myDs, sError) = False Then
-                ret = False
-                oTblDocument = myDs.Tables.Item("Documenti")
-            End If
+            ret = OpenDatabase_XML(sPathDati & XMLCLIENTDB, myDs, sError)
+            If ret Then oTblDocument = myDs.Tables.Item("Documenti")
 
             If LoadDocumentiDaFile(oTblDocument) = False Then
                 MsgBox("Errore in Fase di Lettura dati da File", MsgBoxStyle.Critical)

@@ -160,7 +160,7 @@ Partial Public Class Main
                 CreaTreeDirectory(sNomeDir)
 
                 'creo il cartoncino
-                CreaDirectory(sNomeDir & sNomeTabella_Trasf & "\")
+                MakeDirectory(sNomeDir & sNomeTabella_Trasf & "\")
 
 
                 CollTableDatabase = Nothing
@@ -194,7 +194,7 @@ Partial Public Class Main
                 WS_TrasfFile.NomeTabella = "Documenti"
                 CollTableDatabase.Add(WS_TrasfFile, WS_TrasfFile.NomeTabella)
 
-                If Not OpenDatabase_XML(sNomeDir & sNomeTabella_Trasf & ".xml", DbFileDocList, errMsg) Then
+                If Not OpenDatabase_XML(sNomeDir & sNomeTabella_Trasf & ".xml", rs_TraDoc, errMsg) Then
                     If Not CreateDatabase_XML(sNomeDir & sNomeTabella_Trasf & ".xml", sNomeTabella_Trasf, CollTableDatabase, rs_TraDoc, errMsg) Then
                         Throw New Exception(errMsg)
                     End If
@@ -290,7 +290,7 @@ Partial Public Class Main
 
                     Cnt2 = 1
                     sAry1(Cnt2) = "StreamFile"
-                    oByteWSFile = GetByteStreamFile(FormattaDirectory(row(3).ToString()) & row(4).ToString())
+                    oByteWSFile = ReadFromDisk(FormattaDirectory(row(3).ToString()) & row(4).ToString())
                     svAry1(Cnt2) = oByteWSFile
 
                     For Each col In oTblDocument.Columns
@@ -320,7 +320,7 @@ Partial Public Class Main
                                 ReDim Preserve svAry1(Cnt2)
 
                                 sAry1(Cnt2) = TrattaTextField(sFld.FldDatabase, False)
-                                svAry1(Cnt2) = TrattaTextField(row(col.ColumnName).ToString(), False)
+                                svAry1(Cnt2) = row(col.ColumnName).ToString()
 
                             End If
                         End If
@@ -349,7 +349,7 @@ Partial Public Class Main
                     Cnt2 = 1
                     sAry1(Cnt2) = "StreamFile"
 
-                    oStreamWSFile = GetStreamFile(FormattaDirectory(row(3).ToString()) & row(4).ToString())
+                    oStreamWSFile = ConvertByteFileToStreamFile(ReadFromDisk(FormattaDirectory(row(3).ToString()) & row(4).ToString()))
 
                     'Qui x eliminare informazione sensibile sullo PDF da storicizzare nel centro documentale.
                     bPdfOk = True
@@ -392,11 +392,11 @@ Partial Public Class Main
 
                                     CheckCanc = ""
                                     sAry1(Cnt2) = TrattaTextField(sFld.FldDatabase, False)
-                                    svAry1(Cnt2) = TrattaTextField(row(col.ColumnName).ToString(), False)
-                                    ' The due date rides inside the NoteDoc value. For example,
+                                    svAry1(Cnt2) = row(col.ColumnName).ToString()
+                                    ' The due date rides inside the NOTEDOC value. For example,
                                     ' note "Pagato" with Scadenziario "S1" is sent as
                                     ' "Pagato||S1".
-                                    If col.ColumnName = "NoteDoc" And sScadenza <> "" Then
+                                    If UCase(sFld.FldDatabase) = "NOTEDOC" And sScadenza <> "" Then
                                         CheckCanc = C2Str(svAry1(Cnt2)) & SCAD_SEPARATOR & sScadenza
                                         svAry1(Cnt2) = C2Str(svAry1(Cnt2)) & SCAD_SEPARATOR & sScadenza
 
@@ -618,6 +618,8 @@ Partial Public Class Main
         Else
             GrdFiles.SetActiveCell(0, COL_Frist)
         End If
+        ' The focus goes back to the field or the grid it came from.
+        TimerFocus.Enabled = True
     End Sub
 
     Private Sub CmdF3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdF3.Click
@@ -635,6 +637,7 @@ Partial Public Class Main
             GrdFiles.SetActiveCell(GrdFiles.Row, COL_Frist)
 
         End If
+        TimerFocus.Enabled = True
 
     End Sub
 

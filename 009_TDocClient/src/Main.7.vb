@@ -78,7 +78,7 @@ Partial Public Class Main
         GrdList.Focus()
     End Sub
 
-    Private Sub ImpostaValueList()
+    Private Sub ImpostaValueList() Handles GrdList.DoubleClick
         Dim oFld As ModConfig.StrField
         Dim I As Short
         Dim sListFldChild() As String
@@ -194,7 +194,7 @@ Partial Public Class Main
                     If ModUtility.DirExist(ModConfig.sPathRoot & ModConfig.ConfigExe.Societa & "\DocSendTo\") Then
                         If ModUtility.FileExists(ModConfig.sPathRoot & ModConfig.ConfigExe.Societa & "\DocSendTo\" & sFile) Then
                             If Not ModUtility.DirExist(ModConfig.sPathRoot & ModConfig.ConfigExe.Societa & "\DocEliminati\") Then
-                                ModUtility.CreaDirectory(ModConfig.sPathRoot & ModConfig.ConfigExe.Societa & "\DocEliminati\")
+                                ModUtility.MakeDirectory(ModConfig.sPathRoot & ModConfig.ConfigExe.Societa & "\DocEliminati\")
                             End If
                             If ModUtility.FileExists(ModConfig.sPathRoot & ModConfig.ConfigExe.Societa & "\DocSendTo\" & sFile) Then
                                 ' The file is moved by copying with overwrite and then deleting
@@ -460,7 +460,7 @@ Partial Public Class Main
                         If ModUtility.DirExist(ModConfig.sPathRoot & ModConfig.ConfigExe.Societa & "\DocSendTo\") Then
                             If ModUtility.FileExists(ModConfig.sPathRoot & ModConfig.ConfigExe.Societa & "\DocSendTo\" & sFileName) Then
                                 If Not ModUtility.DirExist(ModConfig.sPathRoot & ModConfig.ConfigExe.Societa & "\DocEliminati\") Then
-                                    ModUtility.CreaDirectory(ModConfig.sPathRoot & ModConfig.ConfigExe.Societa & "\DocEliminati\")
+                                    ModUtility.MakeDirectory(ModConfig.sPathRoot & ModConfig.ConfigExe.Societa & "\DocEliminati\")
                                 End If
 
                                 File.Copy(ModConfig.sPathRoot & ModConfig.ConfigExe.Societa & "\DocSendTo\" & sFileName, ModConfig.sPathRoot & ModConfig.ConfigExe.Societa & "\DocEliminati\" & sFileName, True)

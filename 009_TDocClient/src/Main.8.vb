@@ -404,6 +404,8 @@ Partial Public Class Main
         If Found Then
             GrdFiles.Row = nextRow
             OriginalRow = nextRow
+            ' The next F8 goes on to the following match.
+            NextSearchIdx = NextSearchIdx + 1
 
         Else
             GrdFiles.Row = OriginalRow
@@ -430,12 +432,13 @@ Partial Public Class Main
                 GrdFiles.Item(GrdFiles.Row, 7) = scadenze
 
             End If
-            If frm.Totale <> 0 Then
+            ' The amount is written only when the document type has an Importo column.
+            If frm.Totale <> 0 And GetColonna("Importo") >= 0 Then
                 GrdFiles.Item(GrdFiles.Row, GetColonna("Importo")) = frm.Totale
             End If
             ' This check runs last, so clearing overrides any dates or amount written just above.
             If frm.ClearScad Then
-                GrdFiles.Item(GrdFiles.Row, GetColonna("Importo")) = ""
+                If GetColonna("Importo") >= 0 Then GrdFiles.Item(GrdFiles.Row, GetColonna("Importo")) = ""
 
                 GrdFiles.Item(GrdFiles.Row, 7) = ""
             End If
@@ -462,7 +465,7 @@ Partial Public Class Main
 
     Private Function GetColonna(ByVal NomeCol As String) As Integer
         Dim i As Integer = 0
-        Dim iRes As Integer = 0
+        Dim iRes As Integer = -1
         Dim col As C1DataColumn
         For Each col In GrdFiles.Columns
             If col.Caption = NomeCol Then
@@ -471,7 +474,7 @@ Partial Public Class Main
             End If
             i = i + 1
         Next
-        ' When no caption matches, this returns 0, the first column.
+        ' When no caption matches, this returns -1.
         Return iRes
     End Function
 

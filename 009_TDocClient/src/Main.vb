@@ -17,7 +17,7 @@ Partial Public Class Main
     Private Const SCAD_SEPARATOR As String = "||"   'separatore di stringa della colonna scadenza 
 
     ''' <summary>
-    ''' Both start at 0, the same index as COL_BTN_SCAD, until assigned.
+    ''' The first and last index-field columns, set by LoadStrutturaTabella.
     ''' </summary>
     Private COL_Frist As Integer = 0
     Private COL_Last As Integer = 0

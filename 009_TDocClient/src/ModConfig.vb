@@ -417,14 +417,13 @@ Module ModConfig
                     Case "ViewArea"
                         ConfigExe.CfgArea = C2Int(oXmlNode.Attributes("Value").Value)
                     Case "FlgCC"
-                        ' FlgCC and FlgCM must also carry a List attribute. If it is missing, the
-                        ' lookup returns Nothing and the read throws. LoadSetting then returns
-                        ' False, but the settings read before that point are already in ConfigExe.
+                        ' FlgCC and FlgCM may carry a List attribute naming the list of codes; the
+                        ' nodes that CreateConfigFile and UpgradeSetting add have none, so it reads "".
                         ConfigExe.CfgCC = (C2Bool(oXmlNode.Attributes("Value").Value) <> 0)
-                        ConfigExe.CodLstCC = C2Str(oXmlNode.Attributes("List").Value)
+                        ConfigExe.CodLstCC = C2Str(oXmlNode.Attributes("List")?.Value)
                     Case "FlgCM"
                         ConfigExe.CfgCM = (C2Bool(oXmlNode.Attributes("Value").Value) <> 0)
-                        ConfigExe.CodLstCM = C2Str(oXmlNode.Attributes("List").Value)
+                        ConfigExe.CodLstCM = C2Str(oXmlNode.Attributes("List")?.Value)
                     Case "FlgSC"
                         ConfigExe.CfgSC = (C2Bool(oXmlNode.Attributes("Value").Value) <> 0)
                 End Select
@@ -802,8 +801,6 @@ Module ModConfig
                             oXMLNode.Attributes("Value").Value = ConfigExe.Societa
                         Case "Utente"
                             oXMLNode.Attributes("Value").Value = ConfigExe.Utente
-                        Case "TipoDocumento"
-                            oXMLNode.Attributes("Value").Value = ConfigExe.TipoDocumento
                         Case "PathPDF"
                             oXMLNode.Attributes("Value").Value = ConfigExe.PathPDF
                         Case "ZoomSetting"
@@ -824,6 +821,10 @@ Module ModConfig
                     End Select
                 Next
             End If
+
+            ' The document type is kept on the TipoDocumento attribute of Documento, where
+            ' LoadSetting reads it.
+            oXmlDoc.SelectSingleNode("TDocClient/Documento").Attributes("TipoDocumento").Value = ConfigExe.TipoDocumento
 
             oXmlDoc.Save(sFileConfigGeneral)
 
@@ -877,8 +878,6 @@ Module ModConfig
                             oXMLNode.Attributes("Value").Value = ConfigExe.Societa
                         Case "Utente"
                             oXMLNode.Attributes("Value").Value = ConfigExe.Utente
-                        Case "TipoDocumento"
-                            oXMLNode.Attributes("Value").Value = ConfigExe.TipoDocumento
                         Case "PathPDF"
                             oXMLNode.Attributes("Value").Value = ConfigExe.PathPDF
                         Case "ZoomSetting"
@@ -900,9 +899,9 @@ Module ModConfig
             'Preleva nodo Documento
             i = 0
             oXmlNode = oXmlDoc.SelectSingleNode("TDocClient/Documento")
-            ' ConfigExe.TipoDocumento is reloaded from the file, which replaces the value held in
-            ' memory.
-            ConfigExe.TipoDocumento = C2Str(oXmlNode.Attributes("TipoDocumento").Value)
+            ' The document type is kept on the TipoDocumento attribute of Documento, where
+            ' LoadSetting reads it.
+            oXmlNode.Attributes("TipoDocumento").Value = ConfigExe.TipoDocumento
 
             oXmlNodeList = oXmlDoc.SelectNodes("TDocClient/Documento")
             ' Only the display columns of the first split are saved. Documento must hold only
@@ -981,7 +980,7 @@ Module ModConfig
             Next
 
             'Controlla la configurazione generale dei documenti di tipo fattura  --------------------------------
-            If ConfigExe.TipoDocumento = "FATTURA DI ACQUISTO" Or ConfigExe.TipoDocumento = "FATTURA DI VENDITA" Then
+            If UCase(ConfigExe.TipoDocumento) = "FATTURA DI ACQUISTO" Or UCase(ConfigExe.TipoDocumento) = "FATTURA DI VENDITA" Then
                 For Each MyData As String In MyXMLCfgImplementFATT
 
                     Dim Key As String = MyData.Split("|"c).GetValue(0)

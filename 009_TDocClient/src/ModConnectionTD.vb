@@ -69,6 +69,22 @@ Friend Module ModConnectionTD
         '
     End Function
 
+    ''' <summary>
+    ''' True when the address answers an HTTP request; otherwise False with the reason in sError. The
+    ''' configurator has the same check in its own ModUtility, which cannot be linked here: its other
+    ''' members carry the names of 006's ModUtility that the client calls.
+    ''' </summary>
+    Private Function CheckURL(ByVal URL As String, ByRef sError As String) As Boolean
+        Try
+            Dim Request As System.Net.HttpWebRequest = CType(System.Net.WebRequest.Create(URL), System.Net.HttpWebRequest)
+            Request.GetResponse().Close()
+            Return True
+        Catch ex As Exception
+            sError = ex.Message
+            Return False
+        End Try
+    End Function
+
     '**************************************************************************************************
     ' Funzione pubblica    : CheckConnection
     ' Descrizione          : Verifica che sia possibile effettuare la connessione a SQLServer

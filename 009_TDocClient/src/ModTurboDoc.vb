@@ -5,6 +5,7 @@ Module ModTurboDoc
     Public Enum StatoDocumento As Integer
         DocumentoError = -1
         DocumentoNuovo = 0
+        DocumentoInserito = 0
         DocumentoXml = 1
         DocumentoTrasferito = 2
     End Enum

@@ -209,8 +209,8 @@ Namespace TurboDocService
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")>  _
     Public Class TurboDocServiceSoapClient
-        Inherits System.ServiceModel.ClientBase(Of TDocClient.TurboDocService.TurboDocServiceSoap)
-        Implements TDocClient.TurboDocService.TurboDocServiceSoap
+        Inherits System.ServiceModel.ClientBase(Of TurboDocService.TurboDocServiceSoap)
+        Implements TurboDocService.TurboDocServiceSoap
         
         ''' <summary>
         ''' This reads the endpoint for the TurboDocServiceSoap contract from the application
@@ -253,11 +253,11 @@ Namespace TurboDocService
         ''' back directly. No request object is built, and no MyAuthHeader header is sent;
         ''' authentication goes in the AuthenticationKey argument.
         ''' </summary>
-        Public Function GetListaSoc(ByVal AuthenticationKey As String, ByVal Utente As String, ByRef sError As String) As String() Implements TDocClient.TurboDocService.TurboDocServiceSoap.GetListaSoc
+        Public Function GetListaSoc(ByVal AuthenticationKey As String, ByVal Utente As String, ByRef sError As String) As String() Implements TurboDocService.TurboDocServiceSoap.GetListaSoc
             Return MyBase.Channel.GetListaSoc(AuthenticationKey, Utente, sError)
         End Function
         
-        Public Function GetStrutturaDocumento(ByVal AuthenticationKey As String, ByVal Societa As String, ByVal TipoDocumento As String, ByRef sError As String) As System.Data.DataSet Implements TDocClient.TurboDocService.TurboDocServiceSoap.GetStrutturaDocumento
+        Public Function GetStrutturaDocumento(ByVal AuthenticationKey As String, ByVal Societa As String, ByVal TipoDocumento As String, ByRef sError As String) As System.Data.DataSet Implements TurboDocService.TurboDocServiceSoap.GetStrutturaDocumento
             Return MyBase.Channel.GetStrutturaDocumento(AuthenticationKey, Societa, TipoDocumento, sError)
         End Function
         
@@ -266,7 +266,7 @@ Namespace TurboDocService
         ''' directly skips the copying of ByRef values that the wrapper below does.
         ''' </summary>
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function InserisciDoc(ByVal request As TDocClient.TurboDocService.InserisciDocRequest) As TDocClient.TurboDocService.InserisciDocResponse Implements TDocClient.TurboDocService.TurboDocServiceSoap.InserisciDoc
+        Function InserisciDoc(ByVal request As TurboDocService.InserisciDocRequest) As TurboDocService.InserisciDocResponse Implements TurboDocService.TurboDocServiceSoap.InserisciDoc
             Return MyBase.Channel.InserisciDoc(request)
         End Function
         
@@ -276,7 +276,7 @@ Namespace TurboDocService
         ''' Key9. Swapping two arguments therefore compiles and is stored under the wrong field.
         ''' </summary>
         Public Function InserisciDoc(ByVal AuthenticationKey As String, ByVal Societa As String, ByVal UserTurboDoc As String, ByVal TipoDocumento As String, ByVal NumDoc As String, ByVal DataDoc As String, ByVal Key1 As String, ByVal Key2 As String, ByVal Key3 As String, ByVal Key4 As String, ByVal Key5 As String, ByVal Key6 As String, ByVal Key7 As String, ByVal Key8 As String, ByVal Key9 As String, ByVal Oggetto As String, ByVal Dato1 As String, ByVal Dato2 As String, ByVal Dato3 As String, ByVal Dato4 As String, ByVal Tab0 As String, ByVal Tab1 As String, ByVal Tab2 As String, ByVal NomeFileDoc As String, ByVal StreamDocumento() As Byte, ByVal NoteDoc As String, ByRef sError As String) As Integer
-            Dim inValue As TDocClient.TurboDocService.InserisciDocRequest = New TDocClient.TurboDocService.InserisciDocRequest()
+            Dim inValue As TurboDocService.InserisciDocRequest = New TurboDocService.InserisciDocRequest()
             inValue.AuthenticationKey = AuthenticationKey
             inValue.Societa = Societa
             inValue.UserTurboDoc = UserTurboDoc
@@ -309,13 +309,13 @@ Namespace TurboDocService
             ' The cast routes the call to the request-object overload through the service
             ' interface, which sends the message and returns the full response. The ByRef sError
             ' and the Integer result are then taken from that response.
-            Dim retVal As TDocClient.TurboDocService.InserisciDocResponse = CType(Me,TDocClient.TurboDocService.TurboDocServiceSoap).InserisciDoc(inValue)
+            Dim retVal As TurboDocService.InserisciDocResponse = CType(Me,TurboDocService.TurboDocServiceSoap).InserisciDoc(inValue)
             sError = retVal.sError
             Return retVal.InserisciDocResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function InserisciDocTD(ByVal request As TDocClient.TurboDocService.InserisciDocTDRequest) As TDocClient.TurboDocService.InserisciDocTDResponse Implements TDocClient.TurboDocService.TurboDocServiceSoap.InserisciDocTD
+        Function InserisciDocTD(ByVal request As TurboDocService.InserisciDocTDRequest) As TurboDocService.InserisciDocTDResponse Implements TurboDocService.TurboDocServiceSoap.InserisciDocTD
             Return MyBase.Channel.InserisciDocTD(request)
         End Function
         
@@ -324,7 +324,7 @@ Namespace TurboDocService
         ''' before it. The other arguments match InserisciDoc one for one.
         ''' </summary>
         Public Function InserisciDocTD(ByVal AuthenticationKey As String, ByVal Societa As String, ByVal UserTurboDoc As String, ByVal TipoDocumento As String, ByVal NumDoc As String, ByVal DataDoc As String, ByVal Key1 As String, ByVal Key2 As String, ByVal Key3 As String, ByVal Key4 As String, ByVal Key5 As String, ByVal Key6 As String, ByVal Key7 As String, ByVal Key8 As String, ByVal Key9 As String, ByVal Oggetto As String, ByVal Dato1 As String, ByVal Dato2 As String, ByVal Dato3 As String, ByVal Dato4 As String, ByVal Tab0 As String, ByVal Tab1 As String, ByVal Tab2 As String, ByVal NomeFileDoc As String, ByVal StreamDocumento() As Byte, ByVal NoteDoc As String, ByRef sError As String, ByVal TDFrom As String) As Integer
-            Dim inValue As TDocClient.TurboDocService.InserisciDocTDRequest = New TDocClient.TurboDocService.InserisciDocTDRequest()
+            Dim inValue As TurboDocService.InserisciDocTDRequest = New TurboDocService.InserisciDocTDRequest()
             inValue.AuthenticationKey = AuthenticationKey
             inValue.Societa = Societa
             inValue.UserTurboDoc = UserTurboDoc
@@ -354,24 +354,24 @@ Namespace TurboDocService
             inValue.sError = sError
             ' TDFrom is the only request member that InserisciDoc does not also send.
             inValue.TDFrom = TDFrom
-            Dim retVal As TDocClient.TurboDocService.InserisciDocTDResponse = CType(Me,TDocClient.TurboDocService.TurboDocServiceSoap).InserisciDocTD(inValue)
+            Dim retVal As TurboDocService.InserisciDocTDResponse = CType(Me,TurboDocService.TurboDocServiceSoap).InserisciDocTD(inValue)
             sError = retVal.sError
             Return retVal.InserisciDocTDResult
         End Function
         
-        Public Function GetItemList(ByVal AuthenticationKey As String, ByVal Societa As String, ByVal IDLista As Integer, ByRef sError As String) As System.Data.DataSet Implements TDocClient.TurboDocService.TurboDocServiceSoap.GetItemList
+        Public Function GetItemList(ByVal AuthenticationKey As String, ByVal Societa As String, ByVal IDLista As Integer, ByRef sError As String) As System.Data.DataSet Implements TurboDocService.TurboDocServiceSoap.GetItemList
             Return MyBase.Channel.GetItemList(AuthenticationKey, Societa, IDLista, sError)
         End Function
         
-        Public Function GetFornitori(ByVal AuthenticationKey As String, ByVal Societa As String, ByRef sError As String) As System.Data.DataSet Implements TDocClient.TurboDocService.TurboDocServiceSoap.GetFornitori
+        Public Function GetFornitori(ByVal AuthenticationKey As String, ByVal Societa As String, ByRef sError As String) As System.Data.DataSet Implements TurboDocService.TurboDocServiceSoap.GetFornitori
             Return MyBase.Channel.GetFornitori(AuthenticationKey, Societa, sError)
         End Function
         
-        Public Function GetClienti(ByVal AuthenticationKey As String, ByVal Societa As String, ByRef sError As String) As System.Data.DataSet Implements TDocClient.TurboDocService.TurboDocServiceSoap.GetClienti
+        Public Function GetClienti(ByVal AuthenticationKey As String, ByVal Societa As String, ByRef sError As String) As System.Data.DataSet Implements TurboDocService.TurboDocServiceSoap.GetClienti
             Return MyBase.Channel.GetClienti(AuthenticationKey, Societa, sError)
         End Function
         
-        Public Function ExecuteSqlQuery(ByVal AuthenticationKey As String, ByVal Database As String, ByVal sSqlQuery As String, ByRef sError As String) As System.Data.DataSet Implements TDocClient.TurboDocService.TurboDocServiceSoap.ExecuteSqlQuery
+        Public Function ExecuteSqlQuery(ByVal AuthenticationKey As String, ByVal Database As String, ByVal sSqlQuery As String, ByRef sError As String) As System.Data.DataSet Implements TurboDocService.TurboDocServiceSoap.ExecuteSqlQuery
             Return MyBase.Channel.ExecuteSqlQuery(AuthenticationKey, Database, sSqlQuery, sError)
         End Function
         
@@ -379,12 +379,12 @@ Namespace TurboDocService
         ''' HelloWorld is the only operation with no authentication argument or header and no error
         ''' output.
         ''' </summary>
-        Public Function HelloWorld() As String Implements TDocClient.TurboDocService.TurboDocServiceSoap.HelloWorld
+        Public Function HelloWorld() As String Implements TurboDocService.TurboDocServiceSoap.HelloWorld
             Return MyBase.Channel.HelloWorld
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function ExecuteSqlDataSet(ByVal request As TDocClient.TurboDocService.ExecuteSqlDataSetRequest) As TDocClient.TurboDocService.ExecuteSqlDataSetResponse Implements TDocClient.TurboDocService.TurboDocServiceSoap.ExecuteSqlDataSet
+        Function ExecuteSqlDataSet(ByVal request As TurboDocService.ExecuteSqlDataSetRequest) As TurboDocService.ExecuteSqlDataSetResponse Implements TurboDocService.TurboDocServiceSoap.ExecuteSqlDataSet
             Return MyBase.Channel.ExecuteSqlDataSet(request)
         End Function
         
@@ -393,26 +393,24 @@ Namespace TurboDocService
         ''' then the caller's variable is replaced with the one from the response. Passing a filled
         ''' DataSet uploads its contents even though only the query result comes back.
         ''' </summary>
-        Public Function ExecuteSqlDataSet(ByRef MyAuthHeader As TDocClient.TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal sSqlQuery As String, ByRef oDataSet As System.Data.DataSet, ByRef sError As String) As Boolean
-            Dim inValue As TDocClient.TurboDocService.ExecuteSqlDataSetRequest = New TDocClient.TurboDocService.ExecuteSqlDataSetRequest()
+        Public Function ExecuteSqlDataSet(ByRef MyAuthHeader As TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal sSqlQuery As String, ByRef oDataSet As System.Data.DataSet, ByRef sError As String) As Boolean
+            Dim inValue As TurboDocService.ExecuteSqlDataSetRequest = New TurboDocService.ExecuteSqlDataSetRequest()
             inValue.MyAuthHeader = MyAuthHeader
             inValue.sDatabase = sDatabase
             inValue.sSqlQuery = sSqlQuery
             inValue.oDataSet = oDataSet
             inValue.sError = sError
-            Dim retVal As TDocClient.TurboDocService.ExecuteSqlDataSetResponse = CType(Me,TDocClient.TurboDocService.TurboDocServiceSoap).ExecuteSqlDataSet(inValue)
+            Dim retVal As TurboDocService.ExecuteSqlDataSetResponse = CType(Me,TurboDocService.TurboDocServiceSoap).ExecuteSqlDataSet(inValue)
             ' The caller's header variable is replaced with the header read back from the
-            ' response. A reply without a MyAuthHeader header leaves that variable Nothing, so
-            ' code that reuses one header object across calls has to check it after each call.
-            ' Every ByRef MyAuthHeader wrapper below does the same.
-            MyAuthHeader = retVal.MyAuthHeader
+            ' response, when the reply carries one. Every ByRef MyAuthHeader wrapper below does the same.
+            If retVal.MyAuthHeader IsNot Nothing Then MyAuthHeader = retVal.MyAuthHeader
             oDataSet = retVal.oDataSet
             sError = retVal.sError
             Return retVal.ExecuteSqlDataSetResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function ExecuteSqlDataTable(ByVal request As TDocClient.TurboDocService.ExecuteSqlDataTableRequest) As TDocClient.TurboDocService.ExecuteSqlDataTableResponse Implements TDocClient.TurboDocService.TurboDocServiceSoap.ExecuteSqlDataTable
+        Function ExecuteSqlDataTable(ByVal request As TurboDocService.ExecuteSqlDataTableRequest) As TurboDocService.ExecuteSqlDataTableResponse Implements TurboDocService.TurboDocServiceSoap.ExecuteSqlDataTable
             Return MyBase.Channel.ExecuteSqlDataTable(request)
         End Function
         
@@ -420,42 +418,42 @@ Namespace TurboDocService
         ''' oDataTable works like oDataSet in ExecuteSqlDataSet: it is sent, then replaced. A table
         ''' with no TableName cannot be serialized into the request.
         ''' </summary>
-        Public Function ExecuteSqlDataTable(ByRef MyAuthHeader As TDocClient.TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal sSqlQuery As String, ByRef oDataTable As System.Data.DataTable, ByRef sError As String) As Boolean
-            Dim inValue As TDocClient.TurboDocService.ExecuteSqlDataTableRequest = New TDocClient.TurboDocService.ExecuteSqlDataTableRequest()
+        Public Function ExecuteSqlDataTable(ByRef MyAuthHeader As TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal sSqlQuery As String, ByRef oDataTable As System.Data.DataTable, ByRef sError As String) As Boolean
+            Dim inValue As TurboDocService.ExecuteSqlDataTableRequest = New TurboDocService.ExecuteSqlDataTableRequest()
             inValue.MyAuthHeader = MyAuthHeader
             inValue.sDatabase = sDatabase
             inValue.sSqlQuery = sSqlQuery
             inValue.oDataTable = oDataTable
             inValue.sError = sError
-            Dim retVal As TDocClient.TurboDocService.ExecuteSqlDataTableResponse = CType(Me,TDocClient.TurboDocService.TurboDocServiceSoap).ExecuteSqlDataTable(inValue)
-            MyAuthHeader = retVal.MyAuthHeader
+            Dim retVal As TurboDocService.ExecuteSqlDataTableResponse = CType(Me,TurboDocService.TurboDocServiceSoap).ExecuteSqlDataTable(inValue)
+            If retVal.MyAuthHeader IsNot Nothing Then MyAuthHeader = retVal.MyAuthHeader
             oDataTable = retVal.oDataTable
             sError = retVal.sError
             Return retVal.ExecuteSqlDataTableResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function ExecuteSql(ByVal request As TDocClient.TurboDocService.ExecuteSqlRequest) As TDocClient.TurboDocService.ExecuteSqlResponse Implements TDocClient.TurboDocService.TurboDocServiceSoap.ExecuteSql
+        Function ExecuteSql(ByVal request As TurboDocService.ExecuteSqlRequest) As TurboDocService.ExecuteSqlResponse Implements TurboDocService.TurboDocServiceSoap.ExecuteSql
             Return MyBase.Channel.ExecuteSql(request)
         End Function
         
         ''' <summary>
         ''' No data comes back here, only the result flag, sError and the response header.
         ''' </summary>
-        Public Function ExecuteSql(ByRef MyAuthHeader As TDocClient.TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal sSqlQuery As String, ByRef sError As String) As Boolean
-            Dim inValue As TDocClient.TurboDocService.ExecuteSqlRequest = New TDocClient.TurboDocService.ExecuteSqlRequest()
+        Public Function ExecuteSql(ByRef MyAuthHeader As TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal sSqlQuery As String, ByRef sError As String) As Boolean
+            Dim inValue As TurboDocService.ExecuteSqlRequest = New TurboDocService.ExecuteSqlRequest()
             inValue.MyAuthHeader = MyAuthHeader
             inValue.sDatabase = sDatabase
             inValue.sSqlQuery = sSqlQuery
             inValue.sError = sError
-            Dim retVal As TDocClient.TurboDocService.ExecuteSqlResponse = CType(Me,TDocClient.TurboDocService.TurboDocServiceSoap).ExecuteSql(inValue)
-            MyAuthHeader = retVal.MyAuthHeader
+            Dim retVal As TurboDocService.ExecuteSqlResponse = CType(Me,TurboDocService.TurboDocServiceSoap).ExecuteSql(inValue)
+            If retVal.MyAuthHeader IsNot Nothing Then MyAuthHeader = retVal.MyAuthHeader
             sError = retVal.sError
             Return retVal.ExecuteSqlResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function InsertRowIntoTable(ByVal request As TDocClient.TurboDocService.InsertRowIntoTableRequest) As TDocClient.TurboDocService.InsertRowIntoTableResponse Implements TDocClient.TurboDocService.TurboDocServiceSoap.InsertRowIntoTable
+        Function InsertRowIntoTable(ByVal request As TurboDocService.InsertRowIntoTableRequest) As TurboDocService.InsertRowIntoTableResponse Implements TurboDocService.TurboDocServiceSoap.InsertRowIntoTable
             Return MyBase.Channel.InsertRowIntoTable(request)
         End Function
         
@@ -464,22 +462,22 @@ Namespace TurboDocService
         ''' their lengths match or that they are non-empty; the service receives them exactly as
         ''' passed.
         ''' </summary>
-        Public Function InsertRowIntoTable(ByRef MyAuthHeader As TDocClient.TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal sTable As String, ByVal sFieldName() As String, ByVal oFieldValue() As Object, ByRef sError As String) As Boolean
-            Dim inValue As TDocClient.TurboDocService.InsertRowIntoTableRequest = New TDocClient.TurboDocService.InsertRowIntoTableRequest()
+        Public Function InsertRowIntoTable(ByRef MyAuthHeader As TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal sTable As String, ByVal sFieldName() As String, ByVal oFieldValue() As Object, ByRef sError As String) As Boolean
+            Dim inValue As TurboDocService.InsertRowIntoTableRequest = New TurboDocService.InsertRowIntoTableRequest()
             inValue.MyAuthHeader = MyAuthHeader
             inValue.sDatabase = sDatabase
             inValue.sTable = sTable
             inValue.sFieldName = sFieldName
             inValue.oFieldValue = oFieldValue
             inValue.sError = sError
-            Dim retVal As TDocClient.TurboDocService.InsertRowIntoTableResponse = CType(Me,TDocClient.TurboDocService.TurboDocServiceSoap).InsertRowIntoTable(inValue)
-            MyAuthHeader = retVal.MyAuthHeader
+            Dim retVal As TurboDocService.InsertRowIntoTableResponse = CType(Me,TurboDocService.TurboDocServiceSoap).InsertRowIntoTable(inValue)
+            If retVal.MyAuthHeader IsNot Nothing Then MyAuthHeader = retVal.MyAuthHeader
             sError = retVal.sError
             Return retVal.InsertRowIntoTableResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function UpdateRowIntoTable(ByVal request As TDocClient.TurboDocService.UpdateRowIntoTableRequest) As TDocClient.TurboDocService.UpdateRowIntoTableResponse Implements TDocClient.TurboDocService.TurboDocServiceSoap.UpdateRowIntoTable
+        Function UpdateRowIntoTable(ByVal request As TurboDocService.UpdateRowIntoTableRequest) As TurboDocService.UpdateRowIntoTableResponse Implements TurboDocService.TurboDocServiceSoap.UpdateRowIntoTable
             Return MyBase.Channel.UpdateRowIntoTable(request)
         End Function
         
@@ -487,8 +485,8 @@ Namespace TurboDocService
         ''' sWhere is sent as plain text next to the field arrays. The proxy adds no checks and no
         ''' quoting.
         ''' </summary>
-        Public Function UpdateRowIntoTable(ByRef MyAuthHeader As TDocClient.TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal sTable As String, ByVal sFieldName() As String, ByVal oFieldValue() As Object, ByVal sWhere As String, ByRef sError As String) As Boolean
-            Dim inValue As TDocClient.TurboDocService.UpdateRowIntoTableRequest = New TDocClient.TurboDocService.UpdateRowIntoTableRequest()
+        Public Function UpdateRowIntoTable(ByRef MyAuthHeader As TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal sTable As String, ByVal sFieldName() As String, ByVal oFieldValue() As Object, ByVal sWhere As String, ByRef sError As String) As Boolean
+            Dim inValue As TurboDocService.UpdateRowIntoTableRequest = New TurboDocService.UpdateRowIntoTableRequest()
             inValue.MyAuthHeader = MyAuthHeader
             inValue.sDatabase = sDatabase
             inValue.sTable = sTable
@@ -496,14 +494,14 @@ Namespace TurboDocService
             inValue.oFieldValue = oFieldValue
             inValue.sWhere = sWhere
             inValue.sError = sError
-            Dim retVal As TDocClient.TurboDocService.UpdateRowIntoTableResponse = CType(Me,TDocClient.TurboDocService.TurboDocServiceSoap).UpdateRowIntoTable(inValue)
-            MyAuthHeader = retVal.MyAuthHeader
+            Dim retVal As TurboDocService.UpdateRowIntoTableResponse = CType(Me,TurboDocService.TurboDocServiceSoap).UpdateRowIntoTable(inValue)
+            If retVal.MyAuthHeader IsNot Nothing Then MyAuthHeader = retVal.MyAuthHeader
             sError = retVal.sError
             Return retVal.UpdateRowIntoTableResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function AddTableToDatabase(ByVal request As TDocClient.TurboDocService.AddTableToDatabaseRequest) As TDocClient.TurboDocService.AddTableToDatabaseResponse Implements TDocClient.TurboDocService.TurboDocServiceSoap.AddTableToDatabase
+        Function AddTableToDatabase(ByVal request As TurboDocService.AddTableToDatabaseRequest) As TurboDocService.AddTableToDatabaseResponse Implements TurboDocService.TurboDocServiceSoap.AddTableToDatabase
             Return MyBase.Channel.AddTableToDatabase(request)
         End Function
         
@@ -511,37 +509,37 @@ Namespace TurboDocService
         ''' The DataSet travels only in the request; the response carries just the flag, sError and
         ''' the header.
         ''' </summary>
-        Public Function AddTableToDatabase(ByRef MyAuthHeader As TDocClient.TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal oDataSet As System.Data.DataSet, ByRef sError As String) As Boolean
-            Dim inValue As TDocClient.TurboDocService.AddTableToDatabaseRequest = New TDocClient.TurboDocService.AddTableToDatabaseRequest()
+        Public Function AddTableToDatabase(ByRef MyAuthHeader As TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal oDataSet As System.Data.DataSet, ByRef sError As String) As Boolean
+            Dim inValue As TurboDocService.AddTableToDatabaseRequest = New TurboDocService.AddTableToDatabaseRequest()
             inValue.MyAuthHeader = MyAuthHeader
             inValue.sDatabase = sDatabase
             inValue.oDataSet = oDataSet
             inValue.sError = sError
-            Dim retVal As TDocClient.TurboDocService.AddTableToDatabaseResponse = CType(Me,TDocClient.TurboDocService.TurboDocServiceSoap).AddTableToDatabase(inValue)
-            MyAuthHeader = retVal.MyAuthHeader
+            Dim retVal As TurboDocService.AddTableToDatabaseResponse = CType(Me,TurboDocService.TurboDocServiceSoap).AddTableToDatabase(inValue)
+            If retVal.MyAuthHeader IsNot Nothing Then MyAuthHeader = retVal.MyAuthHeader
             sError = retVal.sError
             Return retVal.AddTableToDatabaseResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function AddTableToDatabaseFromLists(ByVal request As TDocClient.TurboDocService.AddTableToDatabaseFromListsRequest) As TDocClient.TurboDocService.AddTableToDatabaseFromListsResponse Implements TDocClient.TurboDocService.TurboDocServiceSoap.AddTableToDatabaseFromLists
+        Function AddTableToDatabaseFromLists(ByVal request As TurboDocService.AddTableToDatabaseFromListsRequest) As TurboDocService.AddTableToDatabaseFromListsResponse Implements TurboDocService.TurboDocServiceSoap.AddTableToDatabaseFromLists
             Return MyBase.Channel.AddTableToDatabaseFromLists(request)
         End Function
         
-        Public Function AddTableToDatabaseFromLists(ByRef MyAuthHeader As TDocClient.TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal oDataSet As System.Data.DataSet, ByRef sError As String) As Boolean
-            Dim inValue As TDocClient.TurboDocService.AddTableToDatabaseFromListsRequest = New TDocClient.TurboDocService.AddTableToDatabaseFromListsRequest()
+        Public Function AddTableToDatabaseFromLists(ByRef MyAuthHeader As TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal oDataSet As System.Data.DataSet, ByRef sError As String) As Boolean
+            Dim inValue As TurboDocService.AddTableToDatabaseFromListsRequest = New TurboDocService.AddTableToDatabaseFromListsRequest()
             inValue.MyAuthHeader = MyAuthHeader
             inValue.sDatabase = sDatabase
             inValue.oDataSet = oDataSet
             inValue.sError = sError
-            Dim retVal As TDocClient.TurboDocService.AddTableToDatabaseFromListsResponse = CType(Me,TDocClient.TurboDocService.TurboDocServiceSoap).AddTableToDatabaseFromLists(inValue)
-            MyAuthHeader = retVal.MyAuthHeader
+            Dim retVal As TurboDocService.AddTableToDatabaseFromListsResponse = CType(Me,TurboDocService.TurboDocServiceSoap).AddTableToDatabaseFromLists(inValue)
+            If retVal.MyAuthHeader IsNot Nothing Then MyAuthHeader = retVal.MyAuthHeader
             sError = retVal.sError
             Return retVal.AddTableToDatabaseFromListsResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function SyncDataList(ByVal request As TDocClient.TurboDocService.SyncDataListRequest) As TDocClient.TurboDocService.SyncDataListResponse Implements TDocClient.TurboDocService.TurboDocServiceSoap.SyncDataList
+        Function SyncDataList(ByVal request As TurboDocService.SyncDataListRequest) As TurboDocService.SyncDataListResponse Implements TurboDocService.TurboDocServiceSoap.SyncDataList
             Return MyBase.Channel.SyncDataList(request)
         End Function
         
@@ -549,38 +547,38 @@ Namespace TurboDocService
         ''' oDataSet is sent with the request and then replaced by the DataSet the service returns
         ''' for list iIDList.
         ''' </summary>
-        Public Function SyncDataList(ByRef MyAuthHeader As TDocClient.TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal iIDList As Integer, ByRef oDataSet As System.Data.DataSet, ByRef sError As String) As Boolean
-            Dim inValue As TDocClient.TurboDocService.SyncDataListRequest = New TDocClient.TurboDocService.SyncDataListRequest()
+        Public Function SyncDataList(ByRef MyAuthHeader As TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal iIDList As Integer, ByRef oDataSet As System.Data.DataSet, ByRef sError As String) As Boolean
+            Dim inValue As TurboDocService.SyncDataListRequest = New TurboDocService.SyncDataListRequest()
             inValue.MyAuthHeader = MyAuthHeader
             inValue.sDatabase = sDatabase
             inValue.iIDList = iIDList
             inValue.oDataSet = oDataSet
             inValue.sError = sError
-            Dim retVal As TDocClient.TurboDocService.SyncDataListResponse = CType(Me,TDocClient.TurboDocService.TurboDocServiceSoap).SyncDataList(inValue)
-            MyAuthHeader = retVal.MyAuthHeader
+            Dim retVal As TurboDocService.SyncDataListResponse = CType(Me,TurboDocService.TurboDocServiceSoap).SyncDataList(inValue)
+            If retVal.MyAuthHeader IsNot Nothing Then MyAuthHeader = retVal.MyAuthHeader
             oDataSet = retVal.oDataSet
             sError = retVal.sError
             Return retVal.SyncDataListResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function CheckDatabase(ByVal request As TDocClient.TurboDocService.CheckDatabaseRequest) As TDocClient.TurboDocService.CheckDatabaseResponse Implements TDocClient.TurboDocService.TurboDocServiceSoap.CheckDatabase
+        Function CheckDatabase(ByVal request As TurboDocService.CheckDatabaseRequest) As TurboDocService.CheckDatabaseResponse Implements TurboDocService.TurboDocServiceSoap.CheckDatabase
             Return MyBase.Channel.CheckDatabase(request)
         End Function
         
-        Public Function CheckDatabase(ByRef MyAuthHeader As TDocClient.TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByRef sError As String) As Boolean
-            Dim inValue As TDocClient.TurboDocService.CheckDatabaseRequest = New TDocClient.TurboDocService.CheckDatabaseRequest()
+        Public Function CheckDatabase(ByRef MyAuthHeader As TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByRef sError As String) As Boolean
+            Dim inValue As TurboDocService.CheckDatabaseRequest = New TurboDocService.CheckDatabaseRequest()
             inValue.MyAuthHeader = MyAuthHeader
             inValue.sDatabase = sDatabase
             inValue.sError = sError
-            Dim retVal As TDocClient.TurboDocService.CheckDatabaseResponse = CType(Me,TDocClient.TurboDocService.TurboDocServiceSoap).CheckDatabase(inValue)
-            MyAuthHeader = retVal.MyAuthHeader
+            Dim retVal As TurboDocService.CheckDatabaseResponse = CType(Me,TurboDocService.TurboDocServiceSoap).CheckDatabase(inValue)
+            If retVal.MyAuthHeader IsNot Nothing Then MyAuthHeader = retVal.MyAuthHeader
             sError = retVal.sError
             Return retVal.CheckDatabaseResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function ExportSqlDataSetToFile(ByVal request As TDocClient.TurboDocService.ExportSqlDataSetToFileRequest) As TDocClient.TurboDocService.ExportSqlDataSetToFileResponse Implements TDocClient.TurboDocService.TurboDocServiceSoap.ExportSqlDataSetToFile
+        Function ExportSqlDataSetToFile(ByVal request As TurboDocService.ExportSqlDataSetToFileRequest) As TurboDocService.ExportSqlDataSetToFileResponse Implements TurboDocService.TurboDocServiceSoap.ExportSqlDataSetToFile
             Return MyBase.Channel.ExportSqlDataSetToFile(request)
         End Function
         
@@ -589,52 +587,52 @@ Namespace TurboDocService
         ''' service, and the variable is then replaced with the bytes from the response. Pass
         ''' Nothing to avoid uploading a stale buffer.
         ''' </summary>
-        Public Function ExportSqlDataSetToFile(ByRef MyAuthHeader As TDocClient.TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal sSqlQuery As String, ByRef oFileSql() As Byte, ByRef sError As String) As Boolean
-            Dim inValue As TDocClient.TurboDocService.ExportSqlDataSetToFileRequest = New TDocClient.TurboDocService.ExportSqlDataSetToFileRequest()
+        Public Function ExportSqlDataSetToFile(ByRef MyAuthHeader As TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal sSqlQuery As String, ByRef oFileSql() As Byte, ByRef sError As String) As Boolean
+            Dim inValue As TurboDocService.ExportSqlDataSetToFileRequest = New TurboDocService.ExportSqlDataSetToFileRequest()
             inValue.MyAuthHeader = MyAuthHeader
             inValue.sDatabase = sDatabase
             inValue.sSqlQuery = sSqlQuery
             inValue.oFileSql = oFileSql
             inValue.sError = sError
-            Dim retVal As TDocClient.TurboDocService.ExportSqlDataSetToFileResponse = CType(Me,TDocClient.TurboDocService.TurboDocServiceSoap).ExportSqlDataSetToFile(inValue)
-            MyAuthHeader = retVal.MyAuthHeader
+            Dim retVal As TurboDocService.ExportSqlDataSetToFileResponse = CType(Me,TurboDocService.TurboDocServiceSoap).ExportSqlDataSetToFile(inValue)
+            If retVal.MyAuthHeader IsNot Nothing Then MyAuthHeader = retVal.MyAuthHeader
             oFileSql = retVal.oFileSql
             sError = retVal.sError
             Return retVal.ExportSqlDataSetToFileResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function TestService(ByVal request As TDocClient.TurboDocService.TestServiceRequest) As TDocClient.TurboDocService.TestServiceResponse Implements TDocClient.TurboDocService.TurboDocServiceSoap.TestService
+        Function TestService(ByVal request As TurboDocService.TestServiceRequest) As TurboDocService.TestServiceResponse Implements TurboDocService.TurboDocServiceSoap.TestService
             Return MyBase.Channel.TestService(request)
         End Function
         
-        Public Function TestService(ByRef MyAuthHeader As TDocClient.TurboDocService.MyAuthHeader, ByRef sError As String) As Boolean
-            Dim inValue As TDocClient.TurboDocService.TestServiceRequest = New TDocClient.TurboDocService.TestServiceRequest()
+        Public Function TestService(ByRef MyAuthHeader As TurboDocService.MyAuthHeader, ByRef sError As String) As Boolean
+            Dim inValue As TurboDocService.TestServiceRequest = New TurboDocService.TestServiceRequest()
             inValue.MyAuthHeader = MyAuthHeader
             inValue.sError = sError
-            Dim retVal As TDocClient.TurboDocService.TestServiceResponse = CType(Me,TDocClient.TurboDocService.TurboDocServiceSoap).TestService(inValue)
-            MyAuthHeader = retVal.MyAuthHeader
+            Dim retVal As TurboDocService.TestServiceResponse = CType(Me,TurboDocService.TurboDocServiceSoap).TestService(inValue)
+            If retVal.MyAuthHeader IsNot Nothing Then MyAuthHeader = retVal.MyAuthHeader
             sError = retVal.sError
             Return retVal.TestServiceResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function GetVersionService(ByVal request As TDocClient.TurboDocService.GetVersionServiceRequest) As TDocClient.TurboDocService.GetVersionServiceResponse Implements TDocClient.TurboDocService.TurboDocServiceSoap.GetVersionService
+        Function GetVersionService(ByVal request As TurboDocService.GetVersionServiceRequest) As TurboDocService.GetVersionServiceResponse Implements TurboDocService.TurboDocServiceSoap.GetVersionService
             Return MyBase.Channel.GetVersionService(request)
         End Function
         
-        Public Function GetVersionService(ByRef MyAuthHeader As TDocClient.TurboDocService.MyAuthHeader, ByRef sError As String) As String
-            Dim inValue As TDocClient.TurboDocService.GetVersionServiceRequest = New TDocClient.TurboDocService.GetVersionServiceRequest()
+        Public Function GetVersionService(ByRef MyAuthHeader As TurboDocService.MyAuthHeader, ByRef sError As String) As String
+            Dim inValue As TurboDocService.GetVersionServiceRequest = New TurboDocService.GetVersionServiceRequest()
             inValue.MyAuthHeader = MyAuthHeader
             inValue.sError = sError
-            Dim retVal As TDocClient.TurboDocService.GetVersionServiceResponse = CType(Me,TDocClient.TurboDocService.TurboDocServiceSoap).GetVersionService(inValue)
-            MyAuthHeader = retVal.MyAuthHeader
+            Dim retVal As TurboDocService.GetVersionServiceResponse = CType(Me,TurboDocService.TurboDocServiceSoap).GetVersionService(inValue)
+            If retVal.MyAuthHeader IsNot Nothing Then MyAuthHeader = retVal.MyAuthHeader
             sError = retVal.sError
             Return retVal.GetVersionServiceResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function GetFileHash(ByVal request As TDocClient.TurboDocService.GetFileHashRequest) As TDocClient.TurboDocService.GetFileHashResponse Implements TDocClient.TurboDocService.TurboDocServiceSoap.GetFileHash
+        Function GetFileHash(ByVal request As TurboDocService.GetFileHashRequest) As TurboDocService.GetFileHashResponse Implements TurboDocService.TurboDocServiceSoap.GetFileHash
             Return MyBase.Channel.GetFileHash(request)
         End Function
         
@@ -642,20 +640,20 @@ Namespace TurboDocService
         ''' The hash is returned as a String. Errors come back through sError and the Boolean
         ''' pattern is not used, so callers must check sError themselves.
         ''' </summary>
-        Public Function GetFileHash(ByRef MyAuthHeader As TDocClient.TurboDocService.MyAuthHeader, ByVal Soc As String, ByVal IDDoc As Integer, ByRef sError As String) As String
-            Dim inValue As TDocClient.TurboDocService.GetFileHashRequest = New TDocClient.TurboDocService.GetFileHashRequest()
+        Public Function GetFileHash(ByRef MyAuthHeader As TurboDocService.MyAuthHeader, ByVal Soc As String, ByVal IDDoc As Integer, ByRef sError As String) As String
+            Dim inValue As TurboDocService.GetFileHashRequest = New TurboDocService.GetFileHashRequest()
             inValue.MyAuthHeader = MyAuthHeader
             inValue.Soc = Soc
             inValue.IDDoc = IDDoc
             inValue.sError = sError
-            Dim retVal As TDocClient.TurboDocService.GetFileHashResponse = CType(Me,TDocClient.TurboDocService.TurboDocServiceSoap).GetFileHash(inValue)
-            MyAuthHeader = retVal.MyAuthHeader
+            Dim retVal As TurboDocService.GetFileHashResponse = CType(Me,TurboDocService.TurboDocServiceSoap).GetFileHash(inValue)
+            If retVal.MyAuthHeader IsNot Nothing Then MyAuthHeader = retVal.MyAuthHeader
             sError = retVal.sError
             Return retVal.GetFileHashResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function GetFilesHash(ByVal request As TDocClient.TurboDocService.GetFilesHashRequest) As TDocClient.TurboDocService.GetFilesHashResponse Implements TDocClient.TurboDocService.TurboDocServiceSoap.GetFilesHash
+        Function GetFilesHash(ByVal request As TurboDocService.GetFilesHashRequest) As TurboDocService.GetFilesHashResponse Implements TurboDocService.TurboDocServiceSoap.GetFilesHash
             Return MyBase.Channel.GetFilesHash(request)
         End Function
         
@@ -663,22 +661,22 @@ Namespace TurboDocService
         ''' lData is sent and then overwritten with the date from the response. Passing Date's
         ''' default value still sends a date, not an empty field.
         ''' </summary>
-        Public Function GetFilesHash(ByRef MyAuthHeader As TDocClient.TurboDocService.MyAuthHeader, ByVal Soc As String, ByVal WhereClause As String, ByRef lData As Date, ByRef sError As String) As String()
-            Dim inValue As TDocClient.TurboDocService.GetFilesHashRequest = New TDocClient.TurboDocService.GetFilesHashRequest()
+        Public Function GetFilesHash(ByRef MyAuthHeader As TurboDocService.MyAuthHeader, ByVal Soc As String, ByVal WhereClause As String, ByRef lData As Date, ByRef sError As String) As String()
+            Dim inValue As TurboDocService.GetFilesHashRequest = New TurboDocService.GetFilesHashRequest()
             inValue.MyAuthHeader = MyAuthHeader
             inValue.Soc = Soc
             inValue.WhereClause = WhereClause
             inValue.lData = lData
             inValue.sError = sError
-            Dim retVal As TDocClient.TurboDocService.GetFilesHashResponse = CType(Me,TDocClient.TurboDocService.TurboDocServiceSoap).GetFilesHash(inValue)
-            MyAuthHeader = retVal.MyAuthHeader
+            Dim retVal As TurboDocService.GetFilesHashResponse = CType(Me,TurboDocService.TurboDocServiceSoap).GetFilesHash(inValue)
+            If retVal.MyAuthHeader IsNot Nothing Then MyAuthHeader = retVal.MyAuthHeader
             lData = retVal.lData
             sError = retVal.sError
             Return retVal.GetFilesHashResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function GetDocumentiQualifica(ByVal request As TDocClient.TurboDocService.GetDocumentiQualificaRequest) As TDocClient.TurboDocService.GetDocumentiQualificaResponse Implements TDocClient.TurboDocService.TurboDocServiceSoap.GetDocumentiQualifica
+        Function GetDocumentiQualifica(ByVal request As TurboDocService.GetDocumentiQualificaRequest) As TurboDocService.GetDocumentiQualificaResponse Implements TurboDocService.TurboDocServiceSoap.GetDocumentiQualifica
             Return MyBase.Channel.GetDocumentiQualifica(request)
         End Function
         
@@ -686,31 +684,31 @@ Namespace TurboDocService
         ''' oTblDocument is ByRef: the caller's table is sent with the request and replaced with the
         ''' table from the response. Only the returned Boolean and sError tell success from failure.
         ''' </summary>
-        Public Function GetDocumentiQualifica(ByRef MyAuthHeader As TDocClient.TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal sTipoDoc As String, ByVal iIndexStorico As Integer, ByRef oTblDocument As System.Data.DataTable, ByRef sError As String) As Boolean
-            Dim inValue As TDocClient.TurboDocService.GetDocumentiQualificaRequest = New TDocClient.TurboDocService.GetDocumentiQualificaRequest()
+        Public Function GetDocumentiQualifica(ByRef MyAuthHeader As TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal sTipoDoc As String, ByVal iIndexStorico As Integer, ByRef oTblDocument As System.Data.DataTable, ByRef sError As String) As Boolean
+            Dim inValue As TurboDocService.GetDocumentiQualificaRequest = New TurboDocService.GetDocumentiQualificaRequest()
             inValue.MyAuthHeader = MyAuthHeader
             inValue.sDatabase = sDatabase
             inValue.sTipoDoc = sTipoDoc
             inValue.iIndexStorico = iIndexStorico
             inValue.oTblDocument = oTblDocument
             inValue.sError = sError
-            Dim retVal As TDocClient.TurboDocService.GetDocumentiQualificaResponse = CType(Me,TDocClient.TurboDocService.TurboDocServiceSoap).GetDocumentiQualifica(inValue)
-            MyAuthHeader = retVal.MyAuthHeader
+            Dim retVal As TurboDocService.GetDocumentiQualificaResponse = CType(Me,TurboDocService.TurboDocServiceSoap).GetDocumentiQualifica(inValue)
+            If retVal.MyAuthHeader IsNot Nothing Then MyAuthHeader = retVal.MyAuthHeader
             oTblDocument = retVal.oTblDocument
             sError = retVal.sError
             Return retVal.GetDocumentiQualificaResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function SaveStoricoQualifica(ByVal request As TDocClient.TurboDocService.SaveStoricoQualificaRequest) As TDocClient.TurboDocService.SaveStoricoQualificaResponse Implements TDocClient.TurboDocService.TurboDocServiceSoap.SaveStoricoQualifica
+        Function SaveStoricoQualifica(ByVal request As TurboDocService.SaveStoricoQualificaRequest) As TurboDocService.SaveStoricoQualificaResponse Implements TurboDocService.TurboDocServiceSoap.SaveStoricoQualifica
             Return MyBase.Channel.SaveStoricoQualifica(request)
         End Function
         
         ''' <summary>
         ''' oTblDocument is ByVal here because the response has no table to return.
         ''' </summary>
-        Public Function SaveStoricoQualifica(ByRef MyAuthHeader As TDocClient.TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal UserTurboDoc As String, ByVal sTipoDoc As String, ByVal sTipoStorico As String, ByVal sCommentoQ As String, ByVal oTblDocument As System.Data.DataTable, ByRef sError As String) As Boolean
-            Dim inValue As TDocClient.TurboDocService.SaveStoricoQualificaRequest = New TDocClient.TurboDocService.SaveStoricoQualificaRequest()
+        Public Function SaveStoricoQualifica(ByRef MyAuthHeader As TurboDocService.MyAuthHeader, ByVal sDatabase As String, ByVal UserTurboDoc As String, ByVal sTipoDoc As String, ByVal sTipoStorico As String, ByVal sCommentoQ As String, ByVal oTblDocument As System.Data.DataTable, ByRef sError As String) As Boolean
+            Dim inValue As TurboDocService.SaveStoricoQualificaRequest = New TurboDocService.SaveStoricoQualificaRequest()
             inValue.MyAuthHeader = MyAuthHeader
             inValue.sDatabase = sDatabase
             inValue.UserTurboDoc = UserTurboDoc
@@ -719,8 +717,8 @@ Namespace TurboDocService
             inValue.sCommentoQ = sCommentoQ
             inValue.oTblDocument = oTblDocument
             inValue.sError = sError
-            Dim retVal As TDocClient.TurboDocService.SaveStoricoQualificaResponse = CType(Me,TDocClient.TurboDocService.TurboDocServiceSoap).SaveStoricoQualifica(inValue)
-            MyAuthHeader = retVal.MyAuthHeader
+            Dim retVal As TurboDocService.SaveStoricoQualificaResponse = CType(Me,TurboDocService.TurboDocServiceSoap).SaveStoricoQualifica(inValue)
+            If retVal.MyAuthHeader IsNot Nothing Then MyAuthHeader = retVal.MyAuthHeader
             ' SaveStoricoQualificaResponse has no oTblDocument member, so only the result flag and
             ' sError come back. The DataTable passed in is sent to the service but is never
             ' replaced by this call, unlike in GetDocumentiQualifica.
