@@ -12,7 +12,10 @@ site=$root/011_TurboDocWebSite/src
 
 stop() {
   [ -f "$run/nginx.pid" ] && nginx -c "$run/nginx.conf" -s stop 2>/dev/null || true
-  [ -f "$run/fastcgi.pid" ] && kill "$(cat "$run/fastcgi.pid")" 2>/dev/null || true
+  if [ -f "$run/fastcgi.pid" ]; then
+    pid=$(cat "$run/fastcgi.pid"); kill "$pid" 2>/dev/null || true
+    i=0; while kill -0 "$pid" 2>/dev/null && [ $i -lt 50 ]; do sleep 0.2; i=$((i + 1)); done
+  fi
   rm -f "$run/fastcgi.pid"
 }
 

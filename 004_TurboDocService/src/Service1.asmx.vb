@@ -1319,7 +1319,7 @@ Public Class Service
 
     Private Function CheckAuthenticationKey(ByVal sKey As String) As Boolean
         Try
-            If UCase(sKey) <> UCase(sAuthenticationKey) Then Throw New Exception("Autenticazione fallita")
+            If sAuthenticationKey = "" Or UCase(sKey) <> UCase(sAuthenticationKey) Then Throw New Exception("Autenticazione fallita")
             CheckAuthenticationKey = True
         Catch ex As Exception
             CheckAuthenticationKey = False

@@ -45,27 +45,49 @@ Public Class FrmConfigurazione
     End Sub
 
     ''' <summary>
-    ''' Each list holds only the saved value, replacing the designer items, and stays empty when
-    ''' that value is empty. This runs before LoadSettingForm because the combos are DropDownList,
-    ''' where setting Text only selects an item already in the list.
+    ''' Each list keeps its choices and gets the saved value when it is not among them. This runs
+    ''' before LoadSettingForm because the combos are DropDownList, where setting Text only selects
+    ''' an item already in the list.
     ''' </summary>
     Private Sub LoadDatiForm()
-        CboDocumenti.Items.Clear()
-        If ConfigExe.TipoDocumento <> "" Then
+        If ConfigExe.TipoDocumento <> "" And Not CboDocumenti.Items.Contains(ConfigExe.TipoDocumento) Then
             CboDocumenti.Items.Add(ConfigExe.TipoDocumento)
         End If
 
-        CboSoc.Items.Clear()
-        If ConfigExe.Societa <> "" Then
+        If ConfigExe.Societa <> "" And Not CboSoc.Items.Contains(ConfigExe.Societa) Then
             CboSoc.Items.Add(ConfigExe.Societa)
         End If
 
-        CboUtenti.Items.Clear()
-        If ConfigExe.Utente <> "" Then
+        If ConfigExe.Utente <> "" And Not CboUtenti.Items.Contains(ConfigExe.Utente) Then
             CboUtenti.Items.Add(ConfigExe.Utente)
 
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' The companies offered are those of the user chosen, as the service lists them ("code
+    ''' description", the code in the first five characters); the saved company stays chosen when the
+    ''' user has it. A service that does not answer leaves the list as it is.
+    ''' </summary>
+    Private Sub CboUtenti_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CboUtenti.SelectedIndexChanged
+        Dim sError As String = ""
+        Dim sSocieta As String = CboSoc.Text
+        Dim oListaSoc() As String
+
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            oListaSoc = New Cls_WS_Client(txtURLService.Text, txtUserService.Text, txtPasswordService.Text).WebService.GetListaSoc(WORKFLOW_KEY, CboUtenti.Text, sError)
+            If oListaSoc Is Nothing Then Exit Sub
+            CboSoc.Items.Clear()
+            For Each sSoc As String In oListaSoc
+                CboSoc.Items.Add(Trim(Mid(sSoc, 1, 5)))
+            Next
+            If CboSoc.Items.Contains(sSocieta) Then CboSoc.Text = sSocieta
+        Catch ex As Exception
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
     End Sub
 
     Private Sub LoadSettingForm()

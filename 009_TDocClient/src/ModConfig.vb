@@ -307,6 +307,9 @@ Module ModConfig
                     oXmlW.WriteEndElement()
                 End If
 
+                ' Setting ends here: Documento is a child of TDocClient, where LoadSetting reads it.
+                oXmlW.WriteEndElement()
+
                 oXmlW.WriteComment("Struttura Documento")
                 oXmlW.WriteStartElement("Documento")
                 ' The document type is written empty; LoadSetting reads it from this attribute.

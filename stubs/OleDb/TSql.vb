@@ -1,7 +1,7 @@
 ' STAND-IN (part of stubs/OleDb): carries the T-SQL that the TurboDoc jobs send over to SQLite, with
 ' SQL Server's meaning, and gives SQLite the T-SQL functions they call. Only what the jobs use:
 ' TOP n, ISNULL, GETDATE(), CONVERT(type, d, style), CAST(... AS nvarchar(MAX)), YEAR/MONTH/DAY,
-' PATINDEX, LEN, + between strings, TRUNCATE TABLE, DELETE <table> WHERE, <db>.dbo.<table>,
+' PATINDEX, LEN, LEFT/RIGHT, + between strings, TRUNCATE TABLE, DELETE <table> WHERE, <db>.dbo.<table>,
 ' 'MM-dd-yyyy[ HH:mm:ss]' date literals, PRIMARY KEY CLUSTERED, text columns compared without case.
 Namespace Global.System.Data.OleDb
 
@@ -30,6 +30,7 @@ Namespace Global.System.Data.OleDb
             Next
             Dim suffix(n) As String
             Dim bCreateTable As Boolean = False
+            QualifyOrderBy(t, depth)
 
             For i As Integer = 0 To n - 1
                 Dim w As String = t(i).ToUpperInvariant()
@@ -43,6 +44,9 @@ Namespace Global.System.Data.OleDb
                         bCreateTable = True
                     Case w = "ISNULL" AndAlso sNext = "("
                         t(i) = "IFNULL"
+                    Case (w = "LEFT" OrElse w = "RIGHT") AndAlso sNext = "("
+                        ' LEFT and RIGHT are join words to SQLite: the functions go under another name.
+                        t(i) = "TSQL_" & w
                     Case w = "TRUNCATE" AndAlso sNext = "TABLE"
                         t(i) = "DELETE" : t(nx) = "FROM"
                     Case w = "DELETE" AndAlso nx < n AndAlso sNext <> "FROM" AndAlso IsWord(t(nx))
@@ -115,6 +119,40 @@ Namespace Global.System.Data.OleDb
             Return sb.ToString()
         End Function
 
+        ''' <summary>
+        ''' SQL Server binds a bare name in ORDER BY to the select list first: "SELECT D.NumProt ... ORDER BY
+        ''' [NumProt]" sorts by D.NumProt even when another table of the FROM has a NumProt too.
+        ''' </summary>
+        Private Sub QualifyOrderBy(ByVal t As List(Of String), ByVal depth() As Integer)
+            Dim iSelect As Integer = -1, iFrom As Integer = -1, iOrder As Integer = -1
+            For i As Integer = 0 To t.Count - 1
+                If depth(i) <> 0 Then Continue For
+                Dim w As String = t(i).ToUpperInvariant()
+                If w = ";" Then Exit For
+                If w = "SELECT" AndAlso iSelect < 0 Then iSelect = i
+                If w = "FROM" AndAlso iSelect >= 0 AndAlso iFrom < 0 Then iFrom = i
+                If w = "ORDER" AndAlso iFrom >= 0 Then iOrder = i
+            Next
+            If iOrder < 0 Then Return
+            Dim oNames As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+            Dim lItem As New List(Of String)
+            For i As Integer = iSelect + 1 To iFrom
+                If i = iFrom OrElse (t(i) = "," AndAlso depth(i) = 0) Then
+                    If lItem.Count = 3 AndAlso lItem(1) = "." Then oNames(lItem(2).Trim("["c, "]"c)) = String.Concat(lItem)
+                    lItem.Clear()
+                ElseIf t(i).Trim() <> "" Then
+                    lItem.Add(t(i))
+                End If
+            Next
+            For i As Integer = iOrder + 1 To t.Count - 1
+                If t(i) = ";" Then Exit For
+                Dim p As Integer = Prev(t, i), nx As Integer = NextTok(t, i)
+                Dim sQualified As String = Nothing
+                If IsWord(t(i)) AndAlso (p < 0 OrElse t(p) <> ".") AndAlso (nx >= t.Count OrElse (t(nx) <> "." AndAlso t(nx) <> "(")) AndAlso
+                   oNames.TryGetValue(t(i).Trim("["c, "]"c), sQualified) Then t(i) = sQualified
+            Next
+        End Sub
+
         Private Function IsWord(ByVal s As String) As Boolean
             Return s.Length > 0 AndAlso (Char.IsLetter(s(0)) OrElse s(0) = "_"c OrElse s(0) = "["c)
         End Function
@@ -139,7 +177,7 @@ Namespace Global.System.Data.OleDb
     ''' <summary>The T-SQL functions that SQLite lacks, registered for every connection.</summary>
     Friend Module TSqlFunctions
         Public Sub Register()
-            For Each oType As Type In {GetType(FnGetDate), GetType(FnLen), GetType(FnYear), GetType(FnMonth), GetType(FnDay), GetType(FnPatIndex), GetType(FnConvert)}
+            For Each oType As Type In {GetType(FnGetDate), GetType(FnLen), GetType(FnYear), GetType(FnMonth), GetType(FnDay), GetType(FnPatIndex), GetType(FnConvert), GetType(FnLeft), GetType(FnRight)}
                 Mono.Data.Sqlite.SqliteFunction.RegisterFunction(oType)
             Next
         End Sub
@@ -199,6 +237,32 @@ Namespace Global.System.Data.OleDb
         Inherits FnDatePart
         Protected Overrides Function Part(ByVal d As Date) As Integer
             Return d.Day
+        End Function
+    End Class
+
+    ''' <summary>LEFT(text, n) and RIGHT(text, n).</summary>
+    Public MustInherit Class FnSide
+        Inherits Mono.Data.Sqlite.SqliteFunction
+        Protected MustOverride Function Side(ByVal s As String, ByVal n As Integer) As String
+        Public Overrides Function Invoke(ByVal args() As Object) As Object
+            If IsDBNull(args(0)) Then Return DBNull.Value
+            Return Side(args(0).ToString(), Convert.ToInt32(args(1)))
+        End Function
+    End Class
+
+    <Mono.Data.Sqlite.SqliteFunctionAttribute(Name:="TSQL_LEFT", Arguments:=2, FuncType:=Mono.Data.Sqlite.FunctionType.Scalar)>
+    Public Class FnLeft
+        Inherits FnSide
+        Protected Overrides Function Side(ByVal s As String, ByVal n As Integer) As String
+            Return Microsoft.VisualBasic.Left(s, n)
+        End Function
+    End Class
+
+    <Mono.Data.Sqlite.SqliteFunctionAttribute(Name:="TSQL_RIGHT", Arguments:=2, FuncType:=Mono.Data.Sqlite.FunctionType.Scalar)>
+    Public Class FnRight
+        Inherits FnSide
+        Protected Overrides Function Side(ByVal s As String, ByVal n As Integer) As String
+            Return Microsoft.VisualBasic.Right(s, n)
         End Function
     End Class
 

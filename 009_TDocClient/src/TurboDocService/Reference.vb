@@ -364,7 +364,8 @@ Namespace TurboDocService
      System.SerializableAttribute(),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://microsoft.com/webservices/")>  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://microsoft.com/webservices/"),  _
+     System.Runtime.Serialization.DataContractAttribute(Name:="MyAuthHeader", [Namespace]:="http://microsoft.com/webservices/")>  _
     Public Class MyAuthHeader
         Implements System.ComponentModel.INotifyPropertyChanged
         
@@ -383,7 +384,8 @@ Namespace TurboDocService
         Private anyAttrField() As System.Xml.XmlAttribute
         
         '''<remarks/>
-        <System.Xml.Serialization.XmlElementAttribute(Order:=0)>  _
+        <System.Xml.Serialization.XmlElementAttribute(Order:=0),  _
+         System.Runtime.Serialization.DataMemberAttribute(Order:=0)>  _
         Public Property Username() As String
             Get
                 Return Me.usernameField
@@ -397,7 +399,8 @@ Namespace TurboDocService
         End Property
         
         '''<remarks/>
-        <System.Xml.Serialization.XmlElementAttribute(Order:=1)>  _
+        <System.Xml.Serialization.XmlElementAttribute(Order:=1),  _
+         System.Runtime.Serialization.DataMemberAttribute(Order:=1)>  _
         Public Property Password() As String
             Get
                 Return Me.passwordField
