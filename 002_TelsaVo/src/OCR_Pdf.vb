@@ -46,7 +46,7 @@ Partial Public Class OCR_Pdf
     Public bDoubleClick As Boolean = False
     Private Img As Image
     Public Cfr As String
-    Public Lingua As String = "ITA"
+    Public Lingua As String = "ita"
     Private bFromImage As Boolean = False
     Private _isWorking As Boolean = False
     ''' <summary>
@@ -229,9 +229,7 @@ Partial Public Class OCR_Pdf
             ' CERCO IL SEGMENTO DI COLORE SCURO
             Dim I As Integer
             ' Keeps the pixel farthest from white within 9 columns of the click; for example, a
-            ' click at x=100 samples 91 to 109. The loop stops at the first out-of-range column
-            ' instead of skipping it, so a click within 9 pixels of the left edge samples nothing
-            ' and the check below throws.
+            ' click at x=100 samples 91 to 109. Columns outside the image are skipped.
             For I = SP.X - 9 To SP.X + 9
                 If I > 0 And I < m_image.Width Then
                     Dim TL0 As Color = m_image.GetPixel(I, SP.Y)
@@ -242,7 +240,7 @@ Partial Public Class OCR_Pdf
                         LeftX = I
                     End If
                 Else
-                    Exit For
+                    Continue For
                 End If
             Next
 
@@ -381,7 +379,7 @@ Partial Public Class OCR_Pdf
                         LeftX = I
                     End If
                 Else
-                    Exit For
+                    Continue For
                 End If
             Next
 
@@ -681,7 +679,7 @@ Partial Public Class OCR_Pdf
                         LeftX = I
                     End If
                 Else
-                    Exit For
+                    Continue For
                 End If
             Next
 
@@ -910,7 +908,7 @@ Partial Public Class OCR_Pdf
     Private Delegate Sub FillResult()
     Private Delegate Sub SetPercent(ByVal percent As Integer)
     Private Sub ocr_ProgressEvent(ByVal percent As Integer)
-        RaiseEvent ProgressBar(percent)
+        Me.Invoke(New SetPercent(AddressOf SetPercentMethod), percent)
     End Sub
 
     ''' <summary>
@@ -1417,8 +1415,7 @@ Partial Public Class OCR_Pdf
 
         Try
 
-            ' A True return from Load is treated as a failure.
-            If Me.vs1.Load(Pth, "") Then Throw New System.Exception("Impossibile caricare il documento!")
+            If Not Me.vs1.Load(Pth, "") Then Throw New System.Exception("Impossibile caricare il documento!")
             Me.vs1.CurrentPage = 1
 
             Dim pw As Double, ph As Double
@@ -1431,7 +1428,7 @@ Partial Public Class OCR_Pdf
 
             ' The bitmap is the page size in page units times pFact; for example, 595 × 4 = 2380
             ' pixels wide.
-            m_imageOrig = New Bitmap(CInt(pw * Me.pFact), CInt(ph * Me.pFact))
+            m_imageOrig = New Bitmap(CInt(pw * Me.pFact), CInt(ph * Me.pFact), PixelFormat.Format24bppRgb)
             Dim Gr As Graphics = Graphics.FromImage(m_imageOrig)
             ' The white background matters because every edge search measures ink as distance from
             ' white.
@@ -1439,7 +1436,7 @@ Partial Public Class OCR_Pdf
             Gr.Dispose()
 
             Dim bmpData As BitmapData = m_imageOrig.LockBits(New Rectangle(0, 0, CInt(pw * Me.pFact), CInt(ph * Me.pFact)), System.Drawing.Imaging.ImageLockMode.ReadWrite, m_imageOrig.PixelFormat)
-            Me.vs1.paintPageToBitmapScan(bmpData.Width, bmpData.Height, bmpData.Stride, VSPDFViewerX.TxVSPDFPixelFormat.pixelFormat24bppBGR, CType(bmpData.Scan0, UInt32), zx, 0, 0, zy, 0, 0, 1)
+            Me.vs1.paintPageToBitmapScan(bmpData.Width, bmpData.Height, bmpData.Stride, VSPDFViewerX.TxVSPDFPixelFormat.pixelFormat24bppBGR, bmpData.Scan0, zx, 0, 0, zy, 0, 0, 1)
 
             m_imageOrig.UnlockBits(bmpData)
             m_imageOrig.SetResolution(96, 96)
@@ -1464,10 +1461,10 @@ Partial Public Class OCR_Pdf
     ''' <param name="words"></param>
     Private Sub Done(ByVal words As List(Of Word))
         Try
-            _isData = False
             bDoubleClick = False
             m_words = words
             Me.Invoke(New FillResult(AddressOf FillResultMethod))
+            _isData = False
         Catch ex As Exception
             LastDllError = ex.Message
             DoErrore()

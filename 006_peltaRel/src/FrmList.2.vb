@@ -104,12 +104,12 @@ Partial Public Class FrmList
             LoadSettingList()
             LoadLayoutsList()
 
-            ' Standard lists load layout 0 and record the index of the last display column, which
-            ' is -1 if the split has no columns. ViewData shows the supplied dataset without
+            ' Standard lists load the layout chosen in ParamList (the one the combo shows) and record
+            ' the index of the last display column, which is -1 if the split has no columns. ViewData shows the supplied dataset without
             ' running the query. Every other type runs the query into oDataSetList first.
             If oConfigList.ListType = peltaRel.ConfigList.ClsConfigList.TypeList.Standard Then
-                LoadLayoutList(0, True)
-                ' This is read after LoadLayoutList(0, True), so it counts the columns of the
+                LoadLayoutList(oParmList.LayoutID, True)
+                ' This is read after LoadLayoutList, so it counts the columns of the
                 ' layout just loaded.
                 iLstColLayout = GrdList.Splits(0).DisplayColumns.Count - 1
             Else

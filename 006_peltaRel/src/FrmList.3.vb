@@ -78,8 +78,9 @@ Partial Public Class FrmList
                         sColonne = sColonne & IIf(sColonne <> "", ",", "") & colonna.Name
                     Next
                 End If
-                ' Only the SELECT and FROM parts of the template query are carried into the copy.
-                sSelectTab = strStruttura.SqlSELECT & IIf(sColonne <> "", "," & sColonne, "") & " " & strStruttura.SqlFROM
+                ' The template query is carried into the copy with the added columns, keeping its
+                ' WHERE, GROUP BY, HAVING and ORDER BY parts.
+                sSelectTab = Trim(strStruttura.SqlSELECT & IIf(sColonne <> "", "," & sColonne, "") & " " & strStruttura.SqlFROM & " " & strStruttura.SqlWHERE & " " & strStruttura.SqlGROUPBY & " " & strStruttura.SqlHAVING & " " & strStruttura.SqlORDERBY)
                 '-----------------------------------------
                 sCampi = "ID,LayoutID,Caption,InComune,RetNumber,Sql,Standard"
                 ' Text values pass through ApiciQuerySql before being placed inside quotes. A
@@ -116,7 +117,7 @@ Partial Public Class FrmList
                 ' Only the SQL text of the layout on show is updated, keyed by list number and
                 ' LayoutID, and the text is trimmed first.
                 sSqlTmp = "UPDATE " & "Lists" & _
-                          " SET " & "SQL = '" & ModUtility.ApiciQuerySql(Trim(txtQuerySql.Text)) & "'" & _
+                          " SET " & "SQL = '" & ModUtility.ApiciQuerySql(Trim(oParmList.QuerySql)) & "'" & _
                           " WHERE ID= " & CStr(oParmList.NumberList) & " AND LayoutID =" & iLayoutID
                 If Not oConInfoList.ExecuteSql(sSqlTmp) Then
                     Throw New Exception(oConInfoList.DescriptionError)
@@ -397,9 +398,10 @@ Partial Public Class FrmList
 
             If filterText.Length > 0 Then
                 If sb.Length > 0 Then sb.Append(" AND ")
-                ' Each non-empty column filter becomes a contains match, joined with AND. For
-                ' example, O'Neil typed on Nome gives Nome like '*O''Neil*'.
-                sb.Append(col.DataField & " like '*" & filterText & "*'")
+                ' Each non-empty column filter becomes a contains match on the column's text, joined
+                ' with AND. For example, O'Neil typed on Nome gives
+                ' Convert([Nome], 'System.String') like '*O''Neil*'.
+                sb.Append("Convert([" & col.DataField & "], 'System.String') like '*" & filterText & "*'")
             End If
         Next
         Me.oDataSetList.Tables(0).DefaultView.RowFilter = sb.ToString()

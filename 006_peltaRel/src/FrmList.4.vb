@@ -435,7 +435,7 @@ Partial Public Class FrmList
             Select Case oSettingList.TypeExportList
                 Case ListSetting.ClsSettingList.TypeExport.ExportNormal
                     sPathExport = FormattaDirectory(oSettingList.PathExportList)
-                    sNameFile = oParmList.Caption & "ExportLista.xls"
+                    sNameFile = oParmList.Caption & "ExportLista" & IIf(oTypeExport = TypeExport.Pdf, ".pdf", ".xls")
 
                 Case ListSetting.ClsSettingList.TypeExport.ExportSelName
                     sFilterSave = ""
@@ -445,7 +445,7 @@ Partial Public Class FrmList
                         Case TypeExport.Pdf
                             sFilterSave = "PDF (*.PDF)|*.PDF"
                     End Select
-                    sNameFile = oParmList.Caption & "ExportLista.xls"
+                    sNameFile = oParmList.Caption & "ExportLista" & IIf(oTypeExport = TypeExport.Pdf, ".pdf", ".xls")
                     sFileSave = SaveFile(sPathExport, sNameFile, sFilterSave)
                     If sFileSave <> "" Then
                         sPathExport = GetPathFile(sFileSave, False)
@@ -464,7 +464,7 @@ Partial Public Class FrmList
                         Exit Sub
                     End If
 
-                    sNameFile = oParmList.Caption & "ExportLista.xls"
+                    sNameFile = oParmList.Caption & "ExportLista" & IIf(oTypeExport = TypeExport.Pdf, ".pdf", ".xls")
             End Select
             ' The full folder tree is created so the export does not fail on a missing path.
             If Not DirExist(sPathExport) Then

@@ -422,15 +422,14 @@ Partial Public Class FrmList
                             sNameField = GetNomeField(sNameField)
                         End If
 
-                        ' Length counts every element of the array. With one column it is the
-                        ' header plus one entry per value, so equality with the row count means
-                        ' every row was passed.
-                        If oItemListSetting.Length - 1 = oTable.Rows.Count Then
+                        ' The upper bound of the first dimension is the number of values after the
+                        ' header row, so equality with the row count means every row was passed.
+                        If oItemListSetting.GetUpperBound(0) = oTable.Rows.Count Then
                             'Ho richiesto tutto quindi perche'
                             SelezionaTutto(True)
                         Else
                             'Scorro tutti gli elementi
-                            For iItem As Integer = 1 To oItemListSetting.Length - 1
+                            For iItem As Integer = 1 To oItemListSetting.GetUpperBound(0)
                                 iRow = GetRowItemDataTable(sNameField, oItemListSetting(iItem, 0))
 
                                 If iRow > -1 Then
@@ -542,7 +541,7 @@ Partial Public Class FrmList
                 s = GrdList(iRow, GrdList.Col).ToString()
                 ' The match is a case-insensitive prefix test on the current column, using every
                 ' character typed since the last timer tick.
-                If s.Substring(0, sSearchString.Length).ToUpper() = sSearchString.ToUpper Then Exit Do ' it's a match
+                If s.ToUpper().StartsWith(sSearchString.ToUpper) Then Exit Do ' it's a match
                 iRow = (iRow + 1) Mod nRows
             Loop
             GrdList.Row = iRow

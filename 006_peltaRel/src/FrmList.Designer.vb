@@ -696,7 +696,7 @@ Partial Class FrmList
         Me.cboZoom.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboZoom.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cboZoom.FormattingEnabled = True
-        Me.cboZoom.Items.AddRange(New Object() {"  50 %", "  75 %", "100 %", "125 %", "150 %", "175 %", "200 %"})
+        Me.cboZoom.Items.AddRange(New Object() {"50 %", "75 %", "100 %", "125 %", "150 %", "175 %", "200 %"})
         Me.cboZoom.Location = New System.Drawing.Point(4, 2)
         Me.cboZoom.Name = "cboZoom"
         Me.cboZoom.Size = New System.Drawing.Size(62, 17)

@@ -139,7 +139,6 @@ Partial Class FrmSqlBuilder
         '
         '_tree
         '
-        Me._tree.AllowDrop = True
         Me._tree.ContextMenu = Me._treeMenu
         Me._tree.Dock = System.Windows.Forms.DockStyle.Fill
         Me._tree.ImageIndex = 0
@@ -163,6 +162,7 @@ Partial Class FrmSqlBuilder
         'GrdSql
         '
         Me.GrdSql.AllowDrag = True
+        Me.GrdSql.AllowDrop = True
         Me.GrdSql.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or (System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right)), System.Windows.Forms.AnchorStyles)
         Me.GrdSql.GroupByCaption = "Drag a column header here to group by that column"

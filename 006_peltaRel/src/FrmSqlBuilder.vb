@@ -285,16 +285,19 @@ Public Class FrmSqlBuilder
 
     Private Sub MakeQuerySql()
         Dim Str As String = ""
+        Dim sFrom As String = ""
 
         Try
             For Each CurrRow As DataRow In oTblSql.Rows
+                ' Each table of the chosen columns is listed once after FROM.
+                If InStr(sFrom, "[" & CurrRow.Item(2) & "]") = 0 Then sFrom &= IIf(sFrom <> "", ", ", "") & "[" & CurrRow.Item(2) & "]"
                 ' Only the table name is bracketed. For example, rows (Name, "", Customers) and
                 ' (Id, X, Orders) give "[Customers].Name, [Orders].Id AS X".
                 Str &= IIf(Str <> "", ", ", "") & "[" & CurrRow.Item(2) & "]." & CurrRow.Item(0) & _
                 IIf(CurrRow.Item(1) <> "", " AS " & CurrRow.Item(1), "")
             Next
 
-            _txtSql.Text = "SELECT " & vbCrLf & Str & " " & vbCrLf & "FROM "
+            _txtSql.Text = "SELECT " & vbCrLf & Str & " " & vbCrLf & "FROM " & sFrom
         Catch ex As Exception
 
         End Try

@@ -162,6 +162,10 @@ Module ModGestQuerySql
             End If
             sTableList = Replace(sTableList, " ", "", , , CompareMethod.Text)
             customTableNameList = sTableList.Split("-"c)
+            ' With more than one JOIN each name still carries its ON condition after "*".
+            For i As Integer = 0 To customTableNameList.Length - 1
+                customTableNameList(i) = customTableNameList(i).Split("*"c)(0)
+            Next
             Return customTableNameList
         Catch ex As Exception
             ' Every failure returns an empty array, never Nothing.

@@ -174,6 +174,8 @@ Module ModList
                             sOriginalQuerySql = sOriginalQuerySql & " WHERE " & sOriginalWhere
                         End If
                     End If
+                    ' The accounts condition joins the caller's WHERE, if one was just added, with AND.
+                    posIniWhere = InStr(UCase(sOriginalQuerySql), "WHERE", CompareMethod.Text)
 
                     If posIniFrom > 0 Then
                         sNewWhere = Mid(sOriginalQuerySql, 1, posIniFrom - 1) & ", Left(CodCto," & ModFunzKing.StrConti.LenMastro & ") AS Mastro " & _

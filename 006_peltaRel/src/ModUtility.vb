@@ -8,7 +8,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 
 
-Module ModUtility
+Public Module ModUtility
 
     Const mciFudge = 4
     Public Const ConstPDFCreator = "PDFCreator"

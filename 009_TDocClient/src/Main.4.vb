@@ -160,7 +160,7 @@ Partial Public Class Main
             ' column shows the message kept in column 6.
             sFileName = FormattaDirectory(CStr(GrdFiles(GrdFiles.Row, 3))) & GrdFiles(GrdFiles.Row, 4)
             If FileExists(sFileName) Then
-                Process.Start(sFileName, "open")
+                ApriConShell(sFileName)
             End If
         ElseIf GrdFiles.Col = 5 Then
             ' StatoElab
@@ -181,9 +181,9 @@ Partial Public Class Main
 
         sPath = txtPath.Text
         If FileExists(sPath) Then
-            Process.Start(GetPathFile(sPath, False), "open")
+            ApriConShell(GetPathFile(sPath, False))
         ElseIf DirExist(sPath) Then
-            Process.Start(sPath, "open")
+            ApriConShell(sPath)
         End If
 
     End Sub

@@ -137,7 +137,7 @@ Partial Public Class Main
             Me.Cursor = Cursors.WaitCursor
             ' The program writes its paths with "\"; a path from a Linux dialog comes with "/".
             sPath = Replace(sPath, "/", "\")
-            If DirExist(sPath) Then
+            If Directory.Exists(sPath) Then
                 For Each sFile As String In Directory.GetFiles(sPath)
                     sFiles.Add(FormattaDirectory(sPath) & Path.GetFileName(sFile))
                 Next

@@ -42,7 +42,7 @@ Public Class FrmImpostazioni
 
             ' If creation fails, Err.Raise jumps straight to the Catch, so nothing below runs: the
             ' settings stay unchanged and ResultForm stays False.
-            If CreateWebSite(txtNomeSito.Text, txtPathSito.Text, txtIndirizzoIP.Text) = False Then
+            If CreateWebSite(txtNomeSito.Text, txtPathSito.Text, txtIndirizzoIP.Text, txtPorta.Text) = False Then
                 Err.Raise(1000, Description:="Errore nella creazione del sito '" & txtNomeSito.Text & "'")
             End If
 

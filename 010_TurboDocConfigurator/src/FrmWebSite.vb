@@ -197,8 +197,7 @@ Public Class FrmWebSite
             End If
 
 
-            ' Only an exception counts as failure here. A missing folder or a False from
-            ' CreateVirtualDir skips the later steps and still returns True.
+            ' A missing folder skips the later steps and still returns True.
             If Directory.Exists(sSitoDir) Then
 
                 If CreateVirtualDir(RootSite.Server, TxtAliasSito.Text, sSitoDir) Then
@@ -208,6 +207,8 @@ Public Class FrmWebSite
                         ' below reports it through Err.Description.
                         Err.Raise(1000, , sErrore)
                     End If
+                Else
+                    Err.Raise(1000, , "Errore nella creazione della cartella virtuale '" & TxtAliasSito.Text & "'")
                 End If
             End If
 
@@ -248,6 +249,8 @@ Public Class FrmWebSite
                 ' value and CheckService build the URL from the same name.
                 If CreateVirtualDir(RootSite.Server, TxtAliasSito.Text & "Service", sWebDir) Then
                     WriteConfigService(sWebDir)
+                Else
+                    Err.Raise(1000, , "Errore nella creazione della cartella virtuale '" & TxtAliasSito.Text & "Service'")
                 End If
             End If
 

@@ -1,7 +1,7 @@
 Imports System.DirectoryServices
 Module ModIIS
     ' Crea la WebSite can radice pathToRoot
-    Public Function CreateWebSite(ByVal webSiteName As String, ByVal pathToRoot As String, ByVal server As String) As Boolean
+    Public Function CreateWebSite(ByVal webSiteName As String, ByVal pathToRoot As String, ByVal server As String, ByVal port As String) As Boolean
         Try
             If Not IO.Directory.Exists(pathToRoot) Then IO.Directory.CreateDirectory(pathToRoot)
 
@@ -32,8 +32,8 @@ Module ModIIS
             newSite.Invoke("Put", "ServerComment", webSiteName)
             newSite.Invoke("Put", "KeyType", "IIsWebServer")
             ' The ServerBindings format is IP:Port:Host, so empty IP and host parts bind all
-            ' addresses. For example, Porta "8080" gives ":8080:".
-            newSite.Invoke("Put", "ServerBindings", ":" + RootSite.Porta + ":")
+            ' addresses. For example, port "8080" gives ":8080:".
+            newSite.Invoke("Put", "ServerBindings", ":" + port + ":")
             newSite.Invoke("Put", "ServerState", 2)
             newSite.Invoke("Put", "FrontPageWeb", 1)
             newSite.Invoke("Put", "DefaultDoc", "default.htm,default.asp,default.aspx")
@@ -101,7 +101,7 @@ Module ModIIS
         If FiltroWindows Then
             Try
                 ' Recupero il Site ID
-                Dim SiteID As Integer = getSiteIdByName(RootSite.NomeSito)
+                Dim SiteID As Integer = getSiteIdByName(WebSite, RootSite.NomeSito)
                 ' Inizializzo la Directory Root
                 Dim objDirectoryRoot As DirectoryEntry = New DirectoryEntry("IIS://" & WebSite & "/W3SVC/" & SiteID & "/Root")
 
@@ -148,9 +148,7 @@ Module ModIIS
 
             Catch ex As Exception
 
-                ' Directory.Delete without the recursive flag removes only an empty folder and
-                ' throws on a non-empty one.
-                If IO.Directory.Exists(Path) Then IO.Directory.Delete(Path)
+                If IO.Directory.Exists(Path) Then IO.Directory.Delete(Path, True)
 
                 ' Err.Description holds the message of the exception just caught.
                 MsgBox(Err.Description, MsgBoxStyle.Exclamation)
@@ -169,8 +167,8 @@ Module ModIIS
     ''' Returns the ID text of the first site whose ServerComment matches, ignoring case, or Nothing
     ''' if there is none.
     ''' </summary>
-    Private Function getSiteIdByName(ByVal siteName As String) As String
-        Dim root As DirectoryEntry = getDirectoryEntry("IIS://" + RootSite.Server + "/W3SVC")
+    Public Function getSiteIdByName(ByVal server As String, ByVal siteName As String) As String
+        Dim root As DirectoryEntry = getDirectoryEntry("IIS://" + server + "/W3SVC")
 
         For Each vDir As DirectoryEntry In root.Children
             If vDir.SchemaClassName = "IIsWebServer" Then

@@ -120,7 +120,7 @@ Partial Public Class ClsTurboDoc
                     iIDUtente = Utente(0)
                     sSql = "INSERT INTO Posta(Utente,Documento,Mittente,StatoMittente,StatoDestinatario,Nota) "
                     sSql = sSql & " VALUES(" & iIDUtente & ", " & iIDDocumento & "," & IDMittente & " ,0,0,'" & Apici(sTextMail) & "')"
-                    Cls_WS.WebService.ExecuteSql(Cls_WS.auth, sDatabase, sSql, sErrore)
+                    If Not Cls_WS.WebService.ExecuteSql(Cls_WS.auth, sDatabase, sSql, sErrore) Then Err.Raise(1000, , sErrore)
                 End If
             Next
             Return True
@@ -203,7 +203,7 @@ Partial Public Class ClsTurboDoc
                 Else
                     sCampoVideo = vStrut(p).LabelCampo
                 End If
-                If (sFiltroCampo <> Chr(34)) AndAlso (sFiltroCampo <> "''") Then
+                If sFiltroCampo <> "" AndAlso (sFiltroCampo <> Chr(34)) AndAlso (sFiltroCampo <> "''") Then
                     If InStr(sFiltroCampo, "<", CompareMethod.Text) > 0 Or InStr(sFiltroCampo, ">", CompareMethod.Text) > 0 Then
                         sWhereDato = AnalizzaFiltroCampo("D." & sCampoDoc, Replace(sFiltroCampo, "'", ""), 1)
                         sWhereCampo = IIf(sWhereCampo <> "", sWhereCampo & " AND ", "") & sWhereDato
@@ -294,7 +294,7 @@ Partial Public Class ClsTurboDoc
 
             End If
 
-            sSql = "SELECT " & sSelect & " FROM Documenti LEFT JOIN Dati ON Documenti.id = Dati.idProt "
+            sSql = "SELECT " & sSelect & " FROM Documenti D LEFT JOIN Dati ON D.id = Dati.idProt "
             sSql = sSql & IIf(Len(sWhereCampo) > 0, " WHERE " & sWhereCampo, "")
 
 

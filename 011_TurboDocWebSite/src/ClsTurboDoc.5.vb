@@ -6,12 +6,6 @@ Partial Public Class ClsTurboDoc
     Private Const FATTURA_VENDITA As String = "Fattura di Vendita"
     Private Const FATTURA_ACQUISTO As String = "Fattura di Acquisto"
     ''' <summary>
-    ''' Used when only the two invoice types are selected; it holds the same columns as CONST_SCAMPI
-    ''' in another order.
-    ''' </summary>
-    Private Const CONST_SCAMPI_F As String = "D.id,Count(I.IdDocumento)as Img,Count(A.IdDocumento) AS Allegati,  D.TipoDoc, D.StatoDoc, D.campokey3, D.campokey2,D.NumDoc,D.DataDoc,DA.dato2,D.campokey5,D.NumProt, D.DataProt, D.Oggetto,D.campokey1,D.campokey4,D.campokey6,D.campokey7,D.campokey8, D.campokey9, DA.dato1, DA.dato3, DA.dato4, DA.lista1, DA.lista2, DA.lista3,D.NomeFileImg,cast(D.NoteDoc AS nvarchar(MAX)) AS NoteDoc"
-    Private Const CONST_SCAMPI As String = " D.id,Count(I.IdDocumento)as Img,Count(A.IdDocumento) AS Allegati,  D.TipoDoc, D.StatoDoc,  D.NumDoc, D.DataDoc,  D.campokey1,D.campokey2,D.campokey3,D.campokey4,D.campokey5,  D.campokey6, D.campokey7, D.campokey8, D.campokey9, D.NumProt, D.DataProt, D.Oggetto,  DA.dato1, DA.dato2, DA.dato3, DA.dato4, DA.lista1, DA.lista2, DA.lista3,D.NomeFileImg,cast(D.NoteDoc AS nvarchar(MAX)) AS NoteDoc "
-    ''' <summary>
     ''' Length used when casting NumDoc and NumProt to text for the free search.
     ''' </summary>
     Private Const TC_TD_KEY5 As Integer = 10
@@ -325,8 +319,8 @@ Partial Public Class ClsTurboDoc
                 If iRicMode = 0 Then
                     sSQL = sSQL & ") > 0) "
                 Else
-                    If sRicFree.Trim.IndexOf(" ") = 0 Then
-                        sSQL = sSQL & "LIKE '%" & sRicFree.Trim & "%'"
+                    If sRicFree.Trim.IndexOf(" ") < 0 Then
+                        sSQL = sSQL & "LIKE '%" & sRicFree.Trim & "%')"
                     Else
                         sSQL = sSQL & "LIKE List.Col) "
                     End If

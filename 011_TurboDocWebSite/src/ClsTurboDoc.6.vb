@@ -12,15 +12,6 @@ Imports System.IO
 
 Partial Public Class ClsTurboDoc
 
-    Private Const CONST_SCAMPI_F As String = "D.id,Count(I.IdDocumento)as Img,Count(A.IdDocumento) AS Allegati, " _
-     & " D.TipoDoc, D.StatoDoc, D.campokey3, D.campokey2,D.NumDoc,D.DataDoc,DA.dato2,D.campokey5,D.NumProt, D.DataProt, D.Oggetto," _
-     & "D.campokey1,D.campokey4,D.campokey6,D.campokey7,D.campokey8, D.campokey9, DA.dato1, DA.dato3, DA.dato4, DA.lista1, DA.lista2, DA.lista3,D.NomeFileImg,cast(D.NoteDoc AS nvarchar(MAX)) AS NoteDoc"
-    Private Const CONST_SCAMPI As String = " D.id,Count(I.IdDocumento)as Img,Count(A.IdDocumento) AS Allegati,  " _
-        & "D.TipoDoc, D.StatoDoc, " _
-        & " D.NumDoc, D.DataDoc, " _
-        & " D.campokey1,D.campokey2,D.campokey3,D.campokey4,D.campokey5, " _
-        & " D.campokey6, D.campokey7, D.campokey8, D.campokey9, D.NumProt, D.DataProt, D.Oggetto, " _
-        & " DA.dato1, DA.dato2, DA.dato3, DA.dato4, DA.lista1, DA.lista2, DA.lista3,D.NomeFileImg,cast(D.NoteDoc AS nvarchar(MAX)) AS NoteDoc "
 
     Private Const TC_TD_STORICO As Integer = 23
     Private Const TC_TD_FLAGDUPKEY As Integer = 11
@@ -68,7 +59,7 @@ Partial Public Class ClsTurboDoc
             SQL &= " ,D.DataDoc, " _
             & " D.campokey1,D.campokey2,D.campokey3,D.campokey4,D.campokey5, " _
             & " D.campokey6, D.campokey7, D.campokey8, D.campokey9, D.Oggetto, " _
-            & " DA.dato1, DA.dato2, DA.dato3, DA.dato4, DA.lista1, DA.lista2, DA.lista3,D.NomeFileImg  "
+            & " DA.dato1, DA.dato2, DA.dato3, DA.dato4, DA.lista1, DA.lista2, DA.lista3,D.NomeFileImg,cast(D.NoteDoc AS nvarchar(MAX)) "
 
 
             'apro il Web Service Turbodoc
@@ -158,7 +149,7 @@ Partial Public Class ClsTurboDoc
                     SQL &= " FROM LogWeb "
 
                     SQL &= " WHERE Utente = '" & Replace(sUser, "'", "''") & "' AND Tipo ='UPLOAD' AND " _
-                    & " REPLACE(CONVERT(VARCHAR,DataOra,3),'/','/') = '" & Now.Day & "/" & Now.Month & "/" & Mid(Now.Year(), 3, 2) & "' "
+                    & " REPLACE(CONVERT(VARCHAR,DataOra,3),'/','/') = '" & Now.ToString("dd'/'MM'/'yy") & "' "
                     SQL &= " GROUP BY REPLACE(CONVERT(VARCHAR,DataOra,3),'/','/')"
 
                     'eseguo la query

@@ -73,11 +73,11 @@ Partial Public Class ClsTurboDoc
             GetInfoProtocollo(sTipoDocumento, bProtocollo, sDesc, sProprieta)
 
 
-            IDDocumento = GetIDDocumento()
-            If IDDocumento = -1 Then Err.Raise(1002, , "Errore nell'assegnazione dell'ID del Documento")
-
-            sNomeFile = ""
             IDVolume = GetVolumeAttivo()
+            'La versione precedente va nello storico prima dell'aggiornamento
+            If bStorico Then
+                AggiornaStorico(StatoDoc.VARIAZIONE, IdProt, StatoDoc.IMPOSTATO)
+            End If
             ''************************************************************************************************************
             'Aggiornamento del record
             sSql = "UPDATE DOCUMENTI SET "
@@ -101,19 +101,13 @@ Partial Public Class ClsTurboDoc
             sSql = sSql & "campokey8='" & FormattaText(Apici(C2Str(vVettKey(8)))) & "',"
             sSql = sSql & "campokey9='" & FormattaText(Apici(C2Str(vVettKey(9)))) & "',"
             sSql = sSql & "Oggetto='" & FormattaText(Apici(C2Str(vVettKey(TC_TD_KEY5)))) & "',"
-            sSql = sSql & "DataCreaz=" & GetSQLDate(Now) & ","
-            sSql = sSql & "IdUteCreaz=" & iUserWebID & ","
             sSql = sSql & "DataUltMod=" & GetSQLDate(Now) & ","
             sSql = sSql & "IdUteUltMod=" & iUserWebID & ","
-            sSql = sSql & "NomeFileImg='" & Apici(sNomeFile) & "',"
             sSql = sSql & "NoteDoc='" & Apici(C2Str(vVettKey(TC_TD_FLAGDUPKEY))) & "'"
             sSql = sSql & " WHERE ID = " & IdProt
 
             If Not oWsTurboDocs.WebService.ExecuteSql(oWsTurboDocs.auth, sDatabase, sSql, sErr) Then
                 Err.Raise(1000, , sErr)
-            End If
-            If bStorico Then
-                AggiornaStorico(StatoDoc.VARIAZIONE, IDDocumento, StatoDoc.IMPOSTATO)
             End If
 
             'Elimino le chiavi Aaggiuntive

@@ -26,6 +26,13 @@ Partial Public Class ClsTurboDoc
         DocumentoParcheggiatoWeb = 9
         DocumentoParcheggiatoWebInc = 2
         DocumentoWeb = -1
+        CANCELLATO = 4
+    End Enum
+
+    ''' <summary>AggiornaStorico's form state (2: edit) and AddStorico's operation (2: update).</summary>
+    Public Enum StatoDoc
+        VARIAZIONE = 2
+        IMPOSTATO = 2
     End Enum
 
     Public Enum StatoDocUffUteTab

@@ -99,6 +99,8 @@ Public Class ClsTurboDocWeb : Implements IDisposable
         DocumentoParcheggiatoWeb = 9
         DocumentoParcheggiatoWebInc = 2
         DocumentoWeb = -1
+        Inserito = 9
+        DaModificare = 2
     End Enum
 
     Public Enum TipoCampoTDoc
@@ -166,7 +168,7 @@ Public Class ClsTurboDocWeb : Implements IDisposable
                 GetUtentiWeb = True
             End If
         Catch ex As Exception
-            MsgBox(Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.DefaultButton1)
+            HttpContext.Current.Response.Write(ShowMsgBox(Err.Description))
             Return False
         Finally
             oTurboDoc = Nothing
@@ -186,7 +188,7 @@ Public Class ClsTurboDocWeb : Implements IDisposable
                 GetUtentiWebSoc = True
             End If
         Catch ex As Exception
-            MsgBox(Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.DefaultButton1)
+            HttpContext.Current.Response.Write(ShowMsgBox(Err.Description))
             Return False
         Finally
             oTurboDoc = Nothing
@@ -209,7 +211,7 @@ Public Class ClsTurboDocWeb : Implements IDisposable
                 GetDirittiUtentiWeb = True
             End If
         Catch ex As Exception
-            MsgBox(sError, MsgBoxStyle.Critical + MsgBoxStyle.DefaultButton1)
+            HttpContext.Current.Response.Write(ShowMsgBox(sError))
             Return False
         Finally
             oTurboDoc = Nothing
@@ -230,7 +232,7 @@ Public Class ClsTurboDocWeb : Implements IDisposable
                 Err.Raise(1001)
             End If
         Catch ex As Exception
-            MsgBox(sError, MsgBoxStyle.Critical + MsgBoxStyle.DefaultButton1)
+            HttpContext.Current.Response.Write(ShowMsgBox(sError))
             ' An empty string is the only sign of failure to the caller.
             GetUtentiTD = ""
         Finally
@@ -240,7 +242,7 @@ Public Class ClsTurboDocWeb : Implements IDisposable
 
     'Funzione usata per inviare la conferma delle scadenze
     Public Function SendMail(ByVal sMitt As String, ByVal sDest As String, ByVal IdDoc As Integer, _
-                                    ByVal sOggetto As String, ByVal sText As String, ByVal sDescErr As String) As Boolean
+                                    ByVal sOggetto As String, ByVal sText As String, ByRef sDescErr As String) As Boolean
 
         Dim Idutente As Integer
         Dim oTurboDoc As New ClsTurboDoc
@@ -603,7 +605,7 @@ Public Class ClsTurboDocWeb : Implements IDisposable
             oTurboDoc.GetDocumentiWeb(CollDocumentiWeb, CollStrDocWeb, sError)
             Return True
         Catch ex As Exception
-            MsgBox("Errore nel caricamento dei dati:" & ex.Message, MsgBoxStyle.Critical)
+            HttpContext.Current.Response.Write(ShowMsgBox("Errore nel caricamento dei dati:" & ex.Message))
             Return False
         Finally
             oTurboDoc = Nothing

@@ -23,7 +23,8 @@ Public Class Crypto
             Result = System.Text.Encoding.ASCII.GetString(DES.CreateDecryptor().TransformFinalBlock(Buffer, 0, Buffer.Length))
         Catch ex As Exception
             Result = ""
-            MsgBox("Invalid Key", MsgBoxStyle.Critical)
+            ' On a server the message box throws: there the empty result alone tells the caller.
+            Try : MsgBox("Invalid Key", MsgBoxStyle.Critical) : Catch : End Try
         End Try
         Return Result
     End Function

@@ -1,6 +1,6 @@
 Imports System.Web.UI
 
-Partial Class _Default
+Partial Public Class _Default
     Inherits System.Web.UI.Page
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load

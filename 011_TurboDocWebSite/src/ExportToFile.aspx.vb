@@ -43,6 +43,7 @@ Public Class ExportToFile
             If IWCL.objSession.ParamRic <> "" And IWCL.objSession.StrutColl Is Nothing = False Then
                 stringapp = IWCL.objSession.ParamRic
                 Dim ArrApp() As String = Split(stringapp, "|#|", -1, CompareMethod.Text)
+                ReDim Preserve ArrApp(4)
 
 
                 NomeAPP = ArrApp(0)
@@ -74,7 +75,9 @@ Public Class ExportToFile
                 Msg = "Esportazione terminata"
             End If
         Catch ex As Exception
-            MsgBox(Msg)
+            Response.Write(Server.HtmlEncode(ex.Message))
+        Finally
+            IWCL.objSession.ExportGrd = False
 
         End Try
     End Sub
@@ -116,6 +119,8 @@ Public Class ExportToFile
 
             Response.ContentType = "text/csv"
             Response.AppendHeader("Content-Disposition", "attachment; filename=" & fileName & ".csv")
+            Response.Flush()
+            Response.SuppressContent = True
             Return True
         Catch ex As Exception
             sError = ex.Message.ToString

@@ -371,6 +371,7 @@ none:           'salta i campi notedoc che non
                 For NUMERO_RIPETIZIONE_MODULO = -1 To 9
 
                     txt = CType(TableDoc.FindControl("TXT_" & NUMERO_RIPETIZIONE_MODULO & "_" & r), TextBox)
+                    If txt Is Nothing Then oddbC = CType(TableDoc.FindControl("Cbo_" & r), DropDownList)
                     If txt Is Nothing = False Or NUMERO_RIPETIZIONE_MODULO = 9 Or oddbC Is Nothing = False Then
                         Exit For
                     End If
@@ -412,10 +413,10 @@ none:           'salta i campi notedoc che non
                         Dim rp As String
                         rp = Replace(UCase(Lbl.ID), "DATO", "")
                         vVettDatiAgg(rp) = txt.Text
-                    ElseIf InStr(UCase(Lbl.ID), "TABD", CompareMethod.Text) > 0 Then
+                    ElseIf InStr(UCase(Lbl.ID), "LISTA", CompareMethod.Text) > 0 Then
 
                         Dim rp As String
-                        rp = Replace(UCase(Lbl.ID), "TABD", "")
+                        rp = Replace(UCase(Lbl.ID), "LISTA", "")
                         vVettList(rp) = txt.Text
                     ElseIf InStr(UCase(Lbl.ID), "OGGETTO", CompareMethod.Text) > 0 Then
                         vVettKey(10) = txt.Text
@@ -673,6 +674,7 @@ none:           'salta i campi notedoc che non
                 For NUMERO_RIPETIZIONE_MODULO = -1 To 9
 
                     txt = CType(TableDoc.FindControl("TXT_" & NUMERO_RIPETIZIONE_MODULO & "_" & r), TextBox)
+                    If txt Is Nothing Then oddbC = CType(TableDoc.FindControl("Cbo_" & r), DropDownList)
                     If txt Is Nothing = False Or NUMERO_RIPETIZIONE_MODULO = 9 Or oddbC Is Nothing = False Then
                         Exit For
                     End If
@@ -714,11 +716,13 @@ none:           'salta i campi notedoc che non
                         Dim rp As String
                         rp = Replace(UCase(Lbl.ID), "DATO", "")
                         vVettDatiAgg(rp) = txt.Text
-                    ElseIf InStr(UCase(Lbl.ID), "TABD", CompareMethod.Text) > 0 Then
+                    ElseIf InStr(UCase(Lbl.ID), "LISTA", CompareMethod.Text) > 0 Then
 
                         Dim rp As String
-                        rp = Replace(UCase(Lbl.ID), "TABD", "")
+                        rp = Replace(UCase(Lbl.ID), "LISTA", "")
                         vVettList(rp) = txt.Text
+                    ElseIf InStr(UCase(Lbl.ID), "OGGETTO", CompareMethod.Text) > 0 Then
+                        vVettKey(10) = txt.Text
 
                     ElseIf InStr(UCase(Lbl.ID), "NOTEDOC", CompareMethod.Text) > 0 Then
                         vVettKey(11) = txt.Text

@@ -56,6 +56,14 @@ Public Class InviaFile
         Return True
     End Function
 
+    ''' <summary>
+    ''' Stores the file on the document through the service: as an attachment when isAggiunta,
+    ''' otherwise as the document's own file.
+    ''' </summary>
+    Private Function doAllUploadViaWebService(ByVal bAggiunta As Boolean, ByVal IdDoc As Long, ByVal FileContent As Byte(), ByVal FileName As String, ByRef sErr As String, ByVal sTabella As String) As Boolean
+        Return iWCl.ObjClsTDoc.UploadFile(bAggiunta, IdDoc, FileContent, sErr, FileName, iWCl.objSession.SocietaWeb, bAggiunta)
+    End Function
+
     Protected Sub UFile(ByVal src As Object, ByVal e As EventArgs)
         SalvaAllegato()
     End Sub

@@ -61,7 +61,7 @@ Public Class Login
 
                 If IWCL.ObjClsTDoc.GetUtentiWeb() Then
                     If Me.Page.User.Identity.IsAuthenticated Then
-                        FormsAuthentication.RedirectFromLoginPage(txtUser.Text, True)
+                        FormsAuthentication.RedirectFromLoginPage(Me.Page.User.Identity.Name, True)
                     End If
                 End If
 

@@ -223,7 +223,7 @@ exitf:
                 SS.dispose()
                 Exit Sub
             End If
-            ReDim Photo(SS.Length)
+            ReDim Photo(SS.Length - 1)
             SS.Read(Photo, 0, Convert.ToInt32(SS.Length))
             SS.dispose()
         Catch ex As Exception

@@ -23,7 +23,7 @@ Public Class ParcSing
         'IMPOSTO IL CAMPO PER LA RICERCA SUL DOCUMENTO ATTIVO
         If UCase(Trim(SelDoc)) = "FATTURA DI VENDITA" Then
             LblCod.Text = "Cliente"
-            sRet = "CodFor||txtcod"
+            sRet = "CodCli||txtcod"
         Else
             LblCod.Text = "Fornitore"
             sRet = "CodFor||txtcod"

@@ -229,7 +229,7 @@ Public Class Parcheggio
                     NomeFile = Left(Me.ListaFile.Items(i).Text, InStr(Me.ListaFile.Items(i).Text, "||", CompareMethod.Text) - 1)
                     PathFile = Mid(Me.ListaFile.Items(i).Text, InStr(Me.ListaFile.Items(i).Text, "||", CompareMethod.Text) + 2)
 
-                    idDocumento = IWCL.ObjClsTDoc.Inserimento(SelDoc, ClsTurboDocWeb.StatoDocumento.DocumentoParcheggiatoWeb, , , Blocco, TabTesEstesa, CliFor, ErrMsg)
+                    idDocumento = IWCL.ObjClsTDoc.Inserimento(SelDoc, ClsTurboDocWeb.StatoDocumento.DocumentoParcheggiatoWeb, "", "", Blocco, TabTesEstesa, CliFor, ErrMsg)
 
                     If idDocumento > 0 Then
 

@@ -219,8 +219,7 @@ Public Class PreQualTest
 
             idReturn = IWCL.ObjClsTDoc.Inserimento(SelDoc, ClsTurboDocWeb.StatoDocumento.DocumentoParcheggiatoWeb, nDoc, Data, MatGen, MatCmp, MatRet, ErrMsg, True)
 
-            If idReturn > 0 Then
-            End If
+            If idReturn <= 0 Then Err.Raise(1001, , ErrMsg)
         Catch ex As Exception
             lblMsg.ForeColor = Drawing.Color.Red
             lblMsg.Text = "Riscontrato errore: " & ErrMsg

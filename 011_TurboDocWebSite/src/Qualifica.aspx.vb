@@ -152,7 +152,7 @@ Public Class Qualifica
                         ' The item is unchecked before the upload, so a failed upload leaves it in
                         ' the list but unchecked.
                         Item.Checked = False
-                        ReDim FileData(Item.FileSize)
+                        ReDim FileData(Item.FileSize - 1)
                         Stream.Read(FileData, 0, Convert.ToInt32(Item.FileSize))
 
                         If Not FileData Is Nothing Then
@@ -226,7 +226,7 @@ Public Class Qualifica
                 If Item.Checked And bPrimo Then
                     Carica = True
                     Stream = Item.OpenStream()
-                    ReDim FileData(Item.FileSize)
+                    ReDim FileData(Item.FileSize - 1)
                     Stream.Read(FileData, 0, Convert.ToInt32(Item.FileSize))
 
                     ' mostra immagine
@@ -316,16 +316,15 @@ Public Class Qualifica
 
             ' Inserisce il riferimento documento
             If j > 0 Then
-                ' Field indexes map onto three arrays: 1 to 11 go to strRefCom(j), 12 to 13 go to
-                ' strRefForn(j - 10), and 14 and up go to strRif(j - 13). For example, j = 12
-                ' gives strRefForn(2) and j = 15 gives strRif(2). strRif's upper bound of 4 allows
-                ' j up to 17.
-                If j <= 11 Then
-                    strRefCom(j) = txtImp.Text
-                ElseIf j <= 13 Then
-                    strRefForn(j - 10) = txtImp.Text
-                Else
-                    strRif(j - 13) = txtImp.Text
+                ' The field's column names its array and slot: campokeyN goes to strRefCom(N),
+                ' datoN to strRif(N), listaN to strRefForn(N).
+                Dim sCampoImp As String = LCase(ls.StrutDoc(j).CampoDB)
+                If sCampoImp.StartsWith("campokey") Then
+                    strRefCom(CInt(Mid(sCampoImp, 9))) = txtImp.Text
+                ElseIf sCampoImp.StartsWith("lista") Then
+                    strRefForn(CInt(Mid(sCampoImp, 6))) = txtImp.Text
+                ElseIf sCampoImp.StartsWith("dato") Then
+                    strRif(CInt(Mid(sCampoImp, 5))) = txtImp.Text
                 End If
             End If
 
@@ -599,7 +598,7 @@ Public Class Qualifica
                     Else
                         Carica = True
                         Stream = Item.OpenStream()
-                        ReDim FileData(Item.FileSize)
+                        ReDim FileData(Item.FileSize - 1)
                         Stream.Read(FileData, 0, Convert.ToInt32(Item.FileSize))
 
                         ' mostra immagine
@@ -641,8 +640,6 @@ Public Class Qualifica
             i = 0
 
             IWCL.ObjClsTDoc.GetCliFor("C", objDataSet, strErrore, txtb.Text)
-            ' Lettura tutti i clienti/fornitori
-            IWCL.ObjClsTDoc.GetList(150, objDataSet, strErrore, txtb.Text, "")
 
 
             If objDataSet Is Nothing Then

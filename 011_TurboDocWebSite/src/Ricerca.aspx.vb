@@ -3,7 +3,6 @@ Imports System.Web
 Imports System.Web.UI.Page
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
-Imports System.String
 Imports System.Web.UI.ScriptManager
 Partial Class Ricerca
     Inherits System.Web.UI.Page
@@ -41,7 +40,7 @@ Partial Class Ricerca
             CollDirittiWeb = iWCl.ObjClsTDoc.DirittiUtenti
 
             If tmpCol Is Nothing Then
-                MsgBox("Sessione Scaduta", MsgBoxStyle.Critical)
+                Response.Write(ShowMsgBox("Sessione Scaduta"))
                 Response.Redirect("Dologout.aspx", False)
             End If
             If Microsoft.VisualBasic.Left(SelDoc, 1) = "|" Then SelDoc = Mid(SelDoc, 2)
@@ -225,7 +224,7 @@ exitif2:
         valRicFree = TxtRicFree.Text.Trim
         nIdx = CboRicFree.SelectedIndex
         If iWCl.ObjClsTDoc.Ricerca(c, CboStatoDoc.Text, SelDoc, Numdata, datada, dataa, ds, ctrlRet, "", valRicFree, nIdx) Then
-            iWCl.objSession.ParamRic = CboStatoDoc.Text & "|#|" & SelDoc & "|#|" & Numdata & "|#|" & datada & "|#|" & dataa
+            iWCl.objSession.ParamRic = CboStatoDoc.Text & "|#|" & SelDoc & "|#|" & Numdata & "|#|" & datada & "|#|" & dataa & "|#|" & valRicFree & "|#|" & nIdx
             iWCl.objSession.StrutColl = c
             iWCl.objSession.DataSetRicerca = ds
             ScriptManager.RegisterStartupScript(Page, Me.GetType, "xxx", "Ricerca();", True)

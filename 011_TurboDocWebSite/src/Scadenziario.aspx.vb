@@ -362,8 +362,7 @@ Public Class Scadenziario
         If Not editcell Then
             c.Controls.Add(New LiteralControl(Server.HtmlEncode(CStr(pp(1)))))
         Else
-            c.Controls.Add(New TextBox)
-            c.Text = Server.HtmlEncode(CStr(pp(1)))
+            c.Controls.Add(New TextBox With {.Text = CStr(pp(1))})
         End If
         r1.Cells.Add(c)
         c = Nothing
@@ -374,8 +373,7 @@ Public Class Scadenziario
         If Not editcell Then
             c.Controls.Add(New LiteralControl(Server.HtmlEncode(CStr(pp(2)))))
         Else
-            c.Controls.Add(New TextBox)
-            c.Text = Server.HtmlEncode(CStr(pp(2)))
+            c.Controls.Add(New TextBox With {.Text = CStr(pp(2))})
         End If
         r1.Cells.Add(c)
         c = Nothing
@@ -729,6 +727,8 @@ Public Class Scadenziario
         Dim cella2 As Object
 
         For Each cella2 In TableScad.Rows
+            ' An editable row holds its amount in the cell's text box.
+            If cella2.cells(2).Controls.Count > 0 AndAlso TypeOf cella2.cells(2).Controls(0) Is TextBox Then cella2.cells(2).text = cella2.cells(2).Controls(0).Text
             If cella2.cells(2).text <> "" Then TotImportoTab = FormattaImporto(TotImportoTab + C2Dbl(cella2.cells(2).text))
         Next
 
@@ -901,9 +901,10 @@ Public Class Scadenziario
                     Case InStr(UCase(jj), "DATO", CompareMethod.Text) > 0
                         sn = Replace(UCase(jj), "DATO", "")
                         DatiAd(sn) = valuestr
-                    Case InStr(UCase(jj), "TABD", CompareMethod.Text) > 0
-                        sn = Replace(UCase(jj), "TABD", "")
+                    Case InStr(UCase(jj), "LISTA", CompareMethod.Text) > 0
+                        sn = Replace(UCase(jj), "LISTA", "")
                         CampoTabD(sn) = valuestr
+                    Case InStr(UCase(jj), "OGGETTO", CompareMethod.Text) > 0 : CampoChiave(10) = valuestr
                     Case InStr(UCase(jj), "NOMEFILEIMG", CompareMethod.Text) > 0 Or InStr(UCase(jj), "IMG", CompareMethod.Text) > 0
                         sn = Replace(UCase(jj), "NOMEFILEIMG", "")
                         sn = Replace(UCase(jj), "IMG", "")
@@ -966,7 +967,7 @@ Public Class Scadenziario
                 For i = 0 To UBound(Allegati, 1)
                     If Allegati(i) <> "" Then
                         ListAllegati.Items.Add(Allegati(i))
-                        IWCL.ObjClsTDoc.GetDocumentDB(CLng(idDoc), imgStr, Allegati(i), IWCL.objSession.SocietaWeb, StrAll)
+                        IWCL.ObjClsTDoc.GetDocumentDB(CLng(idDoc), imgStr, Allegati(i), IWCL.objSession.SocietaWeb, StrAll, True)
                         ' Collection.Add throws on a repeated attachment name. The catch then
                         ' skips storing the list in the session.
                         Allegs.Add(imgStr, Allegati(i))

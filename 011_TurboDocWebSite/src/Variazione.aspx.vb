@@ -457,8 +457,8 @@ Partial Public Class Variazione
                     ElseIf InStr(UCase(LblTmp.ID), "DATO", vbTextCompare) > 0 Then
                         ChiaveLogica = Replace(UCase(LblTmp.ID), "DATO", "", 1, -1, vbBinaryCompare)
                         vVettDatiAgg(ChiaveLogica) = txtTmp.Text
-                    ElseIf InStr(UCase(LblTmp.ID), "TABD", vbTextCompare) > 0 Then
-                        ChiaveLogica = Replace(UCase(LblTmp.ID), "TABD", "", 1, -1, vbBinaryCompare)
+                    ElseIf InStr(UCase(LblTmp.ID), "LISTA", vbTextCompare) > 0 Then
+                        ChiaveLogica = Replace(UCase(LblTmp.ID), "LISTA", "", 1, -1, vbBinaryCompare)
                         vVettList(ChiaveLogica) = txtTmp.Text
                     ElseIf InStr(UCase(LblTmp.ID), "OGGETTO", vbTextCompare) > 0 Then
                         vVettKey(10) = txtTmp.Text
@@ -657,7 +657,7 @@ Partial Public Class Variazione
         Dim Schema() As Byte
         Dim j As Integer
         Dim ChiaveLogica As String = ""
-        Dim bri As Boolean = False
+        Dim bri As Boolean = True
         Dim strNomeFile As String
         Try
             ReDim vVettKey(11)
@@ -721,10 +721,13 @@ Partial Public Class Variazione
                     ElseIf InStr(UCase(LblTmp.ID), "DATO", vbTextCompare) > 0 Then
                         ChiaveLogica = Replace(UCase(LblTmp.ID), "DATO", "", 1, -1, vbBinaryCompare)
                         vVettDatiAgg(ChiaveLogica) = txtTmp.Text
-                    ElseIf InStr(UCase(LblTmp.ID), "TABD", vbTextCompare) > 0 Then
-                        ChiaveLogica = Replace(UCase(LblTmp.ID), "TABD", "", 1, -1, vbBinaryCompare)
+                    ElseIf InStr(UCase(LblTmp.ID), "LISTA", vbTextCompare) > 0 Then
+                        ChiaveLogica = Replace(UCase(LblTmp.ID), "LISTA", "", 1, -1, vbBinaryCompare)
                         vVettList(ChiaveLogica) = txtTmp.Text
+                    ElseIf InStr(UCase(LblTmp.ID), "OGGETTO", vbTextCompare) > 0 Then
+                        vVettKey(10) = txtTmp.Text
                     ElseIf InStr(UCase(LblTmp.ID), "NOTEDOC", vbTextCompare) > 0 Then
+                        SeparaScadenziario(txtTmp.Text, txtTmp.Text, Me.HFStrScad.Value, True)
                         vVettKey(11) = txtTmp.Text
                     End If
 

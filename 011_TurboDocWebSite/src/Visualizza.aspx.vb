@@ -210,8 +210,8 @@ Public Class Visualizza
         Dim dSet As New DataSet
 
         Cmd = IWCL.objSession.ParamRic
-        ' ParamRic holds fields joined by "|#|". Indexes 0 to 4 are the search arguments, so it
-        ' needs at least five parts.
+        ' ParamRic holds fields joined by "|#|". Indexes 0 to 4 are the search arguments, 5 and 6
+        ' the free text and its mode.
         ArrParam = Split(Cmd, "|#|", -1, CompareMethod.Text)
         sCampo1 = ArrParam(1)
         sCondizione1 = ArrParam(2)
@@ -219,7 +219,7 @@ Public Class Visualizza
         sCondizione2 = ArrParam(4)
         DaPresentare = IWCL.objSession.StrutColl
 
-        IWCL.ObjClsTDoc.Ricerca(DaPresentare, ArrParam(0), sCampo1, sCondizione1, sCampo2, sCondizione2, dSet, Cmd, IWCL.objSession.OrderBy, "", 0)
+        IWCL.ObjClsTDoc.Ricerca(DaPresentare, ArrParam(0), sCampo1, sCondizione1, sCampo2, sCondizione2, dSet, Cmd, IWCL.objSession.OrderBy, ArrParam(5), ArrParam(6))
 
         'CAMBIA LABEL
         If InStr(IWCL.objSession.OrderBy, "DESC", CompareMethod.Text) > 0 Then
@@ -264,8 +264,8 @@ Public Class Visualizza
                 End While
 
                 Dim PasArr() As String = Split(IWCL.objSession.ParamRic, "|#|", -1, CompareMethod.Text)
-                ' The user name is the third field from the end of ParamRic.
-                Dim NomeUt As String = PasArr(UBound(PasArr) - 2)
+                ' The user name is the third field of ParamRic.
+                Dim NomeUt As String = PasArr(2)
                 If NomeUt <> "Tutti" Then
                     Titolo.Text = "Documenti Trovati per utente " & NomeUt & ": " & nNumRecord
                 Else
@@ -389,9 +389,8 @@ Public Class Visualizza
                                     If TestataCampo = "" Then
                                         bOutput = False
                                         ' Applies only when bMulti is set and the name contains
-                                        ' all three of "campokey", "dato" and "lista", ignoring
-                                        ' case.
-                                        If bMulti And Not (InStr(dReader.GetName(I), "campokey", CompareMethod.Text) = 0 Or InStr(dReader.GetName(I), "dato", CompareMethod.Text) = 0 Or InStr(dReader.GetName(I), "lista", CompareMethod.Text) = 0) Then
+                                        ' "campokey", "dato" or "lista", ignoring case.
+                                        If bMulti And Not (InStr(dReader.GetName(I), "campokey", CompareMethod.Text) = 0 And InStr(dReader.GetName(I), "dato", CompareMethod.Text) = 0 And InStr(dReader.GetName(I), "lista", CompareMethod.Text) = 0) Then
                                             tbGrnd.Controls.Add(New LiteralControl("<nobr><b>&nbsp;" & dReader.GetName(I) & "</font>"))
                                             bOutput = True
                                         End If
@@ -608,7 +607,7 @@ Public Class Visualizza
                                     TestataCampo = TrovaTestataColonna(dReader.GetName(I))
 
                                     If TestataCampo = "" Then
-                                        If bMulti And Not (InStr(dReader.GetName(I), "campokey", CompareMethod.Text) = 0 Or InStr(dReader.GetName(I), "dato", CompareMethod.Text) = 0 Or InStr(dReader.GetName(I), "lista", CompareMethod.Text) = 0) Then
+                                        If bMulti And Not (InStr(dReader.GetName(I), "campokey", CompareMethod.Text) = 0 And InStr(dReader.GetName(I), "dato", CompareMethod.Text) = 0 And InStr(dReader.GetName(I), "lista", CompareMethod.Text) = 0) Then
                                             tcVis.Controls.Add(New LiteralControl("<b>&nbsp;" & AnalizzaTesto(dReader(I).ToString) & "</font></b>"))
                                         Else
                                             If UCase(dReader.GetName(I)) = "TIPODOC" Then
@@ -963,7 +962,7 @@ Public Class Visualizza
             ArrParam = Split(Cmd, "|#|", -1, CompareMethod.Text)
             DaPresentare = IWCL.objSession.StrutColl
 
-            IWCL.ObjClsTDoc.Ricerca(DaPresentare, ArrParam(0), ArrParam(1), ArrParam(2), ArrParam(3), ArrParam(4), dSet, Cmd, IWCL.objSession.OrderBy, "", 0)
+            IWCL.ObjClsTDoc.Ricerca(DaPresentare, ArrParam(0), ArrParam(1), ArrParam(2), ArrParam(3), ArrParam(4), dSet, Cmd, IWCL.objSession.OrderBy, ArrParam(5), ArrParam(6))
 
             IWCL.objSession.RefreshGrd = False
             IWCL.objSession.DataSetRicerca = dSet
@@ -1066,6 +1065,17 @@ Public Class Visualizza
         End If
         CaricaTabella(IWCL.objSession.DataSetRicerca)
         PannelloTabella.Update()
+    End Sub
+
+    ''' <summary>
+    ''' Exports the results as CSV in the frame. ExportGrd stays set while ExportToFile runs, and a
+    ''' load of this page meanwhile does nothing.
+    ''' </summary>
+    Protected Sub CmdExportGriglia_Click(sender As Object, e As EventArgs) Handles CmdExportGriglia.Click
+        IWCL.objSession.ExportGrd = True
+        FrameDoc.Visible = True
+        FrameDoc.Attributes("src") = "ExportToFile.aspx?Now=" & Now
+        PannelloDoc.Update()
     End Sub
 
     ''' <summary>

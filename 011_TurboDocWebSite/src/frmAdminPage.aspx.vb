@@ -141,16 +141,16 @@ Public Class AdminPage
             End If
             If txtDaData.Text <> "" Then
                 If WhereStr <> "" Then
-                    WhereStr = WhereStr & " AND DataOra >= '" & Replace(GetSQLDate(Trim(txtDaData.Text)), "'", "''") & "'"
+                    WhereStr = WhereStr & " AND DataOra >= " & GetSQLDate(Trim(txtDaData.Text))
                 Else
-                    WhereStr = WhereStr & " DataOra >= '" & Replace(GetSQLDate(Trim(txtDaData.Text)), "'", "''") & "'"
+                    WhereStr = WhereStr & " DataOra >= " & GetSQLDate(Trim(txtDaData.Text))
                 End If
             End If
             If txtAData.Text <> "" Then
                 If WhereStr <> "" Then
-                    WhereStr = WhereStr & " AND DataOra <= '" & Replace(GetSQLDate(Trim(txtAData.Text)), "'", "''") & "'"
+                    WhereStr = WhereStr & " AND DataOra <= " & GetSQLDate(Trim(txtAData.Text))
                 Else
-                    WhereStr = WhereStr & " DataOra <= '" & Replace(GetSQLDate(Trim(txtAData.Text)), "'", "''") & "'"
+                    WhereStr = WhereStr & " DataOra <= " & GetSQLDate(Trim(txtAData.Text))
                 End If
             End If
             If txtIp.Text <> "" Then

@@ -65,7 +65,7 @@ Namespace BaseGrid
 
         Public ReadOnly Property Columns As C1DataColumnCollection
         Public ReadOnly Property Splits As SplitCollection
-        Private ReadOnly oSplit As Split
+        Private ReadOnly oSplit As GridSplit
         Public ReadOnly Property GroupedColumns As GroupedColumnCollection
         Public ReadOnly Property SelectedCols As New SelectedColumnCollection
         Public ReadOnly Property SelectedRows As SelectedRowCollection
@@ -99,6 +99,7 @@ Namespace BaseGrid
         Public Event FilterChange As EventHandler
         Public Event RowColChange As RowColChangeEventHandler
         Public Event BeforeColUpdate As BeforeColUpdateEventHandler
+        Public Event AfterColUpdate As ColEventHandler
         Public Event FetchRowStyle As FetchRowStyleEventHandler
         Public Event FetchScrollTips As FetchScrollTipsEventHandler
         Public Event GroupInterval As GroupIntervalEventHandler
@@ -106,12 +107,13 @@ Namespace BaseGrid
 
         Public Sub New()
             Columns = New C1DataColumnCollection(Me)
-            oSplit = New Split(Me)
+            oSplit = New GridSplit(Me)
             Splits = New SplitCollection(oSplit)
             GroupedColumns = New GroupedColumnCollection(Me)
             SelectedRows = New SelectedRowCollection(Me)
             Rows = New RowCollection(Me)
             SetStyle(ControlStyles.Selectable, True)
+            Styles("Normal").Font = Font
 
             InnerGrid.Owner = Me
             InnerGrid.Dock = DockStyle.Fill
@@ -150,6 +152,7 @@ Namespace BaseGrid
             AddHandler InnerGrid.CellValueNeeded, AddressOf Grid_CellValueNeeded
             AddHandler InnerGrid.CellValuePushed, AddressOf Grid_CellValuePushed
             AddHandler InnerGrid.CellBeginEdit, AddressOf Grid_CellBeginEdit
+            AddHandler InnerGrid.CellValidating, AddressOf Grid_CellValidating
             AddHandler InnerGrid.CellFormatting, AddressOf Grid_CellFormatting
             AddHandler InnerGrid.CellPainting, AddressOf Grid_CellPainting
             AddHandler InnerGrid.RowPostPaint, AddressOf Grid_RowPostPaint
@@ -295,6 +298,11 @@ Namespace BaseGrid
             Next
             BuildFilterBoxes()
             RefreshLayout()
+        End Sub
+
+        Friend Sub RebuildColumns()
+            BuildGridColumns()
+            RebuildView()
         End Sub
 
         Private Function IsCheckColumn(ByVal col As C1DataColumn) As Boolean
@@ -472,6 +480,7 @@ Namespace BaseGrid
             If iShown < 0 Then Exit Sub
             Dim c As Integer = If(iCol >= 0 AndAlso iCol < InnerGrid.Columns.Count AndAlso InnerGrid.Columns(iCol).Visible, iCol, FirstVisibleColumn())
             If c < 0 Then Exit Sub
+            iCol = c
             If InnerGrid.CurrentCell IsNot Nothing AndAlso InnerGrid.CurrentCell.RowIndex = iShown AndAlso InnerGrid.CurrentCell.ColumnIndex = c Then Exit Sub
             bSync = True
             Try
@@ -483,7 +492,7 @@ Namespace BaseGrid
         End Sub
 
         Private Function FirstVisibleColumn() As Integer
-            Dim gc As DataGridViewColumn = InnerGrid.Columns.GetFirstColumn(DataGridViewElementStates.Visible)
+            Dim gc As DataGridViewColumn = InnerGrid.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).FirstOrDefault()
             Return If(gc Is Nothing, -1, gc.Index)
         End Function
 
@@ -571,7 +580,7 @@ Namespace BaseGrid
                 Return Math.Max(cm.Position, 0)
             End Get
             Set(ByVal value As Integer)
-                If cm Is Nothing OrElse value < 0 OrElse value >= cm.Count Then Exit Sub
+                If cm Is Nothing OrElse value < 0 OrElse value >= cm.Count Then Exit Property
                 If cm.Position <> value Then
                     cm.Position = value
                 Else
@@ -582,10 +591,11 @@ Namespace BaseGrid
 
         Public Property Col As Integer
             Get
+                If InnerGrid.CurrentCell IsNot Nothing AndAlso Not bSync Then Return InnerGrid.CurrentCell.ColumnIndex
                 Return iCol
             End Get
             Set(ByVal value As Integer)
-                If value < 0 OrElse value >= Columns.Count Then Exit Sub
+                If value < 0 OrElse value >= Columns.Count Then Exit Property
                 iCol = value
                 SyncCurrentCell()
             End Set
@@ -600,7 +610,12 @@ Namespace BaseGrid
         Private Sub Grid_CellValueNeeded(ByVal sender As Object, ByVal e As DataGridViewCellValueEventArgs)
             Try
                 Dim s As ShownRow = ShownRowAt(e.RowIndex)
-                If s Is Nothing OrElse s.IsGroup OrElse e.ColumnIndex >= Columns.Count Then Exit Sub
+                If s Is Nothing OrElse e.ColumnIndex >= Columns.Count Then Exit Sub
+                If s.IsGroup Then
+                    ' The header text stands in the first shown column (RowPostPaint draws it across the row).
+                    If e.ColumnIndex = FirstVisibleColumn() Then e.Value = s.Text
+                    Exit Sub
+                End If
                 Dim col As C1DataColumn = Columns(e.ColumnIndex)
                 Dim v As Object = GetValue(s.DataIndex, col)
                 If TypeOf InnerGrid.Columns(e.ColumnIndex) Is DataGridViewCheckBoxColumn Then
@@ -621,19 +636,46 @@ Namespace BaseGrid
             End Try
         End Sub
 
+        ''' <summary>The editor of the cell being edited (Nothing when no text is being edited).</summary>
+        Public ReadOnly Property Editor As Control
+            Get
+                Return InnerGrid.EditingControl
+            End Get
+        End Property
+
+        Private bBeforeRaised As Boolean
+
+        Private Sub Grid_CellValidating(ByVal sender As Object, ByVal e As DataGridViewCellValidatingEventArgs)
+            If Not InnerGrid.IsCurrentCellInEditMode OrElse Not InnerGrid.IsCurrentCellDirty Then Exit Sub
+            Dim s As ShownRow = ShownRowAt(e.RowIndex)
+            If s Is Nothing OrElse s.IsGroup Then Exit Sub
+            ' Raised while the editor still holds the typed text, so the owner can read or change it.
+            Dim args As New BeforeColUpdateEventArgs(e.ColumnIndex, GetValue(s.DataIndex, Columns(e.ColumnIndex)))
+            RaiseEvent BeforeColUpdate(Me, args)
+            bBeforeRaised = True
+            If args.Cancel Then
+                bBeforeRaised = False
+                InnerGrid.CancelEdit()
+            End If
+        End Sub
+
         Private Sub Grid_CellValuePushed(ByVal sender As Object, ByVal e As DataGridViewCellValueEventArgs)
             Dim s As ShownRow = ShownRowAt(e.RowIndex)
             If s Is Nothing OrElse s.IsGroup Then Exit Sub
             Dim col As C1DataColumn = Columns(e.ColumnIndex)
-            Dim args As New BeforeColUpdateEventArgs(e.ColumnIndex, GetValue(s.DataIndex, col))
-            RaiseEvent BeforeColUpdate(Me, args)
-            If args.Cancel Then
-                InnerGrid.InvalidateCell(e.ColumnIndex, e.RowIndex)
-                Exit Sub
+            If Not bBeforeRaised Then
+                Dim args As New BeforeColUpdateEventArgs(e.ColumnIndex, GetValue(s.DataIndex, col))
+                RaiseEvent BeforeColUpdate(Me, args)
+                If args.Cancel Then
+                    InnerGrid.InvalidateCell(e.ColumnIndex, e.RowIndex)
+                    Exit Sub
+                End If
             End If
+            bBeforeRaised = False
             Dim v As Object = e.Value
             If TypeOf v Is Boolean AndAlso col.DataType IsNot GetType(Boolean) AndAlso col.DataType IsNot GetType(String) Then v = If(CBool(v), 1, 0)
             SetValue(s.DataIndex, col, v)
+            RaiseEvent AfterColUpdate(Me, New ColEventArgs(e.ColumnIndex))
         End Sub
 
         Private Sub Grid_CellBeginEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs)
@@ -691,7 +733,7 @@ Namespace BaseGrid
         End Sub
 
         Friend Sub RefreshLayout()
-            Dim last As DataGridViewColumn = InnerGrid.Columns.GetLastColumn(DataGridViewElementStates.Visible, DataGridViewElementStates.None)
+            Dim last As DataGridViewColumn = InnerGrid.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).LastOrDefault()
             For Each gc As DataGridViewColumn In InnerGrid.Columns
                 Dim mode As DataGridViewAutoSizeColumnMode = If(ExtendRightColumn AndAlso gc Is last, DataGridViewAutoSizeColumnMode.Fill, DataGridViewAutoSizeColumnMode.NotSet)
                 If gc.AutoSizeMode <> mode Then gc.AutoSizeMode = mode
@@ -743,7 +785,7 @@ Namespace BaseGrid
                 Return InnerGrid.RowTemplate.Height
             End Get
             Set(ByVal value As Integer)
-                If value < 2 OrElse value = InnerGrid.RowTemplate.Height Then Exit Sub
+                If value < 2 OrElse value = InnerGrid.RowTemplate.Height Then Exit Property
                 InnerGrid.RowTemplate.Height = value
                 Dim n As Integer = InnerGrid.RowCount
                 bSync = True
@@ -1158,6 +1200,17 @@ Namespace BaseGrid
                 l.Add(i)
             Next
             Return l
+        End Function
+
+        Friend Function PreferredWidth(ByVal dc As C1DisplayColumn) As Integer
+            Dim f As Font = If(Styles("Normal").Font, Font)
+            Dim w As Integer = TextRenderer.MeasureText(dc.DataColumn.Caption, InnerGrid.ColumnHeadersDefaultCellStyle.Font).Width + 12
+            If dc.GridColumn IsNot Nothing AndAlso TypeOf dc.GridColumn Is DataGridViewCheckBoxColumn Then Return Math.Max(w, 24)
+            Dim iCol As Integer = Columns.IndexOf(dc.DataColumn)
+            For i As Integer = 0 To Math.Min(RowCount, 500) - 1
+                w = Math.Max(w, TextRenderer.MeasureText(CellText(i, iCol), f).Width + 8)
+            Next
+            Return Math.Min(w, 400)
         End Function
 
         Private Function CellText(ByVal iRow As Integer, ByVal iCol As Integer) As String

@@ -33,7 +33,7 @@ Public Class ValueItems
         Set(ByVal value As PresentationEnum)
             If value <> ePresentation Then
                 ePresentation = value
-                oColumn.Grid.RebuildView()
+                oColumn.Grid.RebuildColumns()
             End If
         End Set
     End Property
@@ -165,11 +165,10 @@ Public Class C1DisplayColumn
         End Set
     End Property
 
-    ''' <summary>Fits the width to the header and the shown cells.</summary>
+    ''' <summary>Fits the width to the header and the cells of the list (the first 500 rows).</summary>
     Public Sub AutoSize()
-        If GridColumn Is Nothing OrElse GridColumn.DataGridView Is Nothing Then Exit Sub
-        GridColumn.Width = Math.Max(GridColumn.GetPreferredWidth(DataGridViewAutoSizeColumnMode.AllCells, True), GridColumn.MinimumWidth)
-        iWidth = GridColumn.Width
+        If GridColumn Is Nothing Then Exit Sub
+        Width = Grid.PreferredWidth(Me)
     End Sub
 End Class
 
@@ -358,7 +357,7 @@ Public Class GroupedColumnCollection
 End Class
 
 ''' <summary>The one split of the grid.</summary>
-Public Class Split
+Public Class GridSplit
     Private ReadOnly oGrid As BaseGrid.Frame
     Public ReadOnly Property DisplayColumns As C1DisplayColumnCollection
     Public ReadOnly Property Rows As RowCollection
@@ -386,8 +385,8 @@ Public Class Split
 End Class
 
 Public Class SplitCollection
-    Private ReadOnly oSplit As Split
-    Friend Sub New(ByVal s As Split)
+    Private ReadOnly oSplit As GridSplit
+    Friend Sub New(ByVal s As GridSplit)
         oSplit = s
     End Sub
     Public ReadOnly Property Count As Integer
@@ -395,7 +394,7 @@ Public Class SplitCollection
             Return 1
         End Get
     End Property
-    Default Public ReadOnly Property Item(ByVal index As Integer) As Split
+    Default Public ReadOnly Property Item(ByVal index As Integer) As GridSplit
         Get
             If index <> 0 Then Throw New ArgumentOutOfRangeException("index")
             Return oSplit

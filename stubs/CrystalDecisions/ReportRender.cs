@@ -155,7 +155,9 @@ namespace CrystalDecisions
             PageMargins m = doc.PrintOptions.PageMargins;
             var sb = new StringBuilder(@"{\rtf1\ansi\deff0{\fonttbl{\f0\fswiss Arial;}}");
             sb.Append(Landscape(doc) ? @"\landscape\paperw16838\paperh11906" : @"\paperw11906\paperh16838");
-            sb.AppendFormat(@"\margl{0}\margr{1}\margt{2}\margb{3}\fs18 ", m.leftMargin, m.rightMargin, m.topMargin, m.bottomMargin);
+            if (m.leftMargin != 0 || m.rightMargin != 0 || m.topMargin != 0 || m.bottomMargin != 0)
+                sb.AppendFormat(@"\margl{0}\margr{1}\margt{2}\margb{3}", m.leftMargin, m.rightMargin, m.topMargin, m.bottomMargin);
+            sb.Append(@"\fs18 ");
             Action<IEnumerable<string>, bool> line = (cells, bold) =>
                 sb.Append(bold ? @"\b " : "").Append(string.Join(@"\tab ", cells.Select(RtfText))).Append(bold ? @"\b0" : "").Append("\\par\n");
             line(new[] { Path.GetFileNameWithoutExtension(doc.FileName ?? "") }, true);
@@ -187,7 +189,9 @@ namespace CrystalDecisions
             using (var pd = new PrintDocument())
             using (var dialog = new PrintDialog())
             {
-                if (!string.IsNullOrEmpty(doc.PrintOptions.PrinterName)) pd.PrinterSettings.PrinterName = doc.PrintOptions.PrinterName;
+                // A printer that is not installed is not preset: the dialog then offers the installed ones.
+                if (PrinterSettings.InstalledPrinters.Cast<string>().Contains(doc.PrintOptions.PrinterName, StringComparer.OrdinalIgnoreCase))
+                    pd.PrinterSettings.PrinterName = doc.PrintOptions.PrinterName;
                 pd.PrinterSettings.Copies = (short)copies;
                 pd.PrinterSettings.Collate = collated;
                 if (startPage > 0)
@@ -202,7 +206,6 @@ namespace CrystalDecisions
                 pd.BeginPrint += (s, e) => { pages = null; next = 0; };
                 pd.PrintPage += (s, e) =>
                 {
-                    e.Graphics.PageUnit = GraphicsUnit.Point;
                     if (pages == null)
                     {
                         pages = Layout(doc, e.PageBounds.Width * 0.72f, e.PageBounds.Height * 0.72f);
@@ -214,7 +217,7 @@ namespace CrystalDecisions
                     }
                     using (var regular = new Font(System.Drawing.FontFamily.GenericSansSerif, FontSize, FontStyle.Regular, GraphicsUnit.Point))
                     using (var bold = new Font(System.Drawing.FontFamily.GenericSansSerif, FontSize, FontStyle.Bold, GraphicsUnit.Point))
-                        foreach (Item i in pages[next]) e.Graphics.DrawString(i.Text, i.Bold ? bold : regular, Brushes.Black, i.X, i.Y);
+                        foreach (Item i in pages[next]) e.Graphics.DrawString(i.Text, i.Bold ? bold : regular, Brushes.Black, i.X / 0.72f, i.Y / 0.72f);
                     next++;
                     e.HasMorePages = next < pages.Count;
                 };

@@ -352,7 +352,8 @@ Namespace TurboDocService
      System.SerializableAttribute(),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://microsoft.com/webservices/")>  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://microsoft.com/webservices/"),  _
+     System.Runtime.Serialization.DataContractAttribute(Name:="MyAuthHeader", [Namespace]:="http://microsoft.com/webservices/")>  _
     Public Class MyAuthHeader
         Implements System.ComponentModel.INotifyPropertyChanged
         
@@ -362,7 +363,8 @@ Namespace TurboDocService
         
         Private anyAttrField() As System.Xml.XmlAttribute
         
-        <System.Xml.Serialization.XmlElementAttribute(Order:=0)>  _
+        <System.Xml.Serialization.XmlElementAttribute(Order:=0),  _
+         System.Runtime.Serialization.DataMemberAttribute(Order:=0)>  _
         Public Property Username() As String
             Get
                 Return Me.usernameField
@@ -373,7 +375,8 @@ Namespace TurboDocService
             End Set
         End Property
         
-        <System.Xml.Serialization.XmlElementAttribute(Order:=1)>  _
+        <System.Xml.Serialization.XmlElementAttribute(Order:=1),  _
+         System.Runtime.Serialization.DataMemberAttribute(Order:=1)>  _
         Public Property Password() As String
             Get
                 Return Me.passwordField

@@ -1,0 +1,85 @@
+''' <summary>Issues 10 and 11: insert, search, results, view and download, attachments, export, edit, due dates, notify.</summary>
+Public Class DocumentTests
+
+    Private Shared Function NewNum(ByVal sPrefix As String) As String
+        Return sPrefix & "-" & Guid.NewGuid().ToString("N").Substring(0, 8)
+    End Function
+
+    <Fact>
+    Public Sub InsertedDocumentIsFoundViewedAndDownloadedWithItsAttachment()
+        Dim sNum = NewNum("INS")
+        Dim aPdf = Site.Pdf(sNum)
+        Using s = Site.Open()
+            Dim id = s.Insert(sNum, aPdf)
+            Assert.Equal(9L, CLng(Db.Value("DEMOTDOC", "SELECT StatoDoc FROM DOCUMENTI WHERE ID=?", id)))
+            Assert.Equal("300,00", CStr(Db.Value("DEMOTDOC", "SELECT dato2 FROM DATI WHERE IdProt=?", id)))
+            Assert.Equal(1L, CLng(Db.Value("ComuneTDoc", "SELECT COUNT(*) FROM LogWeb WHERE Tipo='INSDOC' AND IDDoc=?", id)))
+            ' Search on the document number, results page.
+            s.Search(Site.Values("Tabs$TabGrd$TXT_0_2", sNum))
+            Assert.Matches("Documenti Trovati per [^:<]*: 1<", s.Html)
+            Assert.Contains(sNum, s.Html)
+            Assert.Contains("name=""VIS_" & id & """", s.Html)
+            ' View (inline in the frame) and forced download give back the bytes stored.
+            s.Post("VIS_" & id & ".x")
+            Assert.Contains("PDFDown2.aspx?IDDocumento=" & id, s.Html)
+            Dim sType As String = ""
+            Assert.Equal(aPdf, s.GetBytes("Download.aspx?IDDocumento=" & id & "&Show=1", sType))
+            Assert.Equal("application/pdf", sType)
+            Assert.Equal(aPdf, s.GetBytes("Download.aspx?IDDocumento=" & id & "&ForzaDownload=1"))
+            Assert.True(CLng(Db.Value("ComuneTDoc", "SELECT COUNT(*) FROM LogWeb WHERE Tipo='DOWNLOAD' AND IDDoc=?", id)) >= 2)
+            ' Attachments: listed, and downloaded as stored.
+            s.GetPage("Allegati.aspx?IdDocumento=" & id)
+            Assert.Contains(">nota.txt</option>", s.Html)
+            Assert.Equal("allegato " & sNum, Text.Encoding.ASCII.GetString(s.GetBytes("Download.aspx?IDDocumento=" & id & "&ForzaDownload=1&Allegato=True&NomeFile=nota.txt")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ResultsSortPageAndExportAsCsv()
+        Dim sTag = NewNum("CSV")
+        Using s = Site.Open()
+            s.Insert(sTag & "-B", Site.Pdf("b"), sTag)
+            s.Insert(sTag & "-A", Site.Pdf("a"), sTag)
+            ' Free text as a phrase: both documents, also after a sort, which runs the search again.
+            s.Search(Site.Values("Tabs$TabGrd$TxtRicFree", sTag, "Tabs$TabGrd$CboRicFree", "0"))
+            Assert.Matches("Documenti Trovati per [^:<]*: 2<", s.Html)
+            s.Post("ORD_NumDoc.x")
+            Assert.Matches("Ordinamento per NumDoc\s+Decrescente", s.Html)
+            Assert.Matches("Documenti Trovati per [^:<]*: 2<", s.Html)
+            Assert.True(s.Html.IndexOf(sTag & "-B") < s.Html.IndexOf(sTag & "-A"))
+            s.Post("ORD_NumDoc.x")
+            Assert.True(s.Html.IndexOf(sTag & "-A") < s.Html.IndexOf(sTag & "-B"))
+            ' A page past the last one shows the last.
+            s.Post("", Site.Values("TxtPag", "7", "__EVENTTARGET", "TxtPag"))
+            Assert.Matches("value=""1""[^>]*name=""TxtPag""", s.Html)
+            ' The export button sends the CSV of the results, and nothing after it.
+            s.Post("CmdExportGriglia")
+            Assert.Contains("ExportToFile.aspx", s.Html)
+            Dim sType As String = ""
+            Dim sCsv = Text.Encoding.UTF8.GetString(s.GetBytes("ExportToFile.aspx", sType))
+            Assert.Equal("text/csv", sType)
+            Assert.Contains("Tipo Documento;", sCsv)
+            Assert.Contains("Fattura di Acquisto;" & sTag & "-A;", sCsv)
+            Assert.DoesNotContain("<html", sCsv)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SearchThatFindsNothingAndDatesTheWrongWayRound()
+        Using s = Site.Open()
+            s.Search(Site.Values("Tabs$TabGrd$TXT_0_2", "NON-ESISTE-" & Guid.NewGuid().ToString("N")))
+            Assert.Matches("Documenti Trovati per [^:<]*: 0<", s.Html)
+            s.Search(Site.Values("Tabs$TabRicAvan$TxtDaData", Now.AddDays(1).ToString("dd/MM/yyyy"), "Tabs$TabRicAvan$TxtAData", Now.AddDays(-1).ToString("dd/MM/yyyy")))
+            Assert.Matches("Documenti Trovati per [^:<]*: 0<", s.Html)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DocumentThatDoesNotExistGivesNoFile()
+        Using s = Site.Open()
+            Assert.Empty(s.GetBytes("Download.aspx?IDDocumento=999999&ForzaDownload=1").Where(Function(b) b = 37))
+            s.GetPage("Allegati.aspx?IdDocumento=999999")
+            Assert.DoesNotContain("<option", s.Html)
+        End Using
+    End Sub
+End Class

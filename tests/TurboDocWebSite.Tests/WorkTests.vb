@@ -1,0 +1,165 @@
+''' <summary>Issue 11: edit, due dates, insert and notify, lookup lists, upload to a document, parking and qualifica of invoices.</summary>
+Public Class WorkTests
+
+    Private Shared Function NewNum(ByVal sPrefix As String) As String
+        Return sPrefix & "-" & Guid.NewGuid().ToString("N").Substring(0, 8)
+    End Function
+
+    <Fact>
+    Public Sub EditFromTheResultsPageSavesTheFieldsAndKeepsTheFile()
+        Dim sNum = NewNum("VAR")
+        Using s = Site.Open()
+            Dim id = s.Insert(sNum, Site.Pdf(sNum))
+            s.Search(Site.Values("Tabs$TabGrd$TXT_0_2", sNum))
+            s.Post("VAR_" & id & ".x")
+            Assert.Contains("Variazione.aspx?SelDoc=Fattura di Acquisto&amp;Variazione=1&amp;IDDOC=" & id, s.Html)
+            s.GetPage("Variazione.aspx?SelDoc=Fattura%20di%20Acquisto&Variazione=1&IDDOC=" & id & "&DocumentIsLocked=False")
+            Assert.Contains("value=""" & sNum & """", s.Html)
+            s.Post("CmdVaria", Site.Values("TXT_0_6", "Causale variata"))
+            Assert.Contains("Variazione avvenuta correttamente", s.Html)
+            Assert.Equal("Causale variata", CStr(Db.Value("DEMOTDOC", "SELECT campokey5 FROM DOCUMENTI WHERE ID=?", id)))
+            Assert.Equal(sNum & ".pdf", CStr(Db.Value("DEMOTDOC", "SELECT NomeFileImg FROM DOCUMENTI WHERE ID=?", id)))
+            Assert.Equal(Site.Pdf(sNum), s.GetBytes("Download.aspx?IDDocumento=" & id & "&ForzaDownload=1"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DueDatesAreGeneratedFromTheAmountAndSavedInTheNotes()
+        Dim sNum = NewNum("SCA")
+        Using s = Site.Open()
+            Dim id = s.Insert(sNum, Site.Pdf(sNum), sImporto:="300,00")
+            s.Search(Site.Values("Tabs$TabGrd$TXT_0_2", sNum))
+            s.Post("SCA_" & id & ".x")
+            s.GetPage("Scadenziario.aspx?Soc=DEMOTDOC&SelDoc=Fattura%20di%20Acquisto&IDDocumento=" & id & "&Edit=True")
+            s.Post("BtnCalRate", Site.Values("TipoScad", "RB", "DtPriScad", "31/01/2027", "TxtNScad", "3"))
+            Assert.Contains("28/02/2027", s.Html)
+            s.Post("BtnConfAll")
+            Assert.Contains("Variazione avvenuta correttamente", s.Html)
+            Assert.Equal("||@SCRB31/01/2027100,00|RB28/02/2027100,00|RB28/03/2027100,00|", CStr(Db.Value("DEMOTDOC", "SELECT NoteDoc FROM DOCUMENTI WHERE ID=?", id)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub InsertAndSendWritesTheMailForTheChosenUsers()
+        Dim sNum = NewNum("SND")
+        Using s = Site.Open()
+            s.GetPage("Inserimento.aspx")
+            s.Post("CmdInsSend", Site.Values("TXT_0_2", sNum, "TXT_1_3", "11/12/2026", "TXT_0_6", "Da inviare"))
+            Assert.Equal("/ContSend.aspx", s.Page)
+            Dim id = CInt(Db.Value("DEMOTDOC", "SELECT ID FROM DOCUMENTI WHERE NumDoc=?", sNum))
+            s.GetPage("ListaUtenti.aspx")
+            s.Post("CmdOk", Site.Values("CheckUser$0", "on"))
+            Assert.Contains("SelezioneEffettuata();", s.Html)
+            s.GetPage("SendMail.aspx")
+            Assert.Contains("value=""admin;""", s.Html)
+            s.Post("BtnSend", Site.Values("TxtTesto", "Controllare " & sNum))
+            Assert.Contains("InserimentoAvvenuto();", s.Html)
+            Assert.Equal(1L, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM Posta WHERE Documento=? AND Nota=?", id, "Controllare " & sNum)))
+            ' Back on the page that held the mail form: a new insertion form is asked for.
+            s.GetPage("ContSend.aspx")
+            Assert.Contains("RefreshIns();", s.Html)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MandatoryFieldEmptyIsRefusedAndAWrongDateIsNotStored()
+        Using s = Site.Open()
+            Dim nBefore = CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM DOCUMENTI"))
+            s.GetPage("Inserimento.aspx")
+            s.Post("CmdInserisci", Site.Values("TXT_0_2", "", "TXT_1_3", "10/12/2026"))
+            Assert.Contains("Campi obbligatori non completati", s.Html)
+            Assert.Equal(nBefore, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM DOCUMENTI")))
+            ' A date that does not exist is not stored as one.
+            Dim sNum = NewNum("DATA")
+            s.Post("CmdInserisci", Site.Values("TXT_0_2", sNum, "TXT_1_3", "31/02/2026"))
+            Assert.True(IsDBNull(Db.Value("DEMOTDOC", "SELECT DataDoc FROM DOCUMENTI WHERE NumDoc=?", sNum)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LookupListReturnsItsRowsFiltered()
+        Using s = Site.Open()
+            s.GetPage("List.aspx?nLista=1&Ret=Codice||TXT_0_4;")
+            Assert.Contains("Cartiera Rossi S.r.l.", s.Html)
+            Assert.Contains("Tipografia Bianchi S.p.A.", s.Html)
+            Assert.Contains("Codice||TXT_0_4;", s.Html)
+            s.Post("button", Site.Values("txtb", "Tipografia"))
+            Assert.DoesNotContain("Cartiera Rossi S.r.l.", s.Html)
+            Assert.Contains("Tipografia Bianchi S.p.A.", s.Html)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UploadToADocumentAndAFileOver3MB()
+        Dim sNum = NewNum("UPL")
+        Using s = Site.Open()
+            Dim id = s.Insert(sNum, Site.Pdf(sNum))
+            s.GetPage("InviaFile.aspx?IDDocumento=" & id & "&IsAggiunta=1")
+            s.Post("btnUpload", Nothing, Site.Files("FileUpload1", "secondo.txt", Text.Encoding.ASCII.GetBytes("secondo allegato")))
+            Assert.Contains("Invio Documento completato con successo!", s.Html)
+            Assert.Equal(1L, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM Allegati_New WHERE IDDocumento=? AND NomeFile='secondo.txt'", id)))
+            s.Post("btnUpload", Nothing, Site.Files("FileUpload1", "grande.pdf", New Byte(3 * 1024 * 1024 + 10) {}))
+            Assert.Contains("Lunghezza massima di 3145728 byte superata!", s.Html)
+            Assert.Equal(0L, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM Allegati_New WHERE IDDocumento=? AND NomeFile='grande.pdf'", id)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UploadedInvoicesAreParkedAllAtOnce()
+        Using s = Site.Open()
+            Dim nBefore = CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM DOCUMENTI WHERE StatoDoc=9 AND NomeFileImg='parc1.pdf'"))
+            s.GetPage("Parcheggio.aspx")
+            s.Post("", Nothing, Site.Files("FileUpload2", "parc1.pdf", Site.Pdf("parc1")))
+            Assert.Contains("parc1.pdf", s.Html)
+            s.Post("CmdSelDesel")
+            s.Post("CmdParcheggia")
+            Assert.Contains("Documento parc1.pdf parcheggiato.", s.Html)
+            Assert.Equal(nBefore + 1, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM DOCUMENTI WHERE StatoDoc=9 AND NomeFileImg='parc1.pdf'")))
+            Dim id = CInt(Db.Value("DEMOTDOC", "SELECT MAX(ID) FROM DOCUMENTI WHERE NomeFileImg='parc1.pdf'"))
+            Assert.Equal(Site.Pdf("parc1"), s.GetBytes("Download.aspx?IDDocumento=" & id & "&ForzaDownload=1"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TextListOfInvoicesIsParkedWithoutImage()
+        Dim sNum = NewNum("PQT")
+        Using s = Site.Open()
+            s.GetPage("PreQualTest.aspx")
+            s.Post("CmdConferma", Site.Values("TXT_DATA_0", "05/12/2026", "TXT_NDOC_0", sNum, "TXT_IMPORTO_0", "45,00", "TXT_CODFORN_0", "F002", "TXT_DESCFORN_0", "Tipografia Bianchi S.p.A."))
+            Assert.Equal(1L, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM DOCUMENTI WHERE NumDoc=? AND StatoDoc=9 AND campokey1='F002'", sNum)))
+            ' A row with a field missing is refused.
+            s.GetPage("PreQualTest.aspx")
+            s.Post("CmdConferma", Site.Values("TXT_DATA_0", "05/12/2026", "TXT_NDOC_0", NewNum("PQT"), "TXT_IMPORTO_0", "", "TXT_CODFORN_0", "F002", "TXT_DESCFORN_0", "x"))
+            Assert.Contains("Campi non completati!", s.Html)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub QualificaPagesRefuseOtherTypesAndAReachedUploadLimit()
+        Using s = Site.Open(sDoc:="Contratto")
+            For Each sPage In {"Parcheggio.aspx", "PreQualTest.aspx"}
+                s.GetPage(sPage)
+                Assert.Equal("/ErrorPage.aspx", s.Page)
+                Assert.Contains("Qualifica non disponibile per il tipo di documento selezionato", s.Html)
+            Next
+        End Using
+        ' A new user each run: the limit counts today's uploads.
+        Dim sUser = NewNum("lim")
+        Db.Execute("ComuneTDoc", "INSERT INTO UTENTI (ID, Utente, PassWord, NomeCognome, Supervisore, Protocollo, WebAttivo) SELECT MAX(ID) + 1, ?, ?, 'Utente Limitato', 0, 0, 1 FROM UTENTI", sUser, sUser)
+        Db.Execute("ComuneTDoc", "INSERT INTO UserSoc (Utente, Societa) VALUES (?, 'DEMOTDOC')", sUser)
+        Db.Execute("ComuneTDoc", "INSERT INTO DirittiWeb (Utente, LimitaUpload, MaxUpload) VALUES (?, 1, 1)", sUser)
+        Using s = Site.Open(sUser:=sUser, sPwd:=sUser)
+            s.GetPage("Parcheggio.aspx")
+            Assert.Equal("/Parcheggio.aspx", s.Page)
+            s.Post("", Nothing, Site.Files("FileUpload2", "limite.pdf", Site.Pdf("limite")))
+            s.Post("CmdSelDesel")
+            s.Post("CmdParcheggia")
+            Assert.Contains("Documento limite.pdf parcheggiato.", s.Html)
+            ' One upload today reaches the limit of one: the next visit is refused.
+            s.GetPage("Main.aspx")
+            s.GetPage("Parcheggio.aspx")
+            Assert.Equal("/ErrorPage.aspx", s.Page)
+            Assert.Contains("Limite upload giornaliero superato", s.Html)
+        End Using
+    End Sub
+End Class
