@@ -107,6 +107,8 @@ Public Class InserimentoMulti
                                     ReDim values(numColumn)
                                     readerDocFile.GetValues(values)
                                     IWCL.objSession.RowSel = values
+                                    ' Variazione finds the row's columns in the session's result set.
+                                    IWCL.objSession.DataSetRicerca = rstDoc
 
                                     Frame.Attributes("src") = "Variazione.aspx?Soc=" & SelSoc & "&SelDoc=" & SelDoc & "&Variazione=1&IDDOC=" & RowSelString(0) & "&DocumentIsLocked=False&TipoVar=VM"
 
@@ -634,6 +636,8 @@ Public Class InserimentoMulti
                                 ReDim values(numColumn)
                                 readerDocFile.GetValues(values)
                                 IWCL.objSession.RowSel = values
+                                ' Variazione finds the row's columns in the session's result set.
+                                IWCL.objSession.DataSetRicerca = rstDoc
 
                                 Frame.Attributes("src") = "Variazione.aspx?Soc=" & SelSoc & "&SelDoc=" & SelDoc & "&Variazione=1&IDDOC=" & EmptyStr(0) & "&DocumentIsLocked=False&TipoVar=VM"
 

@@ -86,7 +86,7 @@ Public Class ParcSing
 
             Dim lngIDDocumentoTestata As Long
 
-            aCampiDocTestaWeb(1) = txtcod2.Text
+            aCampiDocTestaWeb(1) = txtcod.Text
             aCampiDocTestaWeb(2) = txtdesc.Text
             aValoriRigheWeb(1) = txt_1_1.Text
             aValoriRigheWeb(2) = txtImp.Text

@@ -183,7 +183,7 @@ namespace EvdeLor.Tests
             using (CMainDispatch d = Dispatch())
             {
                 d.sDefaultPrinter = "Ufficio";
-                bool ok = WhenShown(f => Find(f, c => c.Text == "Print to file") != null, f =>
+                bool ok = WhenShown(f => Find(f, c => c.Text.Replace("&", "") == "Print to file") != null, f =>
                 {
                     shown = true;
                     f.DialogResult = DialogResult.Cancel;

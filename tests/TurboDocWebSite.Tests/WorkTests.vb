@@ -162,4 +162,68 @@ Public Class WorkTests
             Assert.Contains("Limite upload giornaliero superato", s.Html)
         End Using
     End Sub
+    <Fact>
+    Public Sub MultiInsertParksFilesThenCompletesThemOneByOne()
+        Dim sFile = NewNum("multi") & ".pdf"
+        Dim sNum = NewNum("IM")
+        Using s = Site.Open()
+            s.GetPage("InserimentoMulti.aspx")
+            s.Post("CmdCaricaDocumenti")
+            s.Post("", Nothing, Site.Files("FileUpload2", sFile, Site.Pdf(sFile)))
+            s.Post("CmdSelDesel")
+            s.Post("CmdParcheggia")
+            Assert.Contains("Documento " & sFile & " inserito.", s.Html)
+            Dim id = CInt(Db.Value("DEMOTDOC", "SELECT ID FROM DOCUMENTI WHERE NomeFileImg=? AND StatoDoc=2", sFile))
+            ' The parked document is completed in the frame, through the edit page.
+            s.Post("CmdCompilaDocumenti")
+            Dim sRow = Regex.Match(s.Html, "name=""(CHK_\d+)""(?:(?!</tr>).)*" & Regex.Escape(sFile), RegexOptions.Singleline).Groups(1).Value
+            s.Post(sRow & ".x")
+            s.Post("CmdParcSing")
+            Dim sUrl = Net.WebUtility.HtmlDecode(Regex.Match(s.Html, "(?i)src=""(Variazione\.aspx\?[^""]*IDDOC=" & id & "[^""]*)""").Groups(1).Value)
+            Assert.Contains("TipoVar=VM", sUrl)
+            s.GetPage(sUrl.Replace(" ", "%20"))
+            s.Post("CmdVaria", Site.Values("TXT_0_2", sNum, "TXT_1_3", "09/12/2026"))
+            Assert.Contains("Variazione avvenuta correttamente", s.Html)
+            Assert.Equal(9L, CLng(Db.Value("DEMOTDOC", "SELECT StatoDoc FROM DOCUMENTI WHERE ID=? AND NumDoc=?", id, sNum)))
+        End Using
+    End Sub
+    <Fact>
+    Public Sub OneUploadedInvoiceIsParkedWithItsDateNumberAmountAndSupplier()
+        Dim sFile = NewNum("sing") & ".pdf"
+        Dim sNum = NewNum("PS")
+        Using s = Site.Open()
+            s.GetPage("Parcheggio.aspx")
+            s.Post("", Nothing, Site.Files("FileUpload2", sFile, Site.Pdf(sFile)))
+            s.Post(Regex.Match(s.Html, "name=""(CHK_\d+)""(?:(?!</tr>).)*" & Regex.Escape(sFile), RegexOptions.Singleline).Groups(1).Value & ".x")
+            s.Post("CmdParcSing")
+            Dim sUrl = Net.WebUtility.HtmlDecode(Regex.Match(s.Html, "(?i)src=""(ParcSing\.aspx\?File=[^""]*)""").Groups(1).Value)
+            Assert.Contains(sFile, sUrl)
+            s.GetPage(sUrl.Replace(" ", "%20"))
+            Assert.Contains("nLista=1&amp;Ret=CodFor||txtcod", s.Html)
+            s.Post("CmdParcheggia", Site.Values("txt_1_1", "03/12/2026", "txtNumDoc", sNum, "txtImp", "77,00", "txtcod", "F002", "txtdesc", "Tipografia Bianchi S.p.A."))
+            Assert.Contains("Documento " & sFile & " parcheggiato.", s.Html)
+            Dim id = CInt(Db.Value("DEMOTDOC", "SELECT ID FROM DOCUMENTI WHERE NumDoc=? AND StatoDoc=9 AND campokey1='F002' AND NomeFileImg=?", sNum, sFile))
+            Assert.Equal("77,00", CStr(Db.Value("DEMOTDOC", "SELECT dato2 FROM DATI WHERE IdProt=?", id)))
+            Assert.Equal(Site.Pdf(sFile), s.GetBytes("Download.aspx?IDDocumento=" & id & "&ForzaDownload=1"))
+        End Using
+    End Sub
+    <Fact>
+    Public Sub QualificaParksTheCheckedUploadsOneByOne()
+        Dim sFile = NewNum("qual") & ".pdf"
+        Dim sNum = NewNum("QU")
+        Using s = Site.Open()
+            s.GetPage("Qualifica.aspx")
+            s.Post("CmdCaricaDoc")
+            s.Post("", Nothing, Site.Files("Attachments1", sFile, Site.Pdf(sFile)))
+            Assert.Contains(sFile, s.Html)
+            s.Post("BtnQualSing")
+            Assert.Contains("Preview.aspx?sNomeFile=" & sFile, s.Html)
+            Assert.Equal(Site.Pdf(sFile), s.GetBytes("Preview.aspx?sNomeFile=" & sFile & "&bVisDoc=True"))
+            s.Post("CmdParcheggia", Site.Values("txt_1_1", "04/12/2026", "txtNumDoc", sNum, "txtImp", "88,00"))
+            Dim id = CInt(Db.Value("DEMOTDOC", "SELECT ID FROM DOCUMENTI WHERE NumDoc=? AND StatoDoc=9 AND NomeFileImg=?", sNum, sFile))
+            ' The amount goes to the field labelled Importo (dato2), whatever its place in the structure.
+            Assert.Equal("88,00", CStr(Db.Value("DEMOTDOC", "SELECT dato2 FROM DATI WHERE IdProt=?", id)))
+            Assert.Equal(Site.Pdf(sFile), s.GetBytes("Download.aspx?IDDocumento=" & id & "&ForzaDownload=1"))
+        End Using
+    End Sub
 End Class

@@ -99,10 +99,13 @@ Friend Module ListDriver
 
     Public Function Drive(Of T)(ByVal start As Func(Of T), ByVal steps As Action(Of FrmList), Optional ByVal onDialog As Func(Of Form, Boolean) = Nothing) As T
         Dim oError As Exception = Nothing
-        Dim bBusy As Boolean, bDone As Boolean
+        Dim bDone As Boolean
         Dim dEnd As DateTime = DateTime.Now.AddSeconds(60)
-        Dim oTimer As New Timer With {.Interval = 100}
-        AddHandler oTimer.Tick,
+        ' Two timers: a timer does not tick again while its own handler runs, and a step may wait in a
+        ' nested dialog that the other timer must answer.
+        Dim oDialogs As New Timer With {.Interval = 100}
+        Dim oSteps As New Timer With {.Interval = 100}
+        AddHandler oDialogs.Tick,
             Sub()
                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                     If f.Visible AndAlso Not TypeOf f Is FrmList Then
@@ -112,30 +115,33 @@ Friend Module ListDriver
                         Catch ex As Exception
                             oError = ex
                         End Try
-                        If Not bDealt Then f.Close()
+                        If Not bDealt OrElse DateTime.Now > dEnd Then f.Close()
                     End If
                 Next
-                If bBusy OrElse bDone Then Exit Sub
+            End Sub
+        AddHandler oSteps.Tick,
+            Sub()
+                If bDone Then Exit Sub
                 Dim frm As FrmList = Application.OpenForms.OfType(Of FrmList)().FirstOrDefault(Function(x) x.Visible)
                 If frm Is Nothing Then Exit Sub
-                bBusy = True
+                bDone = True
                 Try
-                    If DateTime.Now < dEnd Then steps(frm)
+                    steps(frm)
                 Catch ex As Exception
                     oError = ex
-                Finally
-                    bDone = True
-                    bBusy = False
                 End Try
                 If frm.Visible Then frm.Close()
             End Sub
-        oTimer.Start()
+        oDialogs.Start()
+        oSteps.Start()
         Dim oResult As T
         Try
             oResult = start()
         Finally
-            oTimer.Stop()
-            oTimer.Dispose()
+            oSteps.Stop()
+            oDialogs.Stop()
+            oSteps.Dispose()
+            oDialogs.Dispose()
         End Try
         If oError IsNot Nothing Then Throw New Exception("Step failed: " & oError.Message, oError)
         Return oResult
