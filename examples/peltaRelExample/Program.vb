@@ -35,7 +35,7 @@ Module Program
         Dim oParam As New StrList.ClsList
         oParam.NumberList = 1
         oParam.LayoutID = 1
-        oParam.ReturnField = "0,1"
+        oParam.OptionalReturnField = "1"
         Dim oConfig As New ConfigList.ClsConfigList
         oConfig.ListType = ConfigList.ClsConfigList.TypeList.Standard
         oConfig.Multiscelta = bMulti

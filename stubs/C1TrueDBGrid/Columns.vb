@@ -211,29 +211,37 @@ Public Class C1DataColumnCollection
     End Sub
 End Class
 
-Public Class C1DisplayColumnCollection
+''' <summary>A list of columns: count, index and For Each.</summary>
+Public Class ColumnList(Of T)
     Implements IEnumerable
-    Private ReadOnly oGrid As BaseGrid.Frame
-    Friend ReadOnly Items As New List(Of C1DisplayColumn)
-    Friend Sub New(ByVal grid As BaseGrid.Frame)
-        oGrid = grid
-    End Sub
+    Friend ReadOnly Items As New List(Of T)
     Public ReadOnly Property Count As Integer
         Get
             Return Items.Count
         End Get
     End Property
-    Default Public ReadOnly Property Item(ByVal index As Integer) As C1DisplayColumn
+    Default Public ReadOnly Property Item(ByVal index As Integer) As T
         Get
             Return Items(index)
         End Get
     End Property
-    Default Public ReadOnly Property Item(ByVal name As String) As C1DisplayColumn
+    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+        Return Items.ToArray().GetEnumerator()
+    End Function
+End Class
+
+Public Class C1DisplayColumnCollection
+    Inherits ColumnList(Of C1DisplayColumn)
+    Private ReadOnly oGrid As BaseGrid.Frame
+    Friend Sub New(ByVal grid As BaseGrid.Frame)
+        oGrid = grid
+    End Sub
+    Default Public Overloads ReadOnly Property Item(ByVal name As String) As C1DisplayColumn
         Get
             Return Items(oGrid.Columns.IndexOf(oGrid.Columns(name)))
         End Get
     End Property
-    Default Public ReadOnly Property Item(ByVal col As C1DataColumn) As C1DisplayColumn
+    Default Public Overloads ReadOnly Property Item(ByVal col As C1DataColumn) As C1DisplayColumn
         Get
             For Each dc As C1DisplayColumn In Items
                 If dc.DataColumn Is col Then Return dc
@@ -241,9 +249,6 @@ Public Class C1DisplayColumnCollection
             Throw New ArgumentException("Colonna non trovata")
         End Get
     End Property
-    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-        Return Items.ToArray().GetEnumerator()
-    End Function
 End Class
 
 ''' <summary>The rows of the bound list as the grid shows them (after filter and sort).</summary>
@@ -280,58 +285,34 @@ End Class
 
 ''' <summary>Columns the user picked by clicking their header (Ctrl or Shift adds one).</summary>
 Public Class SelectedColumnCollection
-    Implements IEnumerable
-    Friend ReadOnly Items As New List(Of C1DataColumn)
-    Public ReadOnly Property Count As Integer
-        Get
-            Return Items.Count
-        End Get
-    End Property
-    Default Public ReadOnly Property Item(ByVal index As Integer) As C1DataColumn
-        Get
-            Return Items(index)
-        End Get
-    End Property
+    Inherits ColumnList(Of C1DataColumn)
     ''' <summary>A column that is not selected throws.</summary>
-    Default Public ReadOnly Property Item(ByVal name As String) As C1DataColumn
+    Default Public Overloads ReadOnly Property Item(ByVal name As String) As C1DataColumn
         Get
-            For Each c As C1DataColumn In Items
-                If String.Equals(c.Caption, name, StringComparison.OrdinalIgnoreCase) Then Return c
-            Next
-            Throw New ArgumentException("Colonna non selezionata: " & name)
+            Return Find(Items, name, "Colonna non selezionata: ")
         End Get
     End Property
     Public Sub Clear()
         Items.Clear()
     End Sub
-    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-        Return Items.ToArray().GetEnumerator()
+    ''' <summary>The column of the list whose caption (or field name) is the name; none throws.</summary>
+    Friend Shared Function Find(ByVal cols As List(Of C1DataColumn), ByVal name As String, ByVal sError As String) As C1DataColumn
+        For Each c As C1DataColumn In cols
+            If String.Equals(c.Caption, name, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(c.DataField, name, StringComparison.OrdinalIgnoreCase) Then Return c
+        Next
+        Throw New ArgumentException(sError & name)
     End Function
 End Class
 
 Public Class GroupedColumnCollection
-    Implements IEnumerable
+    Inherits ColumnList(Of C1DataColumn)
     Private ReadOnly oGrid As BaseGrid.Frame
-    Friend ReadOnly Items As New List(Of C1DataColumn)
     Friend Sub New(ByVal grid As BaseGrid.Frame)
         oGrid = grid
     End Sub
-    Public ReadOnly Property Count As Integer
+    Default Public Overloads ReadOnly Property Item(ByVal name As String) As C1DataColumn
         Get
-            Return Items.Count
-        End Get
-    End Property
-    Default Public ReadOnly Property Item(ByVal index As Integer) As C1DataColumn
-        Get
-            Return Items(index)
-        End Get
-    End Property
-    Default Public ReadOnly Property Item(ByVal name As String) As C1DataColumn
-        Get
-            For Each c As C1DataColumn In Items
-                If String.Equals(c.Caption, name, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(c.DataField, name, StringComparison.OrdinalIgnoreCase) Then Return c
-            Next
-            Throw New ArgumentException("Colonna non raggruppata: " & name)
+            Return SelectedColumnCollection.Find(Items, name, "Colonna non raggruppata: ")
         End Get
     End Property
     Public Function Add(ByVal col As C1DataColumn) As Integer
@@ -351,9 +332,6 @@ Public Class GroupedColumnCollection
             oGrid.RebuildView()
         End If
     End Sub
-    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-        Return Items.ToArray().GetEnumerator()
-    End Function
 End Class
 
 ''' <summary>The one split of the grid.</summary>

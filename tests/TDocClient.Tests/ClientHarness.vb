@@ -49,7 +49,7 @@ Public NotInheritable Class ClientHarness
         If sUrl Is Nothing Then sUrl = If(Environment.GetEnvironmentVariable("TURBODOC_URL"), "http://127.0.0.1:8088") & "/TurboDocService/Service.asmx"
         Return File.ReadAllText(Here & "TDocClientConf.esempio.xml") _
             .Replace("http://127.0.0.1:8088/TurboDocService/Service.asmx", sUrl) _
-            .Replace("<PathPDF Value="""" />", "<PathPDF Value=""" & Docs & """ />")
+            .Replace("<PathPDF Value="""" />", "<PathPDF Value=""" & Docs.TrimEnd("/"c) & """ />")
     End Function
 
     ''' <summary>Writes a one-page PDF into Docs and gives its path.</summary>

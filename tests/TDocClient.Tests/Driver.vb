@@ -19,6 +19,8 @@ Public Module Driver
         oInfo.RedirectStandardOutput = True
         oInfo.RedirectStandardError = True
         oInfo.EnvironmentVariables(SCENARIO) = oTest.DeclaringType.FullName & "|" & oTest.Name
+        ' The client opens its log with the desktop's program (xdg-open): here, none.
+        oInfo.EnvironmentVariables("BROWSER") = "true"
         Using p As Process = Process.Start(oInfo)
             Dim sErr As Threading.Tasks.Task(Of String) = p.StandardError.ReadToEndAsync()
             Dim sOut As String = p.StandardOutput.ReadToEnd()

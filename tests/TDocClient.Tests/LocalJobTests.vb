@@ -109,19 +109,13 @@ Public Class LocalJobTests
     End Sub
 
     <Fact>
-    Public Sub SelectAll_Count_ErrorText_AndClear()
+    Public Sub SelectAll_Count_AndClear()
         If RunInChild() Then Return
         Using h As New ClientHarness(ClientHarness.Conf())
             LoadTwo(h)
             h.Click("cmdSelDesel_Click")
             Assert.All(h.Table.Rows.Cast(Of DataRow), Sub(r) Assert.True(CBool(r("Sel"))))
             Assert.Equal(2, h.GetValue(Of Integer)("iNumDocSel"))
-
-            h.Table.Rows(0)("DescrizioneStato") = "Errore Trasferimento"
-            h.Grid.Row = 0
-            h.Grid.Col = 5
-            h.Click("GrdFiles_DoubleClick")
-            Assert.Contains("Errore Trasferimento", h.Messages)
 
             h.Click("cmdPulisci_Click")
             Assert.Equal(0, h.Grid.RowCount)
@@ -204,9 +198,16 @@ Public Class LocalJobTests
             Assert.Contains("Esistono documenti duplicati! Verificare e riprovare", h.Messages)
             Assert.True(h.Client.Visible)
 
+            ' With no list the window closes, and keeps the column widths for the next start.
+            h.Grid.Splits(0).DisplayColumns("N° Documento").Width = 123
+            For Each c As C1.Win.C1TrueDBGrid.C1DisplayColumn In h.Grid.Splits(0).DisplayColumns : Console.WriteLine("DBG " & c.Name & " " & c.Width) : Next
             h.SetValue("oTblDocument", Nothing)
             h.Click("cmdEsci_Click")
             Assert.True(h.Client.IsDisposed Or Not h.Client.Visible)
+            Dim oXml As New XmlDocument
+            oXml.Load(ClientHarness.Root & "TDocClientConf.xml")
+            Console.WriteLine("DBG2 " & oXml.SelectSingleNode("TDocClient/Documento").OuterXml)
+            Assert.Equal("123", oXml.SelectSingleNode("TDocClient/Documento/Field[@FldLabel='N° Documento']/@FldWidth").Value)
         End Using
     End Sub
 

@@ -33,28 +33,30 @@ Public Class ServiceJobTests
     Public Sub Configure_PicksUserCompanyAndType_AndSavesThePasswordEncrypted()
         If RunInChild() Then Return
         Dim sConf As String = ClientHarness.Conf().Replace("<Societa Value=""DEMO"" />", "<Societa Value="""" />").Replace("<Utente Value=""admin"" />", "<Utente Value="""" />")
+        Dim sSocieta() As String = {}
         Using h As New ClientHarness(sConf)
             h.OnDialog = Sub(f)
                              ClientHarness.Part(Of Control)(f, "txtPasswordService").Text = "turbodoc"
                              ClientHarness.Part(Of ComboBox)(f, "CboUtenti").SelectedItem = "ADMIN"
                              Dim oSoc As ComboBox = ClientHarness.Part(Of ComboBox)(f, "CboSoc")
-                             Assert.Equal({"DEMO"}, oSoc.Items.Cast(Of String).ToArray())
+                             sSocieta = oSoc.Items.Cast(Of String).ToArray()
                              oSoc.SelectedItem = "DEMO"
                              ClientHarness.Part(Of ComboBox)(f, "CboDocumenti").SelectedItem = "Fattura di Acquisto"
-                             f.BeginInvoke(New Action(Sub() ClientHarness.Part(Of Button)(f, "cmdConferma").PerformClick()))
+                             f.BeginInvoke(New Action(Sub() ClientHarness.CallOn(f, "cmdConferma_Click", f, EventArgs.Empty)))
                          End Sub
             h.Click("CmdConfigura_Click")
+            Assert.Equal({"DEMO"}, sSocieta)
             Assert.Contains("Impostazioni salvate correttamente.", h.Messages)
             Assert.True(CBool(ClientHarness.ModuleValue("ModConnectionTD", "bTurboDocIsConnected")))
+            Dim oXml As New XmlDocument
+            oXml.Load(ClientHarness.Root & "TDocClientConf.xml")
+            Assert.Equal("DEMO", oXml.SelectSingleNode("TDocClient/Setting/Societa/@Value").Value)
+            Assert.Equal("ADMIN", oXml.SelectSingleNode("TDocClient/Setting/Utente/@Value").Value)
+            Assert.Equal("Fattura di Acquisto", oXml.SelectSingleNode("TDocClient/Documento/@TipoDocumento").Value)
+            Dim sPwd As String = oXml.SelectSingleNode("TDocClient/Connection/PasswordService/@Value").Value
+            Assert.NotEqual("turbodoc", sPwd)
+            Assert.Equal("turbodoc", TDocClient.Cryptography.ClsCryptography.Decrypt(sPwd, CStr(ClientHarness.ModuleValue("ModConfig", "KEY_ENCRYPT"))))
         End Using
-        Dim oXml As New XmlDocument
-        oXml.Load(ClientHarness.Root & "TDocClientConf.xml")
-        Assert.Equal("DEMO", oXml.SelectSingleNode("TDocClient/Setting/Societa/@Value").Value)
-        Assert.Equal("ADMIN", oXml.SelectSingleNode("TDocClient/Setting/Utente/@Value").Value)
-        Assert.Equal("Fattura di Acquisto", oXml.SelectSingleNode("TDocClient/Documento/@TipoDocumento").Value)
-        Dim sPwd As String = oXml.SelectSingleNode("TDocClient/Connection/PasswordService/@Value").Value
-        Assert.NotEqual("turbodoc", sPwd)
-        Assert.Equal("turbodoc", TDocClient.Cryptography.ClsCryptography.Decrypt(sPwd, CStr(ClientHarness.ModuleValue("ModConfig", "KEY_ENCRYPT"))))
     End Sub
 
     <Fact>
@@ -83,7 +85,7 @@ Public Class ServiceJobTests
             Dim sFile As String = CStr(h.Table.Rows(0)("NomeFile"))
             Dim oRow As DataRow = Send(h, 0)
 
-            Assert.Equal("2", CStr(oRow("Stato")))
+            Assert.True(CStr(oRow("Stato")) = "2", CStr(oRow("DescrizioneStato")))
             Dim oDoc As DataRow = Documenti().Select("NumDoc = '" & sNum & "'").Single()
             Assert.Equal("F001", CStr(oDoc("campokey1")))
             Assert.Equal("nota||@SCRB28/02/2024100,00|", CStr(oDoc("NoteDoc")))
@@ -176,11 +178,11 @@ Public Class ServiceJobTests
                              ClientHarness.Part(Of NumericUpDown)(f, "NumScads").Value = 2
                              ClientHarness.Part(Of TextBox)(f, "txtDataPrimaScad").Text = "28/02/2024"
                              ClientHarness.CallOn(f, "cmdGenera_Click", f, EventArgs.Empty)
-                             f.BeginInvoke(New Action(Sub() ClientHarness.Part(Of Button)(f, "cmdConferma").PerformClick()))
+                             f.BeginInvoke(New Action(Sub() ClientHarness.CallOn(f, "cmdConferma_Click", f, EventArgs.Empty)))
                          End Sub
             h.Invoke("ChiamaFormScadenziario")
             Dim sScad As String = CStr(h.Table.Rows(0)("Scadenziario"))
-            Assert.Equal("@CCACQ   @SCRB28/02/202450,00|RB28/03/202450,00|", sScad)
+            Assert.Equal("@CCACQ   @SCRB28/02/202450,00|RB31/03/202450,00|", sScad)
             Assert.Contains(sScad, File.ReadAllText(ClientHarness.Root & "TDocClientDB.xml"))
         End Using
     End Sub

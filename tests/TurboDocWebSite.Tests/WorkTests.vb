@@ -6,8 +6,11 @@ Public Class WorkTests
     End Function
 
     <Fact>
-    Public Sub EditFromTheResultsPageSavesTheFieldsAndKeepsTheFile()
+    Public Sub EditFromTheResultsPageSavesTheFieldsKeepsTheFileAndTheHistory()
         Dim sNum = NewNum("VAR")
+        ' The type keeps a history of its documents for this test.
+        Db.Execute("ComuneTDoc", "UPDATE TDocumenti SET Storico=1 WHERE TipoDoc='Fattura di Acquisto'")
+        Try
         Using s = Site.Open()
             Dim id = s.Insert(sNum, Site.Pdf(sNum))
             s.Search(Site.Values("Tabs$TabGrd$TXT_0_2", sNum))
@@ -20,7 +23,13 @@ Public Class WorkTests
             Assert.Equal("Causale variata", CStr(Db.Value("DEMOTDOC", "SELECT campokey5 FROM DOCUMENTI WHERE ID=?", id)))
             Assert.Equal(sNum & ".pdf", CStr(Db.Value("DEMOTDOC", "SELECT NomeFileImg FROM DOCUMENTI WHERE ID=?", id)))
             Assert.Equal(Site.Pdf(sNum), s.GetBytes("Download.aspx?IDDocumento=" & id & "&ForzaDownload=1"))
+            ' The version before the edit is in the history, under the document's own id.
+            Assert.Equal(1L, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM Storico WHERE ID=? AND Operazione=2", id)))
+            Assert.Equal("Causale di prova", CStr(Db.Value("DEMOTDOC", "SELECT campokey5 FROM Storico_DOCUMENTI WHERE NumDoc=?", sNum)))
         End Using
+        Finally
+            Db.Execute("ComuneTDoc", "UPDATE TDocumenti SET Storico=0 WHERE TipoDoc='Fattura di Acquisto'")
+        End Try
     End Sub
 
     <Fact>
@@ -77,7 +86,7 @@ Public Class WorkTests
     End Sub
 
     <Fact>
-    Public Sub LookupListReturnsItsRowsFiltered()
+    Public Sub LookupListsShowTheirRowsFiltered()
         Using s = Site.Open()
             s.GetPage("List.aspx?nLista=1&Ret=Codice||TXT_0_4;")
             Assert.Contains("Cartiera Rossi S.r.l.", s.Html)
@@ -86,6 +95,11 @@ Public Class WorkTests
             s.Post("button", Site.Values("txtb", "Tipografia"))
             Assert.DoesNotContain("Cartiera Rossi S.r.l.", s.Html)
             Assert.Contains("Tipografia Bianchi S.p.A.", s.Html)
+            ' Customers (or suppliers) for the invoice pages.
+            s.GetPage("Lista.aspx?Tipo=C&Chiamante=Qualifica&sRet=txtb")
+            Assert.Contains(">Cliente<", s.Html)
+            s.Post("button", Site.Values("txtb", ""))
+            Assert.Contains("Libreria Verdi S.n.c.", s.Html)
         End Using
     End Sub
 

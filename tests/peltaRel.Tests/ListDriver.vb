@@ -89,7 +89,8 @@ Friend Module ListDriver
     ''' <summary>
     ''' Calls ShowList on the given configuration while a timer, inside the dialog's message loop, runs
     ''' the steps on the open FrmList and hands every other dialog to onDialog (which returns True when it
-    ''' dealt with it; any other dialog is closed). A FrmList left open after the steps is closed.
+    ''' dealt with it; any other dialog is closed). A FrmList left open after the steps is closed. With
+    ''' steps Nothing the list must not open; with steps it must.
     ''' </summary>
     Public Function ShowList(ByVal oList As ListNet.ClsListNet, ByVal oConfig As ConfigList.ClsConfigList, ByVal steps As Action(Of FrmList),
                              Optional ByVal onDialog As Func(Of Form, Boolean) = Nothing,
@@ -126,6 +127,7 @@ Friend Module ListDriver
                 If frm Is Nothing Then Exit Sub
                 bDone = True
                 Try
+                    If steps Is Nothing Then Throw New InvalidOperationException("the list opened")
                     steps(frm)
                 Catch ex As Exception
                     oError = ex
@@ -144,6 +146,7 @@ Friend Module ListDriver
             oDialogs.Dispose()
         End Try
         If oError IsNot Nothing Then Throw New Exception("Step failed: " & oError.Message, oError)
+        If steps IsNot Nothing AndAlso Not bDone Then Throw New Exception("The list did not open.")
         Return oResult
     End Function
 

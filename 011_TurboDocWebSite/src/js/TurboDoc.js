@@ -142,10 +142,14 @@ function clearTable(ev) {
         if (kv.length < 2 || kv[1] == '') continue;
         var f = byId(kv[1], window.parent);
         if (!f) continue;
-        var cella = tr.cells[0];   // a column that the list does not have: its first one, the code
+        // The column of that name, else one whose name begins with it (Denom: Denominazione), else the first (the code).
+        var nome = kv[0].toLowerCase(), cella = null, simile = null;
         for (var c = 0; c < tr.cells.length; c++) {
-            if (tr.cells[c].title.toLowerCase() == kv[0].toLowerCase()) { cella = tr.cells[c]; break; }
+            var t = tr.cells[c].title.toLowerCase();
+            if (t == nome) { cella = tr.cells[c]; break; }
+            if (!simile && nome != '' && t.indexOf(nome) == 0) simile = tr.cells[c];
         }
+        cella = cella || simile || tr.cells[0];
         if (cella) f.value = (cella.textContent || cella.innerText).replace(/^\s+|\s+$/g, '');
     }
     var close = byId('Button3', window.parent);
