@@ -480,7 +480,7 @@ Namespace BaseGrid
             If iShown < 0 Then Exit Sub
             Dim c As Integer = If(iCol >= 0 AndAlso iCol < InnerGrid.Columns.Count AndAlso InnerGrid.Columns(iCol).Visible, iCol, FirstVisibleColumn())
             If c < 0 Then Exit Sub
-            iCol = c
+            If iCol < 0 OrElse iCol >= InnerGrid.Columns.Count Then iCol = c
             If InnerGrid.CurrentCell IsNot Nothing AndAlso InnerGrid.CurrentCell.RowIndex = iShown AndAlso InnerGrid.CurrentCell.ColumnIndex = c Then Exit Sub
             bSync = True
             Try
@@ -591,7 +591,6 @@ Namespace BaseGrid
 
         Public Property Col As Integer
             Get
-                If InnerGrid.CurrentCell IsNot Nothing AndAlso Not bSync Then Return InnerGrid.CurrentCell.ColumnIndex
                 Return iCol
             End Get
             Set(ByVal value As Integer)

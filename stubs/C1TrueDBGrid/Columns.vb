@@ -85,6 +85,7 @@ Public Class C1DataColumn
     ''' <summary>Value of this column on the current row.</summary>
     Public Property Value As Object
         Get
+            If Grid.Row < 0 OrElse Grid.Row >= Grid.RowCount Then Return Nothing
             Return Grid.Item(Grid.Row, Grid.Columns.IndexOf(Me))
         End Get
         Set(ByVal v As Object)
