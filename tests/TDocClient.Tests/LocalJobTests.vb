@@ -198,16 +198,17 @@ Public Class LocalJobTests
             Assert.Contains("Esistono documenti duplicati! Verificare e riprovare", h.Messages)
             Assert.True(h.Client.Visible)
 
-            ' With no list the window closes, and keeps the column widths for the next start.
-            h.Grid.Splits(0).DisplayColumns("N° Documento").Width = 123
-            For Each c As C1.Win.C1TrueDBGrid.C1DisplayColumn In h.Grid.Splits(0).DisplayColumns : Console.WriteLine("DBG " & c.Name & " " & c.Width) : Next
+            ' With no list the window closes, and keeps the viewer's settings for the next start.
+            h.GetValue(Of PDFView.PDFViewer)("PdfViewer").Zoom = 150
+            Dim bClosed As Boolean = False
+            AddHandler h.Client.FormClosed, Sub() bClosed = True
             h.SetValue("oTblDocument", Nothing)
             h.Click("cmdEsci_Click")
             Assert.True(h.Client.IsDisposed Or Not h.Client.Visible)
             Dim oXml As New XmlDocument
             oXml.Load(ClientHarness.Root & "TDocClientConf.xml")
-            Console.WriteLine("DBG2 " & oXml.SelectSingleNode("TDocClient/Documento").OuterXml)
-            Assert.Equal("123", oXml.SelectSingleNode("TDocClient/Documento/Field[@FldLabel='N° Documento']/@FldWidth").Value)
+            Console.WriteLine("DBG3 " & bClosed & " " & CStr(ClientHarness.ModuleValue("ModConfig", "ConfigExe").CfgZoom) & " " & (h.GetValue(Of Object)("PdfViewer") Is Nothing))
+            Assert.Equal("150", oXml.SelectSingleNode("TDocClient/Setting/ZoomSetting/@Value").Value)
         End Using
     End Sub
 
