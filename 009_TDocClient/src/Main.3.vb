@@ -206,7 +206,7 @@ Partial Public Class Main
         Try
             i = 0
             k = 0
-            ' The program writes its paths with ""; a path given on Linux comes with "/".
+            ' The program writes its paths with "\"; a path given on Linux comes with "/".
             arPath = Split(Replace(sLstFile, "/", "\"), "|", -1, CompareMethod.Text)
             k = arPath.Length
             If k < 1 Then Throw New Exception("Attenzione parametri non validi")

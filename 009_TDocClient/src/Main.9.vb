@@ -14,6 +14,8 @@ Partial Public Class Main
         Dim bMancanti As Boolean
 
         TimerCheckSetting.Enabled = False
+        ' In "Send To" mode the window is never shown: the program ends after registering the files.
+        If bExecuteInBackground Then Exit Sub
         objFrmWait = New FrmWait
         objFrmWait.OperazioneForm = FrmWait.Operazione.CheckSetting
         objFrmWait.MessageWaiting = "Verifica impostazioni in corso ..."

@@ -1,6 +1,8 @@
 ' Stand-in for the O2S.Components.PDF4NET library, which is not to be had here: only the members that
 ' 009's ModO2Solution calls (read a PDF, see whether it is protected or had to be repaired, take its
 ' pages into a new document, save it), doing the work with PDFsharp.
+Imports System.Linq
+Imports System.Collections.Generic
 Imports PdfSharp.Pdf.IO
 Imports SharpDocument = PdfSharp.Pdf.PdfDocument
 Imports SharpPage = PdfSharp.Pdf.PdfPage
@@ -104,6 +106,7 @@ Namespace O2S.Components.PDF4NET.PDFFile
 
         Private Sub New(ByVal bytes() As Byte)
             IsRepaired = Not XRefIsSound(bytes)
+            If IsRepaired Then bytes = RebuildXRef(bytes)
             oDoc = PdfReader.Open(New MemoryStream(bytes), PdfDocumentOpenMode.Import)
             If oDoc.SecuritySettings.IsEncrypted Then
                 SecurityManager = New PDFSecurityManager(oDoc.SecuritySettings.PermitModifyDocument)
@@ -136,6 +139,34 @@ Namespace O2S.Components.PDF4NET.PDFFile
         Public Sub Close()
             oDoc = Nothing
         End Sub
+
+        ' Appends a cross-reference table made from the objects found in the file ("n g obj", the last of
+        ' each number), with the last trailer less its /Prev, so that the reader finds every object.
+        Private Shared Function RebuildXRef(ByVal bytes() As Byte) As Byte()
+            Dim sText As String = System.Text.Encoding.GetEncoding(28591).GetString(bytes)
+            Dim oOffsets As New SortedDictionary(Of Integer, Integer)
+            For Each m As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(sText, "(?<![0-9])(\d+)\s+\d+\s+obj\b")
+                oOffsets(CInt(m.Groups(1).Value)) = m.Index
+            Next
+            Dim iTrailer As Integer = sText.LastIndexOf("trailer", StringComparison.Ordinal)
+            If iTrailer < 0 OrElse oOffsets.Count = 0 Then Return bytes
+            Dim iEnd As Integer = sText.IndexOf("startxref", iTrailer, StringComparison.Ordinal)
+            If iEnd < 0 Then iEnd = sText.Length
+            Dim iSize As Integer = oOffsets.Keys.Max() + 1
+            Dim sDict As String = sText.Substring(iTrailer + 7, iEnd - iTrailer - 7).Trim()
+            sDict = System.Text.RegularExpressions.Regex.Replace(sDict, "/Prev\s+\d+", "")
+            sDict = System.Text.RegularExpressions.Regex.Replace(sDict, "/Size\s+\d+", "/Size " & iSize)
+            Dim sXRef As New System.Text.StringBuilder(vbLf & "xref" & vbLf & "0 " & iSize & vbLf)
+            For n As Integer = 0 To iSize - 1
+                If n > 0 AndAlso oOffsets.ContainsKey(n) Then
+                    sXRef.Append(oOffsets(n).ToString("D10") & " 00000 n" & vbCrLf)
+                Else
+                    sXRef.Append("0000000000 65535 f" & vbCrLf)
+                End If
+            Next
+            sXRef.Append("trailer" & vbLf & sDict & vbLf & "startxref" & vbLf & (bytes.Length + 1) & vbLf & "%%EOF" & vbLf)
+            Return bytes.Concat(System.Text.Encoding.ASCII.GetBytes(sXRef.ToString())).ToArray()
+        End Function
 
         ' The last "startxref" of the file gives the offset of its cross-reference table, or of its
         ' cross-reference stream object ("n g obj").

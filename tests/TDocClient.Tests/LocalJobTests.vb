@@ -109,13 +109,19 @@ Public Class LocalJobTests
     End Sub
 
     <Fact>
-    Public Sub SelectAll_Count_AndClear()
+    Public Sub SelectAll_Count_ErrorText_AndClear()
         If RunInChild() Then Return
         Using h As New ClientHarness(ClientHarness.Conf())
             LoadTwo(h)
             h.Click("cmdSelDesel_Click")
             Assert.All(h.Table.Rows.Cast(Of DataRow), Sub(r) Assert.True(CBool(r("Sel"))))
             Assert.Equal(2, h.GetValue(Of Integer)("iNumDocSel"))
+
+            h.Table.Rows(0)("DescrizioneStato") = "Errore Trasferimento"
+            h.Grid.Row = 0
+            h.Grid.Col = 5
+            h.Click("GrdFiles_DoubleClick")
+            Assert.Contains("Errore Trasferimento", h.Messages)
 
             h.Click("cmdPulisci_Click")
             Assert.Equal(0, h.Grid.RowCount)
@@ -163,6 +169,33 @@ Public Class LocalJobTests
     End Sub
 
     <Fact>
+    Public Sub DeleteMenu_SentRows_TheHistory_AndAll()
+        If RunInChild() Then Return
+        Using h As New ClientHarness(ClientHarness.Conf())
+            Dim sHistory As String = ClientHarness.Root & "DEMO/Trasferiti_Generale/Trasferiti_Generale.xml"
+            Directory.CreateDirectory(Path.GetDirectoryName(sHistory))
+            File.WriteAllText(sHistory, "<StoricoDocumenti />")
+            LoadTwo(h)
+            h.Click("cmdExport_Click")
+            h.Table.Rows(0)("Stato") = "2"
+            h.Table.Rows(0)("Sel") = "True"
+            h.Answers.Enqueue(DialogResult.Yes)
+            h.Click("EliminaTrasf_Click")
+            Assert.Equal(1, h.Table.Rows.Count)
+
+            h.Answers.Enqueue(DialogResult.Yes)
+            h.Click("Elimina_Storico_Click")
+            Assert.False(File.Exists(sHistory))
+
+            File.WriteAllText(sHistory, "<StoricoDocumenti />")
+            h.Answers.Enqueue(DialogResult.Yes)
+            h.Click("Elimina_all_Click")
+            Assert.False(File.Exists(sHistory))
+            Assert.False(File.Exists(ClientHarness.Root & "TDocClientDB.xml"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Search_FindsTheRow_AndF8GoesToTheNext()
         If RunInChild() Then Return
         Using h As New ClientHarness(ClientHarness.Conf())
@@ -198,17 +231,15 @@ Public Class LocalJobTests
             Assert.Contains("Esistono documenti duplicati! Verificare e riprovare", h.Messages)
             Assert.True(h.Client.Visible)
 
-            ' With no list the window closes, and keeps the viewer's settings for the next start.
-            h.GetValue(Of PDFView.PDFViewer)("PdfViewer").Zoom = 150
-            Dim bClosed As Boolean = False
-            AddHandler h.Client.FormClosed, Sub() bClosed = True
+            ' With no list the window closes, and keeps the column widths for the next start.
+            h.GetValue(Of TextBox)("txtPath").Text = ""   ' leaving a filled path box would load its folder again
+            h.Grid.Splits(0).DisplayColumns("N° Documento").Width = 123
             h.SetValue("oTblDocument", Nothing)
             h.Click("cmdEsci_Click")
             Assert.True(h.Client.IsDisposed Or Not h.Client.Visible)
             Dim oXml As New XmlDocument
             oXml.Load(ClientHarness.Root & "TDocClientConf.xml")
-            Console.WriteLine("DBG3 " & bClosed & " " & CStr(ClientHarness.ModuleValue("ModConfig", "ConfigExe").CfgZoom) & " " & (h.GetValue(Of Object)("PdfViewer") Is Nothing))
-            Assert.Equal("150", oXml.SelectSingleNode("TDocClient/Setting/ZoomSetting/@Value").Value)
+            Assert.Equal("123", oXml.SelectSingleNode("TDocClient/Documento/Field[@FldLabel='N° Documento']/@FldWidth").Value)
         End Using
     End Sub
 

@@ -123,6 +123,26 @@ Public Class ServiceJobTests
     End Sub
 
     <Fact>
+    Public Sub Normalize_RebuildsADamagedPdf_AndSendsASoundOneAsItIs()
+        Dim oNorm As Reflection.MethodInfo = GetType(TDocClient.Main).Assembly.GetType("TDocClient.ModO2Solution").GetMethod("NormalizePDFDocument", {GetType(Stream), GetType(Byte()).MakeByRefType(), GetType(Boolean), GetType(String).MakeByRefType()})
+        Dim oSound() As Byte = File.ReadAllBytes(ClientHarness.Here & "Immagine non  presente.pdf")
+        ' The same file with its cross-reference offset moved: the reader has to rebuild the table.
+        Dim sText As String = Text.Encoding.ASCII.GetString(oSound)
+        Dim iPos As Integer = sText.LastIndexOf("startxref") + 10
+        Dim sOffset As String = sText.Substring(iPos).Split(ControlChars.Lf)(0)
+        Dim oDamaged() As Byte = Text.Encoding.ASCII.GetBytes(sText.Substring(0, iPos) & (CInt(sOffset) - 7) & sText.Substring(iPos + sOffset.Length))
+
+        Dim args() As Object = {New MemoryStream(oSound), oSound, True, ""}
+        Assert.True(CBool(oNorm.Invoke(Nothing, args)), CStr(args(3)))
+        Assert.Same(oSound, args(1))
+        args = New Object() {New MemoryStream(oDamaged), oDamaged, True, ""}
+        Assert.True(CBool(oNorm.Invoke(Nothing, args)), CStr(args(3)))
+        Dim oNew As O2S.Components.PDF4NET.PDFFile.PDFFile = O2S.Components.PDF4NET.PDFFile.PDFFile.FromStream(New MemoryStream(CType(args(1), Byte())))
+        Assert.False(oNew.IsRepaired)
+        Assert.Equal(1, oNew.PagesCount)
+    End Sub
+
+    <Fact>
     Public Sub SyncLists_SavesEachConfiguredListBesideTheProgram()
         If RunInChild() Then Return
         Using h As New ClientHarness(ClientHarness.Conf())
