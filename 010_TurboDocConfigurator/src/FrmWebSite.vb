@@ -348,7 +348,8 @@ Public Class FrmWebSite
 
     Private Sub lblLinkSito_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblLinkSito.LinkClicked
 
-        Process.Start(lblLinkSito.Text, "open")
+        ' Mono hands no link to the desktop: xdg-open opens it there.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", lblLinkSito.Text) Else Process.Start(lblLinkSito.Text, "open")
 
     End Sub
 

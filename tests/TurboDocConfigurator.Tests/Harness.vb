@@ -110,6 +110,13 @@ Friend Module Harness
         Return frm
     End Function
 
+    ''' <summary>Job 2 on the root site as job 1 makes it: the messages it gives.</summary>
+    Public Function InstallSite(ByVal sAlias As String) As List(Of String)
+        CreateRootSite()
+        Dim frm As FrmWebSite = NewSiteForm(sAlias)
+        Return Messages(frm, Sub() Click(frm.cmdConferma))
+    End Function
+
     ''' <summary>The root site as job 1 makes it.</summary>
     Public Sub CreateRootSite()
         Assert.True(CreateWebSite(RootSite.NomeSito, RootSite.PathSito, RootSite.Server, RootSite.Porta))

@@ -29,11 +29,7 @@ Public Class JobTests
     <Fact>
     Public Sub NewSite_CopiesTheBasesRegistersTheirFoldersAndWritesTheKeys()
         Dim sRoot As String = NewRoot()
-        CreateRootSite()
-        Dim frm As FrmWebSite = NewSiteForm("Docs")
-        Dim lMsg = Messages(frm, Sub() Click(frm.cmdConferma))
-
-        Assert.Equal({"Sito Web 'Docs' installato correttamente."}, lMsg)
+        Assert.Equal({"Sito Web 'Docs' installato correttamente."}, InstallSite("Docs"))
         Assert.True(File.Exists(Path.Combine(sRoot, "www", "Docs", "bin", "App.dll")))
         Assert.True(File.Exists(Path.Combine(sRoot, "www", "DocsService", "Service.asmx")))
         Dim oIIS = Metabase()
@@ -49,9 +45,7 @@ Public Class JobTests
     <Fact>
     Public Sub MainForm_ListsTheSitesOfTheRootSite()
         NewRoot()
-        CreateRootSite()
-        Dim frmNew As FrmWebSite = NewSiteForm("Docs")
-        Messages(frmNew, Sub() Click(frmNew.cmdConferma))
+        InstallSite("Docs")
 
         Dim frm As New FrmMain
         frm.Show()
@@ -62,9 +56,7 @@ Public Class JobTests
     <Fact>
     Public Sub EditSite_ReadsTheServiceConfigAndInstallsAgain()
         Dim sRoot As String = NewRoot()
-        CreateRootSite()
-        Dim frmNew As FrmWebSite = NewSiteForm("Docs")
-        Messages(frmNew, Sub() Click(frmNew.cmdConferma))
+        InstallSite("Docs")
 
         Dim frm As New FrmWebSite With {.StatoForm = "V", .SitoWeb = "Docs"}
         frm.Show()
