@@ -2,7 +2,7 @@ Imports TurboDocConfigurator
 
 ''' <summary>
 ''' Each test gets its own folder: the IIS metabase file ($TURBODOC_IIS), the SQL server folder
-''' ($TURBODOC_SQLDATA, server "localhost"), the sites' root and two small base folders, and a
+''' ($TURBODOC_SQLDATA, server "localhost"), the sites' root and two small base folders (with the Web.config that 011 and 004 ship), and a
 ''' Config.xml that names them. The forms run in this process, so the tests run one at a time.
 ''' </summary>
 Friend Module Harness
@@ -14,8 +14,8 @@ Friend Module Harness
         Directory.CreateDirectory(Path.Combine(sRoot, "sql", "localhost"))
         Environment.SetEnvironmentVariable("TURBODOC_IIS", Path.Combine(sRoot, "metabase.xml"))
         Environment.SetEnvironmentVariable("TURBODOC_SQLDATA", Path.Combine(sRoot, "sql"))
-        WriteBase(Path.Combine(sRoot, "base", "site"), "Default.aspx", "UrlService", "UserService", "PasswordService")
-        WriteBase(Path.Combine(sRoot, "base", "service"), "Service.asmx", "UserService", "PasswordService", "ServerConnection", "UsernameConnection", "PasswordConnection")
+        WriteBase(Path.Combine(sRoot, "base", "site"), "Default.aspx", "011_TurboDocWebSite")
+        WriteBase(Path.Combine(sRoot, "base", "service"), "Service.asmx", "004_TurboDocService")
 
         CreateConfigFile()
         RootSite.NomeSito = "TurboDocWeb"
@@ -30,12 +30,13 @@ Friend Module Harness
         Return sRoot
     End Function
 
-    Private Sub WriteBase(ByVal sDir As String, ByVal sPage As String, ByVal ParamArray sKeys() As String)
+    ''' <summary>A small base folder with the Web.config that the part (011 or 004) ships.</summary>
+    Private Sub WriteBase(ByVal sDir As String, ByVal sPage As String, ByVal sPart As String)
         Directory.CreateDirectory(Path.Combine(sDir, "bin"))
         File.WriteAllText(Path.Combine(sDir, sPage), "<%@ Page %>")
         File.WriteAllText(Path.Combine(sDir, "bin", "App.dll"), "dll")
-        File.WriteAllText(Path.Combine(sDir, "Web.config"), "<configuration><appSettings>" &
-            String.Concat(sKeys.Select(Function(k) "<add key=""" & k & """ value=""old"" />")) & "</appSettings></configuration>")
+        Dim sRepo As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", ".."))
+        File.Copy(Path.Combine(sRepo, sPart, "src", "Web.config"), Path.Combine(sDir, "Web.config"))
     End Sub
 
     ''' <summary>The appSettings of a Web.config as key -> value.</summary>
