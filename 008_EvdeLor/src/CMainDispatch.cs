@@ -343,9 +343,13 @@ namespace EvdeLor
                     }
                     if (bOpenFile)
                     {
-                        // The file is opened with its shell association, and only when it actually
-                        // exists after the export.
-                        if (File.Exists(sNomeFileExport)) Process.Start(sNomeFileExport);
+                        // The file is opened with its shell association (xdg-open on Linux, where Mono
+                        // hands no data file to the desktop), and only when it exists after the export.
+                        if (File.Exists(sNomeFileExport))
+                        {
+                            if (Environment.OSVersion.Platform == PlatformID.Unix) Process.Start("xdg-open", "\"" + sNomeFileExport + "\"");
+                            else Process.Start(sNomeFileExport);
+                        }
                     }
                 }
                 else

@@ -40,9 +40,7 @@ namespace EvdeLorHost
                 bSaveAS: job == "SALVA",
                 bExport: job != "STAMPA",
                 sExportTO: job,
-                // Mono on Linux cannot hand a document to its viewer (Process.Start of a data file fails
-                // with "Access denied"), so the exported file is opened only on Windows.
-                bOpenFile: Environment.OSVersion.Platform != PlatformID.Unix);
+                bOpenFile: true);
             dispatch.Dispose();
             Console.WriteLine(ok ? "OK " + sError : "ERRORE: " + sError);
             return ok ? 0 : 1;
