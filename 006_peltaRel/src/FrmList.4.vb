@@ -544,7 +544,7 @@ Partial Public Class FrmList
                 If FileExists(sFilePreUpload) Then
                     If MsgBox_EX("Esportazione eseguita con successo." & vbCrLf & sNameFile & vbCrLf & "Aprire il percorso del file?", vbYesNo + vbInformation, "") = MsgBoxResult.Yes Then
                         Try
-                            Process.Start(GetPathFile(sFilePreUpload, False), "open")
+                            ApriConShell(GetPathFile(sFilePreUpload, False))
                         Catch ex As Exception
                         End Try
                     End If

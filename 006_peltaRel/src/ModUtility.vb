@@ -365,6 +365,15 @@ L0:
         Return IsDBNull(oValue)
     End Function
 
+    ''' <summary>
+    ''' Opens a file or folder with the desktop's program for it: the shell's "open" on Windows,
+    ''' xdg-open elsewhere (Mono hands no document to the desktop), with the path written with "/".
+    ''' </summary>
+    Public Function ApriConShell(ByVal sPath As String) As Process
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Return Process.Start("xdg-open", """" & sPath.Replace("\", "/") & """")
+        Return Process.Start(sPath, "open")
+    End Function
+
     Public Function GetPathFile(ByVal sNomeFile As String, Optional ByVal bCheckExistsFile As Boolean = False) As String
         Try
             GetPathFile = ""

@@ -63,13 +63,4 @@ Module ModErrorLog
         End If
     End Sub
 
-    ''' <summary>
-    ''' Opens a file or folder with the desktop's program for it: the shell's "open" on Windows,
-    ''' xdg-open elsewhere (Mono hands no document to the desktop), with the path written with "/".
-    ''' </summary>
-    Public Function ApriConShell(ByVal sPath As String) As Process
-        If Environment.OSVersion.Platform = PlatformID.Unix Then Return Process.Start("xdg-open", """" & sPath.Replace("\", "/") & """")
-        Return Process.Start(sPath, "open")
-    End Function
-
 End Module
