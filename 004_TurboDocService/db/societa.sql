@@ -70,7 +70,7 @@ INSERT INTO Clienti (CodCli, Denom, Piva) VALUES ('C001', 'Libreria Verdi S.n.c.
 INSERT INTO StrutCont (LenMastro, LenConto, LenSconto) VALUES (2, 2, 4);
 INSERT INTO Conti (CodCto, Descrizione) VALUES ('01010001', 'Cassa'), ('04010001', 'Fornitori diversi');
 INSERT INTO Lists (ID, LayoutID, Caption, RetNumber, SQL, TipoList, InComune, Standard, AttivaWeb, NomeTab)
-  VALUES (1, 1, 'Fornitori', 0, 'SELECT CodFor AS Codice, Denom AS Denominazione, Piva FROM Fornito', 'T', 0, 1, 1, 'Fornito'),
-         (2, 1, 'Causali', 0, 'SELECT Codice, Descrizione FROM LSTTMP2', 'K', 0, 1, 1, 'LSTTMP2');
+  VALUES (1, 0, 'Fornitori', 0, 'SELECT CodFor AS Codice, Denom AS Denominazione, Piva FROM Fornito', 'T', 0, 1, 1, 'Fornito'),
+         (2, 0, 'Causali', 0, 'SELECT Codice, Descrizione FROM LSTTMP2', 'K', 0, 1, 1, 'LSTTMP2');
 INSERT INTO ListOrders (ListID, Caption, Type, SQLOrder) VALUES (1, 'Codice', 0, 'CodFor'), (2, 'Codice', 0, 'Codice');
 INSERT INTO LSTTMP2 (Codice, Descrizione) VALUES ('ACQ', 'Acquisto merci'), ('SRV', 'Servizi');

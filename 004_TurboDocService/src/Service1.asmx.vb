@@ -1291,7 +1291,7 @@ Public Class Service
             'AUTENTICAZIONE USER
             AuthenticationUser()
 
-            Return ""
+            Return Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString()
         Catch ex As Exception
             sError = ex.Message
             Return ""

@@ -106,13 +106,13 @@ Module ModUtility
 #End Region
 
   ''' <summary>
-  ''' Returns the text after the last backslash. "C:\Doc\Fatture" gives "Fatture", a trailing "\"
-  ''' gives "", and a path with no backslash comes back whole.
+  ''' Returns the text after the last backslash or slash. "C:\Doc\Fatture" gives "Fatture", a trailing "\"
+  ''' gives "", and a path with neither comes back whole.
   ''' </summary>
   Public Function GetDirName(ByVal Dir As String) As String
     ' Prende il nome del percorso
 
-    GetDirName = Dir.Remove(0, Dir.LastIndexOf("\") + 1)
+    GetDirName = Dir.Remove(0, Dir.LastIndexOfAny({"\"c, "/"c}) + 1)
   End Function
 
 #Region "tipo di conversioni"

@@ -184,6 +184,8 @@ Partial Public Class ClsTurboDoc
 
         Dim sFiltroCampo As String
         Dim sWhereDato As String
+        Dim iTypeValue As Integer
+        Dim sTabella As String
 
         'Gestione strutture con sezioni
 
@@ -204,11 +206,13 @@ Partial Public Class ClsTurboDoc
                     sCampoVideo = vStrut(p).LabelCampo
                 End If
                 If sFiltroCampo <> "" AndAlso (sFiltroCampo <> Chr(34)) AndAlso (sFiltroCampo <> "''") Then
+                    iTypeValue = TipoValoreCampo(sCampoDoc, iTypeValue)
+                    sTabella = IIf(sCampoDoc.ToLower Like "dato#" Or sCampoDoc.ToLower Like "lista#", "Dati.", "D.")
                     If InStr(sFiltroCampo, "<", CompareMethod.Text) > 0 Or InStr(sFiltroCampo, ">", CompareMethod.Text) > 0 Then
-                        sWhereDato = AnalizzaFiltroCampo("D." & sCampoDoc, Replace(sFiltroCampo, "'", ""), 1)
+                        sWhereDato = AnalizzaFiltroCampo(sTabella & sCampoDoc, Replace(sFiltroCampo, "'", ""), iTypeValue)
                         sWhereCampo = IIf(sWhereCampo <> "", sWhereCampo & " AND ", "") & sWhereDato
                     Else
-                        sWhereDato = AnalizzaFiltroCampo("D." & sCampoDoc, sFiltroCampo, 3)
+                        sWhereDato = AnalizzaFiltroCampo(sTabella & sCampoDoc, sFiltroCampo, iTypeValue)
                         sWhereCampo = IIf(sWhereCampo <> "", sWhereCampo & " AND ", "") & sWhereDato
                     End If
                 End If

@@ -55,24 +55,17 @@ Partial Public Class ClsTurboDoc
                     sNomeCampoDb = strucC(i).CampoDB 'il campo db dove effettuare la ricerca
                     sValoreRic = strucC(i).TextRic
                     If sValoreRic <> "" Then
-                        ' iTypeValue is not reset between fields, so a field name outside these
-                        ' cases keeps the type of the last matched field, or 0 before any match.
-                        Select Case sNomeCampoDb.ToLower
-                            Case "numprot", "numdoc"
-                                iTypeValue = 3
-                            Case "dataprot", "datadoc"
-                                iTypeValue = 2
-                            Case "campokey1", "campokey2", "campokey3", "campokey4", "campokey5", "campokey6", "campokey7", "campokey8", "campokey9", "oggetto"
-                                iTypeValue = 1
-                        End Select
+                        iTypeValue = TipoValoreCampo(sNomeCampoDb, iTypeValue)
+                        ' The additional-data fields are columns of Dati, joined as DA.
+                        Dim sTabella As String = IIf(sNomeCampoDb.ToLower Like "dato#" Or sNomeCampoDb.ToLower Like "lista#", "DA.", "D.")
                         ' With a comparison sign in the value, single quotes are removed here
                         ' rather than being kept as doubled quotes.
                         If InStr(sValoreRic, "<", CompareMethod.Text) > 0 Or InStr(sValoreRic, ">", CompareMethod.Text) > 0 Then
-                            strWhereTemp = AnalizzaFiltroCampo("D." & sNomeCampoDb, Replace(sValoreRic, "'", ""), iTypeValue)
+                            strWhereTemp = AnalizzaFiltroCampo(sTabella & sNomeCampoDb, Replace(sValoreRic, "'", ""), iTypeValue)
                             ' Filters on different fields are joined with AND.
                             stringWhere = IIf(stringWhere <> "", stringWhere & " AND ", "") & strWhereTemp
                         Else
-                            strWhereTemp = AnalizzaFiltroCampo("D." & sNomeCampoDb, sValoreRic, iTypeValue)
+                            strWhereTemp = AnalizzaFiltroCampo(sTabella & sNomeCampoDb, sValoreRic, iTypeValue)
                             stringWhere = IIf(stringWhere <> "", stringWhere & " AND ", "") & strWhereTemp
                         End If
                     End If
@@ -389,6 +382,21 @@ Partial Public Class ClsTurboDoc
     End Function
 
     '-----------------------------------------------------------------------------------
+    ' The value type of a field's filter, as Ricerca and RicercaToFile hand it to AnalizzaFiltroCampo.
+    ' iTypeValue is not reset between fields, so a field name outside these
+    ' cases keeps the type of the last matched field, or 0 before any match.
+    Private Function TipoValoreCampo(ByVal sNomeCampoDb As String, ByVal iTypeValue As Integer) As Integer
+        Select Case sNomeCampoDb.ToLower
+            Case "numprot", "numdoc"
+                iTypeValue = 3
+            Case "dataprot", "datadoc"
+                iTypeValue = 2
+            Case "campokey1", "campokey2", "campokey3", "campokey4", "campokey5", "campokey6", "campokey7", "campokey8", "campokey9", "oggetto"
+                iTypeValue = 1
+        End Select
+        Return iTypeValue
+    End Function
+
     Private Function AnalizzaFiltroCampo(ByVal sNomeCampo As String, ByVal sValueCampo As String, ByVal iType As Integer) As String
         Dim arrValue() As String
         Dim j As Integer

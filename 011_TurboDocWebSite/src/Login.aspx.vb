@@ -34,7 +34,7 @@ Public Class Login
                 Case "/DOLOGOUT.ASPX"
                     Response.Redirect("Default.aspx")
                 Case Else
-                    Server.Transfer("SessionEnded.htm")
+                    Response.Redirect("SessionEnded.htm")
                     Response.End()
                     Return False
             End Select

@@ -34,7 +34,7 @@ Module Program
     Private Function NewConfig(ByVal bMulti As Boolean) As ConfigList.ClsConfigList
         Dim oParam As New StrList.ClsList
         oParam.NumberList = 1
-        oParam.LayoutID = 1
+        oParam.LayoutID = 0
         oParam.OptionalReturnField = "1"
         Dim oConfig As New ConfigList.ClsConfigList
         oConfig.ListType = ConfigList.ClsConfigList.TypeList.Standard

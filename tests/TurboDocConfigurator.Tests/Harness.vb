@@ -2,7 +2,7 @@ Imports TurboDocConfigurator
 
 ''' <summary>
 ''' Each test gets its own folder: the IIS metabase file ($TURBODOC_IIS), the SQL server folder
-''' ($TURBODOC_SQLDATA, server "localhost"), the sites' root and two small base folders (with the Web.config that 011 and 004 ship), and a
+''' ($TURBODOC_SQLDATA, server "localhost"), the sites' root and two small base folders (with the Web.config that 011 and 004 ship, and a nested folder), and a
 ''' Config.xml that names them. The forms run in this process, so the tests run one at a time.
 ''' </summary>
 Friend Module Harness
@@ -35,6 +35,8 @@ Friend Module Harness
         Directory.CreateDirectory(Path.Combine(sDir, "bin"))
         File.WriteAllText(Path.Combine(sDir, sPage), "<%@ Page %>")
         File.WriteAllText(Path.Combine(sDir, "bin", "App.dll"), "dll")
+        Directory.CreateDirectory(Path.Combine(sDir, "My", "Resources"))
+        File.WriteAllText(Path.Combine(sDir, "My", "Resources", "Logo.gif"), "gif")
         Dim sRepo As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", ".."))
         File.Copy(Path.Combine(sRepo, sPart, "src", "Web.config"), Path.Combine(sDir, "Web.config"))
     End Sub

@@ -32,6 +32,7 @@ Public Class JobTests
         Assert.Equal({"Sito Web 'Docs' installato correttamente."}, InstallSite("Docs"))
         Assert.True(File.Exists(Path.Combine(sRoot, "www", "Docs", "bin", "App.dll")))
         Assert.True(File.Exists(Path.Combine(sRoot, "www", "DocsService", "Service.asmx")))
+        Assert.True(File.Exists(Path.Combine(sRoot, "www", "Docs", "My", "Resources", "Logo.gif")))
         Dim oIIS = Metabase()
         Assert.Equal("IIsWebVirtualDir", oIIS("W3SVC/1/Root/Docs")("Class"))
         Assert.Equal("/LM/W3SVC/1/Root/DocsService", oIIS("W3SVC/1/Root/DocsService")("AppRoot"))

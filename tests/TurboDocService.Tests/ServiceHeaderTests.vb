@@ -28,7 +28,7 @@ Public Class ServiceHeaderTests
     Public Sub TestServiceAndGetVersionService()
         Dim sError As String = ""
         Assert.True(oService.TestService(sError))
-        Assert.Equal("", oService.GetVersionService(sError))
+        Assert.Equal("1.0.0.0", oService.GetVersionService(sError))
         Assert.Equal("", sError)
     End Sub
 

@@ -105,6 +105,9 @@ Public Class AccessTests
             Next
             oOther.GetPage("Visualizza.aspx")
             Assert.Equal("/SessionEnded.htm", oOther.Page)
+            ' The login page that forms login opens for another page tells it too.
+            oOther.GetPage("Login.aspx?ReturnUrl=%2fRicerca.aspx")
+            Assert.Equal("/SessionEnded.htm", oOther.Page)
             s.GetPage("DoLogout.aspx")
             s.GetPage("Main.aspx")
             Assert.Equal("/Login.aspx", s.Page)

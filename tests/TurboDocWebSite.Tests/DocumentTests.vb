@@ -37,9 +37,10 @@ Public Class DocumentTests
     <Fact>
     Public Sub ResultsSortPageAndExportAsCsv()
         Dim sTag = NewNum("CSV")
+        Dim sImporto = CStr(New Random().Next(100000, 999999))
         Using s = Site.Open()
-            s.Insert(sTag & "-B", Site.Pdf("b"), sTag)
-            s.Insert(sTag & "-A", Site.Pdf("a"), sTag)
+            s.Insert(sTag & "-B", Site.Pdf("b"), sTag, sImporto)
+            s.Insert(sTag & "-A", Site.Pdf("a"), sTag, sImporto)
             ' Free text as a phrase: both documents, also after a sort, which runs the search again.
             s.Search(Site.Values("Tabs$TabGrd$TxtRicFree", sTag, "Tabs$TabGrd$CboRicFree", "0"))
             Assert.Matches("Documenti Trovati per [^:<]*: 2<", s.Html)
@@ -52,7 +53,11 @@ Public Class DocumentTests
             ' A page past the last one shows the last.
             s.Post("", Site.Values("TxtPag", "7", "__EVENTTARGET", "TxtPag"))
             Assert.Matches("value=""1""[^>]*name=""TxtPag""", s.Html)
-            ' The export button sends the CSV of the results, and nothing after it.
+            ' A search on an additional-data field (Importo, a column of Dati).
+            s.Search(Site.Values("Tabs$TabDati$TXT_2_7", sImporto))
+            Assert.Matches("Documenti Trovati per [^:<]*: 2<", s.Html)
+            ' The export button sends the CSV of a date-filtered search's results, and nothing after it.
+            s.Search(Site.Values("Tabs$TabDati$TXT_2_7", "", "Tabs$TabGrd$TXT_1_3", "10/12/2026"))
             s.Post("CmdExportGriglia")
             Assert.Contains("ExportToFile.aspx", s.Html)
             Dim sType As String = ""

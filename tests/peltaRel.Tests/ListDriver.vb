@@ -8,9 +8,8 @@ Friend Module ListDriver
 
     ''' <summary>Rows added to the company database: a second layout of list 1, list 39 and accounts.</summary>
     Private Const EXTRA_SQL As String =
-        "INSERT INTO Lists (ID, LayoutID, Caption, RetNumber, SQL, Standard) VALUES (1, 0, 'Fornitori (base)', 0, 'SELECT CodFor AS Codice, Denom AS Denominazione, Piva FROM Fornito', 1);" &
         "INSERT INTO Lists (ID, LayoutID, Caption, RetNumber, SQL, Standard) VALUES (1, 2, 'Fornitori per nome', 0, 'SELECT CodFor AS Codice, Denom AS Denominazione FROM Fornito WHERE CodFor <> ''ZZZ''', 0);" &
-        "INSERT INTO Lists (ID, LayoutID, Caption, RetNumber, SQL, Standard) VALUES (39, 1, 'Piano dei conti', 0, 'SELECT CodCto AS Codice, Descrizione FROM Conti', 1);" &
+        "INSERT INTO Lists (ID, LayoutID, Caption, RetNumber, SQL, Standard) VALUES (39, 0, 'Piano dei conti', 0, 'SELECT CodCto AS Codice, Descrizione FROM Conti', 1);" &
         "INSERT INTO ListOrders (ListID, Caption, Type, SQLOrder) VALUES (39, 'Codice', 0, 'CodCto');" &
         "INSERT INTO Conti (CodCto, Descrizione) VALUES ('01000000', 'Attivita'), ('01010000', 'Cassa e banche'), ('01020000', 'Crediti'), ('01020001', 'Clienti Italia'), ('04000000', 'Debiti');"
 
@@ -57,7 +56,7 @@ Friend Module ListDriver
         Return oCon
     End Function
 
-    Public Function NewConfig(ByVal eType As ConfigList.ClsConfigList.TypeList, Optional ByVal iList As Integer = 1, Optional ByVal iLayout As Integer = 1) As ConfigList.ClsConfigList
+    Public Function NewConfig(ByVal eType As ConfigList.ClsConfigList.TypeList, Optional ByVal iList As Integer = 1, Optional ByVal iLayout As Integer = 0) As ConfigList.ClsConfigList
         Dim oParam As New StrList.ClsList
         oParam.NumberList = iList
         oParam.LayoutID = iLayout

@@ -231,7 +231,7 @@ Public Class ListJobsTests
                 ClickMenu(mnu.DropDownItems, "CmdElimina")
                 Assert.Equal(0, Query("SELECT SQL FROM Lists WHERE ID = 1 AND LayoutID = 3").Rows.Count)
                 Assert.Equal(0, CInt(cbo.SelectedValue))
-                Assert.Equal("Fornitori (base)", oConfig.ParamList.Caption)
+                Assert.Equal("Fornitori", oConfig.ParamList.Caption)
             End Sub,
             Function(f)
                 If TypeOf f Is FrmSaveListDialog Then
