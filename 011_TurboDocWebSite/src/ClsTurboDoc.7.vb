@@ -102,8 +102,9 @@ Partial Public Class ClsTurboDoc
             sSql = sSql & "campokey9='" & FormattaText(Apici(C2Str(vVettKey(9)))) & "',"
             sSql = sSql & "Oggetto='" & FormattaText(Apici(C2Str(vVettKey(TC_TD_KEY5)))) & "',"
             sSql = sSql & "DataUltMod=" & GetSQLDate(Now) & ","
-            sSql = sSql & "IdUteUltMod=" & iUserWebID & ","
-            sSql = sSql & "NoteDoc='" & Apici(C2Str(vVettKey(TC_TD_FLAGDUPKEY))) & "'"
+            sSql = sSql & "IdUteUltMod=" & iUserWebID
+            ' Notes handed in as Nothing (a form without a notes box) leave the stored notes and schedule as they are.
+            If vVettKey(TC_TD_FLAGDUPKEY) IsNot Nothing Then sSql = sSql & ",NoteDoc='" & Apici(C2Str(vVettKey(TC_TD_FLAGDUPKEY))) & "'"
             sSql = sSql & " WHERE ID = " & IdProt
 
             If Not oWsTurboDocs.WebService.ExecuteSql(oWsTurboDocs.auth, sDatabase, sSql, sErr) Then

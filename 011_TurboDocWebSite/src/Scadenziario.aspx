@@ -41,7 +41,7 @@
         <asp:TextBox ID="TxtImporto" runat="server" />
         <asp:Table ID="TableScad" runat="server" CssClass="griglia" />
         <asp:Button ID="BtnAddRow" runat="server" Text="Aggiungi riga" />
-        <asp:Button ID="cmdSalvaRiga" runat="server" Text="Salva riga" />
+        <asp:Button ID="cmdSalvaRiga" runat="server" Text="Salva riga" OnClientClick="return SalvaRigaManuale();" />
         <asp:TextBox ID="TxtRighe" runat="server" Visible="false" />
       </asp:Panel>
     </ContentTemplate></asp:UpdatePanel>

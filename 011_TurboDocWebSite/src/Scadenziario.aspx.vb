@@ -335,7 +335,7 @@ Public Class Scadenziario
 
     ''' <summary>
     ''' The type column is always read-only. Date and amount get a TextBox only when editcell is
-    ''' True.
+    ''' True, named by its row, so that what was typed reaches the row rebuilt on the postback.
     ''' </summary>
     Private Sub AddRigheTable(ByRef pp As Array, ByRef editcell As Boolean)
         Dim c As TableCell
@@ -362,7 +362,7 @@ Public Class Scadenziario
         If Not editcell Then
             c.Controls.Add(New LiteralControl(Server.HtmlEncode(CStr(pp(1)))))
         Else
-            c.Controls.Add(New TextBox With {.Text = CStr(pp(1))})
+            c.Controls.Add(New TextBox With {.ID = "ScadDt_" & TableScad.Rows.Count, .Text = CStr(pp(1))})
         End If
         r1.Cells.Add(c)
         c = Nothing
@@ -373,7 +373,7 @@ Public Class Scadenziario
         If Not editcell Then
             c.Controls.Add(New LiteralControl(Server.HtmlEncode(CStr(pp(2)))))
         Else
-            c.Controls.Add(New TextBox With {.Text = CStr(pp(2))})
+            c.Controls.Add(New TextBox With {.ID = "ScadImp_" & TableScad.Rows.Count, .Text = CStr(pp(2))})
         End If
         r1.Cells.Add(c)
         c = Nothing
@@ -397,6 +397,8 @@ Public Class Scadenziario
         ' Control IDs restart at 1 on each click. CInt throws on a non-numeric row count.
         For i = 1 To CInt(TxtRighe.Text)
             r1 = New TableRow
+            ' No state is kept for this row: the rows drawn in its place after "Salva riga" are of other controls.
+            r1.EnableViewState = False
             c = New TableCell()
             prova2 = New DropDownList
 
@@ -432,7 +434,7 @@ Public Class Scadenziario
             c.HorizontalAlign = HorizontalAlign.Right
 
             prova.ID = "TxtImp_" & i
-            prova.Attributes.Add("onblur", "return ValidateDate(this,this.form.name);")
+            prova.Attributes.Add("onblur", "return Validate(this,this.form.name,'Importo');")
             prova.ToolTip = "Importo - " & prova.ID
 
             c.Controls.Add(prova)
@@ -725,11 +727,13 @@ Public Class Scadenziario
         Dim VerOk As Boolean = True
         Dim TotImportoTab As Double = 0
         Dim cella2 As Object
+        Dim sImporto As String
 
         For Each cella2 In TableScad.Rows
-            ' An editable row holds its amount in the cell's text box.
-            If cella2.cells(2).Controls.Count > 0 AndAlso TypeOf cella2.cells(2).Controls(0) Is TextBox Then cella2.cells(2).text = cella2.cells(2).Controls(0).Text
-            If cella2.cells(2).text <> "" Then TotImportoTab = FormattaImporto(TotImportoTab + C2Dbl(cella2.cells(2).text))
+            ' An editable row holds its amount in the cell's text box, which stays on the page.
+            sImporto = cella2.cells(2).text
+            If cella2.cells(2).Controls.Count > 0 AndAlso TypeOf cella2.cells(2).Controls(0) Is TextBox Then sImporto = cella2.cells(2).Controls(0).Text
+            If sImporto <> "" Then TotImportoTab = FormattaImporto(TotImportoTab + C2Dbl(sImporto))
         Next
 
         ' The check compares formatted strings, so the document amount must be in the same format
@@ -755,23 +759,16 @@ Public Class Scadenziario
 
             If TxtCC.Text <> "" Then
                 CCdaSalvare = CCdaSalvare & SplitCC & FormattaCodice(TxtCC.Text)
-                ' The current code is prepended fresh. Removing the same token from the old
-                ' schedule stops it being written twice.
-                If sGenScad.Contains(SplitCC & FormattaCodice(TxtCC.Text)) Then sGenScad = sGenScad.Replace(SplitCC & FormattaCodice(TxtCC.Text), "")
             End If
             If TxtCM.Text <> "" Then
                 CCdaSalvare = CCdaSalvare & SplitCM & FormattaCodice(TxtCM.Text)
-                If sGenScad.Contains(SplitCM & FormattaCodice(TxtCM.Text)) Then sGenScad = sGenScad.Replace(SplitCM & FormattaCodice(TxtCM.Text), "")
             End If
 
-            ' Uses the same priority as Page_Load, so what is saved matches what was shown.
-            If sGenScad <> "" Then
-                CCdaSalvare = CCdaSalvare & sGenScad
-            ElseIf HFSca.Value <> "" Then
-                CCdaSalvare = CCdaSalvare & HFSca.Value
-            ElseIf TableScad.Rows.Count > 0 Then
-                CCdaSalvare = CCdaSalvare & leggiDaGridManuale()
-            End If
+            ' The schedule is saved as the rows show it: each row's type, date box and amount box.
+            For Each r As TableRow In TableScad.Rows
+                If r.Cells.Count > 2 AndAlso TypeOf r.Cells(1).Controls(0) Is TextBox Then CreaStringaScadenze(New String() {CType(r.Cells(0).Controls(0), LiteralControl).Text, CType(r.Cells(1).Controls(0), TextBox).Text, CType(r.Cells(2).Controls(0), TextBox).Text})
+            Next
+            CCdaSalvare = CCdaSalvare & sScad
 
             ' strTemp is still empty if joining fails, and that empty value is what Variazione
             ' receives.

@@ -13,6 +13,8 @@ Public Class WorkTests
         Try
         Using s = Site.Open()
             Dim id = s.Insert(sNum, Site.Pdf(sNum))
+            ' Notes and schedule that the edit form does not show (the type has no notes box).
+            Db.Execute("DEMOTDOC", "UPDATE DOCUMENTI SET NoteDoc=? WHERE ID=?", "Da pagare||@SCRB31/01/2027300,00|", id)
             s.Search(Site.Values("Tabs$TabGrd$TXT_0_2", sNum))
             s.Post("VAR_" & id & ".x")
             Assert.Contains("Variazione.aspx?SelDoc=Fattura di Acquisto&amp;Variazione=1&amp;IDDOC=" & id, s.Html)
@@ -21,6 +23,7 @@ Public Class WorkTests
             s.Post("CmdVaria", Site.Values("TXT_0_6", "Causale variata"))
             Assert.Contains("Variazione avvenuta correttamente", s.Html)
             Assert.Equal("Causale variata", CStr(Db.Value("DEMOTDOC", "SELECT campokey5 FROM DOCUMENTI WHERE ID=?", id)))
+            Assert.Equal("Da pagare||@SCRB31/01/2027300,00|", CStr(Db.Value("DEMOTDOC", "SELECT NoteDoc FROM DOCUMENTI WHERE ID=?", id)))
             Assert.Equal(sNum & ".pdf", CStr(Db.Value("DEMOTDOC", "SELECT NomeFileImg FROM DOCUMENTI WHERE ID=?", id)))
             Assert.Equal(Site.Pdf(sNum), s.GetBytes("Download.aspx?IDDocumento=" & id & "&ForzaDownload=1"))
             ' The version before the edit is in the history, under the document's own id.
@@ -45,6 +48,34 @@ Public Class WorkTests
             s.Post("BtnConfAll")
             Assert.Contains("Variazione avvenuta correttamente", s.Html)
             Assert.Equal("||@SCRB31/01/2027100,00|RB28/02/2027100,00|RB28/03/2027100,00|", CStr(Db.Value("DEMOTDOC", "SELECT NoteDoc FROM DOCUMENTI WHERE ID=?", id)))
+            ' Reopened, the instalments are boxes: a total that differs is refused and the boxes stay;
+            ' a date and two amounts changed, keeping the total, are saved.
+            s.Search(Site.Values("Tabs$TabGrd$TXT_0_2", sNum))
+            s.Post("SCA_" & id & ".x")
+            s.GetPage("Scadenziario.aspx?Soc=DEMOTDOC&SelDoc=Fattura%20di%20Acquisto&IDDocumento=" & id & "&Edit=True")
+            Assert.Contains("value=""28/03/2027"" name=""ScadDt_3""", s.Html)
+            s.Post("BtnConfAll", Site.Values("ScadImp_1", "50,00"))
+            Assert.Contains("Importo totale non corrispondente", s.Html)
+            Assert.Contains("value=""50,00"" name=""ScadImp_1""", s.Html)
+            s.Post("BtnConfAll", Site.Values("ScadDt_1", "15/02/2027", "ScadImp_2", "150,00"))
+            Assert.Contains("Variazione avvenuta correttamente", s.Html)
+            Assert.Equal("||@SCRB15/02/202750,00|RB28/02/2027150,00|RB28/03/2027100,00|", CStr(Db.Value("DEMOTDOC", "SELECT NoteDoc FROM DOCUMENTI WHERE ID=?", id)))
+            ' A row typed by hand on a document with no schedule: "Salva riga" parks what its script puts
+            ' in HFManualSca (type, date, amount), the grid shows it, "Conferma" saves it.
+            Dim sNum2 = NewNum("SCM")
+            Dim id2 = s.Insert(sNum2, Site.Pdf(sNum2), sImporto:="300,00")
+            s.Search(Site.Values("Tabs$TabGrd$TXT_0_2", sNum2))
+            s.Post("SCA_" & id2 & ".x")
+            s.GetPage("Scadenziario.aspx?Soc=DEMOTDOC&SelDoc=Fattura%20di%20Acquisto&IDDocumento=" & id2 & "&Edit=True")
+            s.Post("BtnAddRow")
+            Assert.Contains("onclick=""return SalvaRigaManuale();""", s.Html)
+            Assert.Matches("name=""TxtImp_1""[^>]*onblur=""return Validate\(this,this.form.name,&#39;Importo&#39;\);""", s.Html)
+            s.Post("cmdSalvaRiga", Site.Values("cb_1", "RD", "TxtDt_1", "05/03/2027", "TxtImp_1", "300,00", "HFManualSca", "RD05/03/2027300,00"))
+            Assert.Equal(1L, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM TmpScadFromWeb WHERE idDoc=?", CStr(id2))))
+            Assert.Contains("value=""05/03/2027"" name=""ScadDt_1""", s.Html)
+            s.Post("BtnConfAll")
+            Assert.Contains("Variazione avvenuta correttamente", s.Html)
+            Assert.Equal("||@SCRD05/03/2027300,00|", CStr(Db.Value("DEMOTDOC", "SELECT NoteDoc FROM DOCUMENTI WHERE ID=?", id2)))
         End Using
     End Sub
 

@@ -109,6 +109,14 @@ function Validate(ctrl, formName, label) {
     return true;
 }
 
+// Scadenziario: "Salva riga" hands the row typed by hand to HFManualSca as the page reads it:
+// the 2-character type, the date as dd/mm/yyyy, then the amount.
+function SalvaRigaManuale() {
+    var t = byId('cb_1'), d = byId('TxtDt_1'), i = byId('TxtImp_1');
+    if (t && d && i) byId('HFManualSca').value = t.value + d.value.replace(/\b(\d)\b/g, '0$1') + i.value;
+    return true;
+}
+
 // Lookup lists (List.aspx, Lista.aspx): a row is highlighted, chosen with a click and returned with a double click.
 function highlight(tr, on) {
     if (tr.className == 'selezionata') return;
