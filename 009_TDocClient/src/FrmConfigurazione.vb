@@ -189,6 +189,8 @@ Public Class FrmConfigurazione
             ConfigExe.CfgCC = cbCC.Checked
             ConfigExe.CfgCM = cbCM.Checked
             ConfigExe.CfgSC = cbSC.Checked
+            ' SaveSetting writes only the nodes the file has: the flags of a new invoice type are added first.
+            ModConfig.UpgradeSetting()
             ModConfig.SaveSetting()
 
         Catch ex As Exception

@@ -49,9 +49,10 @@ Partial Public Class Main
         Dim txtField As TextBox = Nothing
         Select Case e.KeyCode
             Case Keys.F12
-                ' Ctrl+Alt+F12 shows or hides the configuration button.
+                ' Ctrl+Alt+F12 shows or hides the configuration button, in front of Esci, which has its place.
                 If e.Control And e.Alt Then
                     CmdConfigura.Visible = Not (CmdConfigura.Visible)
+                    CmdConfigura.BringToFront()
                 End If
             Case Keys.F2
                 CmdF2.PerformClick()

@@ -189,7 +189,9 @@ Partial Public Class Main
     End Sub
 
     Private Sub txtPath_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPath.Validated
-        If FileExists(txtPath.Text) Or DirExist(txtPath.Text) Then LoadDocumentiPDF(txtPath.Text)
+        ' Only a path the user typed is loaded: every load writes PathPDF into the box again.
+        If txtPath.Modified And (FileExists(txtPath.Text) Or DirExist(txtPath.Text)) Then LoadDocumentiPDF(txtPath.Text)
+        txtPath.Modified = False
 
     End Sub
 

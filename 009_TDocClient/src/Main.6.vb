@@ -110,11 +110,11 @@ Partial Public Class Main
             CollTableDatabase = Nothing
             CollTableDatabase = New Collection
 
-            ' Header row of the general catalog: 9 fixed entries (index 0 left empty), then one
+            ' Header row of the general catalog: 9 fixed entries (Sca first), then one
             ' label per non-default field. With 3 such fields the last index is 11.
             iCntField = 8 'Pdf, ChkSel, PrgDoc, PathFile, NomeFile, Stato, DescrizioneStato, Scadenziario
             ReDim sAry_Tras(iCntField)
-            sAry_Tras(0) = "" 'Pdf
+            sAry_Tras(0) = "Sca" 'Pdf
             sAry_Tras(1) = "Sel" 'Chk Sel
             sAry_Tras(2) = "PrgDoc" 'PrgDoc
             sAry_Tras(3) = "PathFile"
@@ -250,6 +250,7 @@ Partial Public Class Main
                     sAry2(7) = row(7).ToString() 'Data Scandenza
                     iCntField2 = 8
                     ReDim sAry_Tras(iCntField2)
+                    sAry_Tras(0) = ""
                     sAry_Tras(1) = row(1).ToString() 'ChkSel
                     ' Next progressive after the highest one in the general catalog.
                     sAry_Tras(2) = CStr(GetMaxProgressivo(rs) + 1) 'PrgDoc

@@ -550,6 +550,7 @@ Namespace BaseGrid
             End Get
             Set(ByVal value As Object)
                 SetValue(row, Columns(col), value)
+                bCellWritten = True
             End Set
         End Property
 
@@ -643,6 +644,7 @@ Namespace BaseGrid
         End Property
 
         Private bBeforeRaised As Boolean
+        Private bCellWritten As Boolean
 
         Private Sub Grid_CellValidating(ByVal sender As Object, ByVal e As DataGridViewCellValidatingEventArgs)
             If Not InnerGrid.IsCurrentCellInEditMode OrElse Not InnerGrid.IsCurrentCellDirty Then Exit Sub
@@ -650,6 +652,7 @@ Namespace BaseGrid
             If s Is Nothing OrElse s.IsGroup Then Exit Sub
             ' Raised while the editor still holds the typed text, so the owner can read or change it.
             Dim args As New BeforeColUpdateEventArgs(e.ColumnIndex, GetValue(s.DataIndex, Columns(e.ColumnIndex)))
+            bCellWritten = False
             RaiseEvent BeforeColUpdate(Me, args)
             bBeforeRaised = True
             If args.Cancel Then
@@ -664,6 +667,7 @@ Namespace BaseGrid
             Dim col As C1DataColumn = Columns(e.ColumnIndex)
             If Not bBeforeRaised Then
                 Dim args As New BeforeColUpdateEventArgs(e.ColumnIndex, GetValue(s.DataIndex, col))
+                bCellWritten = False
                 RaiseEvent BeforeColUpdate(Me, args)
                 If args.Cancel Then
                     InnerGrid.InvalidateCell(e.ColumnIndex, e.RowIndex)
@@ -671,7 +675,8 @@ Namespace BaseGrid
                 End If
             End If
             bBeforeRaised = False
-            Dim v As Object = e.Value
+            ' What the owner's BeforeColUpdate left is stored: the value it wrote into the cell, else the editor's text.
+            Dim v As Object = If(bCellWritten, GetValue(s.DataIndex, col), If(Editor Is Nothing, e.Value, Editor.Text))
             If TypeOf v Is Boolean AndAlso col.DataType IsNot GetType(Boolean) AndAlso col.DataType IsNot GetType(String) Then v = If(CBool(v), 1, 0)
             SetValue(s.DataIndex, col, v)
             RaiseEvent AfterColUpdate(Me, New ColEventArgs(e.ColumnIndex))

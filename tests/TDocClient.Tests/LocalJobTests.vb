@@ -9,6 +9,7 @@ Public Class LocalJobTests
         ClientHarness.MakePdf("b2.pdf")
         File.WriteAllText(ClientHarness.Docs & "note.txt", "x")
         h.GetValue(Of TextBox)("txtPath").Text = ClientHarness.Docs
+        h.GetValue(Of TextBox)("txtPath").Modified = True   ' typed by the user
         h.Click("txtPath_Validated")
         Return h.Table
     End Function
@@ -61,7 +62,7 @@ Public Class LocalJobTests
             Dim oTbl As DataTable = LoadTwo(h)
             Assert.Equal({"a1.pdf", "b2.pdf"}, oTbl.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("NomeFile"))).OrderBy(Function(s) s).ToArray())
             Assert.All(oTbl.Rows.Cast(Of DataRow), Sub(r) Assert.Equal("0", CStr(r("Stato"))))
-            h.Click("txtPath_Validated")
+            LoadTwo(h)
             Assert.Equal(2, h.Table.Rows.Count)
 
             h.Invoke("LoadDocumentiPDF", ClientHarness.MakePdf("c3.pdf"))
@@ -104,6 +105,19 @@ Public Class LocalJobTests
             oData.Text = "31/02/2024"
             h.Invoke("HandleTextBoxValidated", oData, EventArgs.Empty)
             Assert.Contains(h.Messages, Function(m) m.StartsWith("Il Campo deve contenere una data"))
+            Assert.Equal("", CStr(h.Grid(0, iCol)))
+
+            ' Typed in the grid's cell, and the cell left as Tab leaves it: the same check and completion.
+            Dim oCells As DataGridView = ClientHarness.Part(Of DataGridView)(h.Grid, "InnerGrid")
+            For Each sTyped As String In {"01032025", "32/13/2025"}
+                oCells.CurrentCell = oCells(iCol, 0)
+                oCells.BeginEdit(True)
+                oCells.EditingControl.Text = sTyped
+                oCells.CurrentCell = oCells(iCol + 1, 0)
+                ClientHarness.Pump()
+                If sTyped = "01032025" Then Assert.Equal("01/03/2025", CStr(h.Grid(0, iCol)))
+            Next
+            Assert.Equal(2, h.Messages.Where(Function(m) m.StartsWith("Il Campo deve contenere una data")).Count())
             Assert.Equal("", CStr(h.Grid(0, iCol)))
         End Using
     End Sub
@@ -232,7 +246,6 @@ Public Class LocalJobTests
             Assert.True(h.Client.Visible)
 
             ' With no list the window closes, and keeps the column widths for the next start.
-            h.GetValue(Of TextBox)("txtPath").Text = ""   ' leaving a filled path box would load its folder again
             h.Grid.Splits(0).DisplayColumns("N° Documento").Width = 123
             h.SetValue("oTblDocument", Nothing)
             h.Click("cmdEsci_Click")

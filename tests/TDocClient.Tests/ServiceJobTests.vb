@@ -32,18 +32,28 @@ Public Class ServiceJobTests
     <Fact>
     Public Sub Configure_PicksUserCompanyAndType_AndSavesThePasswordEncrypted()
         If RunInChild() Then Return
-        Dim sConf As String = ClientHarness.Conf().Replace("<Societa Value=""DEMO"" />", "<Societa Value="""" />").Replace("<Utente Value=""admin"" />", "<Utente Value="""" />")
+        ' A first configuration: the program made TDocClientConf.xml itself.
         Dim sSocieta() As String = {}
-        Using h As New ClientHarness(sConf)
+        Using h As New ClientHarness()
             h.OnDialog = Sub(f)
+                             ClientHarness.Part(Of Control)(f, "txtURLService").Text = Url
+                             ClientHarness.Part(Of Control)(f, "txtUserService").Text = "turbodoc"
                              ClientHarness.Part(Of Control)(f, "txtPasswordService").Text = "turbodoc"
+                             ClientHarness.Part(Of Control)(f, "txtPathDoc").Text = ClientHarness.Docs.TrimEnd("/"c)
                              ClientHarness.Part(Of ComboBox)(f, "CboUtenti").SelectedItem = "ADMIN"
                              Dim oSoc As ComboBox = ClientHarness.Part(Of ComboBox)(f, "CboSoc")
                              sSocieta = oSoc.Items.Cast(Of String).ToArray()
                              oSoc.SelectedItem = "DEMO"
                              ClientHarness.Part(Of ComboBox)(f, "CboDocumenti").SelectedItem = "Fattura di Acquisto"
+                             For Each sFlag As String In {"cbCC", "cbCM", "cbSC"}
+                                 ClientHarness.Part(Of CheckBox)(f, sFlag).Checked = True
+                             Next
                              f.BeginInvoke(New Action(Sub() ClientHarness.CallOn(f, "cmdConferma_Click", f, EventArgs.Empty)))
                          End Sub
+            ' Ctrl+Alt+F12 shows "Configura" where "Esci" stands, in front of it.
+            h.Invoke("Main_KeyDown", h.Client, New KeyEventArgs(Keys.F12 Or Keys.Control Or Keys.Alt))
+            Dim oConfigura As Button = h.GetValue(Of Button)("CmdConfigura")
+            Assert.Same(oConfigura, h.Client.GetChildAtPoint(oConfigura.Location + New Drawing.Size(5, 5)))
             h.Click("CmdConfigura_Click")
             Assert.Equal({"DEMO"}, sSocieta)
             Assert.Contains("Impostazioni salvate correttamente.", h.Messages)
@@ -53,6 +63,9 @@ Public Class ServiceJobTests
             Assert.Equal("DEMO", oXml.SelectSingleNode("TDocClient/Setting/Societa/@Value").Value)
             Assert.Equal("ADMIN", oXml.SelectSingleNode("TDocClient/Setting/Utente/@Value").Value)
             Assert.Equal("Fattura di Acquisto", oXml.SelectSingleNode("TDocClient/Documento/@TipoDocumento").Value)
+            For Each sFlag As String In {"FlgCC", "FlgCM", "FlgSC"}
+                Assert.Equal("True", oXml.SelectSingleNode("TDocClient/Setting/" & sFlag & "/@Value").Value)
+            Next
             Dim sPwd As String = oXml.SelectSingleNode("TDocClient/Connection/PasswordService/@Value").Value
             Assert.NotEqual("turbodoc", sPwd)
             Assert.Equal("turbodoc", TDocClient.Cryptography.ClsCryptography.Decrypt(sPwd, CStr(ClientHarness.ModuleValue("ModConfig", "KEY_ENCRYPT"))))
@@ -94,6 +107,13 @@ Public Class ServiceJobTests
             Assert.Single(Directory.GetFiles(ClientHarness.Root & "DEMO/Trasferiti", sFile, SearchOption.AllDirectories))
             Assert.Contains(sNum, File.ReadAllText(ClientHarness.Root & "DEMO/Trasferiti_Generale/Trasferiti_Generale.xml"))
             Assert.Contains("Documento Trasferito", File.ReadAllText(ClientHarness.Root & "TDocClientDB.xml"))
+
+            ' The history view shows the sent document in the boxes, the title and the preview.
+            h.GetValue(Of ComboBox)("cbFiltri").SelectedIndex = 4
+            ClientHarness.Pump()
+            Assert.Equal(sNum, h.FieldBox("N° Documento").Text)
+            Assert.Equal("Dati Documento (" & sFile & ")", h.GetValue(Of GroupBox)("BoxDocument").Text)
+            Assert.EndsWith(sFile, h.GetValue(Of PDFView.PDFViewer)("PdfViewer").FileName)
         End Using
     End Sub
 
