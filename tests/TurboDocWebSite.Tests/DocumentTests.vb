@@ -1,13 +1,9 @@
 ''' <summary>Issues 10 and 11: insert, search, results, view and download, attachments, export, edit, due dates, notify.</summary>
 Public Class DocumentTests
 
-    Private Shared Function NewNum(ByVal sPrefix As String) As String
-        Return sPrefix & "-" & Guid.NewGuid().ToString("N").Substring(0, 8)
-    End Function
-
     <Fact>
     Public Sub InsertedDocumentIsFoundViewedAndDownloadedWithItsAttachment()
-        Dim sNum = NewNum("INS")
+        Dim sNum = Site.NewNum("INS")
         Dim aPdf = Site.Pdf(sNum)
         Using s = Site.Open()
             Dim id = s.Insert(sNum, aPdf)
@@ -36,7 +32,7 @@ Public Class DocumentTests
 
     <Fact>
     Public Sub ResultsSortPageAndExportAsCsv()
-        Dim sTag = NewNum("CSV")
+        Dim sTag = Site.NewNum("CSV")
         Dim sImporto = CStr(New Random().Next(100000, 999999))
         Using s = Site.Open()
             s.Insert(sTag & "-B", Site.Pdf("b"), sTag, sImporto)

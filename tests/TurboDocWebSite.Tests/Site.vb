@@ -122,6 +122,16 @@ Public Class Site
         Return GetPage("Visualizza.aspx")
     End Function
 
+    ''' <summary>A document number (or file name) no other test uses.</summary>
+    Public Shared Function NewNum(ByVal sPrefix As String) As String
+        Return sPrefix & "-" & Guid.NewGuid().ToString("N").Substring(0, 8)
+    End Function
+
+    ''' <summary>The name of the check box on the row of the page's file list that shows sFile.</summary>
+    Public Function RowCheckBox(ByVal sFile As String) As String
+        Return Regex.Match(Html, "name=""(CHK_\d+)""(?:(?!</tr>).)*" & Regex.Escape(sFile), RegexOptions.Singleline).Groups(1).Value
+    End Function
+
     Public Shared Function Pdf(ByVal sText As String) As Byte()
         Return Text.Encoding.ASCII.GetBytes("%PDF-1.4" & vbLf & "% " & sText & vbLf & "1 0 obj<</Type/Catalog>>endobj" & vbLf & "trailer<</Root 1 0 R>>" & vbLf & "%%EOF" & vbLf)
     End Function

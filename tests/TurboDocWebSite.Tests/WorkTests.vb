@@ -1,13 +1,9 @@
 ''' <summary>Issue 11: edit, due dates, insert and notify, lookup lists, upload to a document, parking and qualifica of invoices.</summary>
 Public Class WorkTests
 
-    Private Shared Function NewNum(ByVal sPrefix As String) As String
-        Return sPrefix & "-" & Guid.NewGuid().ToString("N").Substring(0, 8)
-    End Function
-
     <Fact>
     Public Sub EditFromTheResultsPageSavesTheFieldsKeepsTheFileAndTheHistory()
-        Dim sNum = NewNum("VAR")
+        Dim sNum = Site.NewNum("VAR")
         ' The type keeps a history of its documents for this test.
         Db.Execute("ComuneTDoc", "UPDATE TDocumenti SET Storico=1 WHERE TipoDoc='Fattura di Acquisto'")
         Try
@@ -37,7 +33,7 @@ Public Class WorkTests
 
     <Fact>
     Public Sub DueDatesAreGeneratedFromTheAmountAndSavedInTheNotes()
-        Dim sNum = NewNum("SCA")
+        Dim sNum = Site.NewNum("SCA")
         Using s = Site.Open()
             Dim id = s.Insert(sNum, Site.Pdf(sNum), sImporto:="300,00")
             s.Search(Site.Values("Tabs$TabGrd$TXT_0_2", sNum))
@@ -62,7 +58,7 @@ Public Class WorkTests
             Assert.Equal("||@SCRB15/02/202750,00|RB28/02/2027150,00|RB28/03/2027100,00|", CStr(Db.Value("DEMOTDOC", "SELECT NoteDoc FROM DOCUMENTI WHERE ID=?", id)))
             ' A row typed by hand on a document with no schedule: "Salva riga" parks what its script puts
             ' in HFManualSca (type, date, amount), the grid shows it, "Conferma" saves it.
-            Dim sNum2 = NewNum("SCM")
+            Dim sNum2 = Site.NewNum("SCM")
             Dim id2 = s.Insert(sNum2, Site.Pdf(sNum2), sImporto:="300,00")
             s.Search(Site.Values("Tabs$TabGrd$TXT_0_2", sNum2))
             s.Post("SCA_" & id2 & ".x")
@@ -81,7 +77,7 @@ Public Class WorkTests
 
     <Fact>
     Public Sub InsertAndSendWritesTheMailForTheChosenUsers()
-        Dim sNum = NewNum("SND")
+        Dim sNum = Site.NewNum("SND")
         Using s = Site.Open()
             s.GetPage("Inserimento.aspx")
             s.Post("CmdInsSend", Site.Values("TXT_0_2", sNum, "TXT_1_3", "11/12/2026", "TXT_0_6", "Da inviare"))
@@ -110,7 +106,7 @@ Public Class WorkTests
             Assert.Contains("Campi obbligatori non completati", s.Html)
             Assert.Equal(nBefore, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM DOCUMENTI")))
             ' A date that does not exist is not stored as one.
-            Dim sNum = NewNum("DATA")
+            Dim sNum = Site.NewNum("DATA")
             s.Post("CmdInserisci", Site.Values("TXT_0_2", sNum, "TXT_1_3", "31/02/2026"))
             Assert.True(IsDBNull(Db.Value("DEMOTDOC", "SELECT DataDoc FROM DOCUMENTI WHERE NumDoc=?", sNum)))
         End Using
@@ -136,7 +132,7 @@ Public Class WorkTests
 
     <Fact>
     Public Sub UploadToADocumentAndAFileOver3MB()
-        Dim sNum = NewNum("UPL")
+        Dim sNum = Site.NewNum("UPL")
         Using s = Site.Open()
             Dim id = s.Insert(sNum, Site.Pdf(sNum))
             s.GetPage("InviaFile.aspx?IDDocumento=" & id & "&IsAggiunta=1")
@@ -167,14 +163,14 @@ Public Class WorkTests
 
     <Fact>
     Public Sub TextListOfInvoicesIsParkedWithoutImage()
-        Dim sNum = NewNum("PQT")
+        Dim sNum = Site.NewNum("PQT")
         Using s = Site.Open()
             s.GetPage("PreQualTest.aspx")
             s.Post("CmdConferma", Site.Values("TXT_DATA_0", "05/12/2026", "TXT_NDOC_0", sNum, "TXT_IMPORTO_0", "45,00", "TXT_CODFORN_0", "F002", "TXT_DESCFORN_0", "Tipografia Bianchi S.p.A."))
             Assert.Equal(1L, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM DOCUMENTI WHERE NumDoc=? AND StatoDoc=9 AND campokey1='F002'", sNum)))
             ' A row with a field missing is refused.
             s.GetPage("PreQualTest.aspx")
-            s.Post("CmdConferma", Site.Values("TXT_DATA_0", "05/12/2026", "TXT_NDOC_0", NewNum("PQT"), "TXT_IMPORTO_0", "", "TXT_CODFORN_0", "F002", "TXT_DESCFORN_0", "x"))
+            s.Post("CmdConferma", Site.Values("TXT_DATA_0", "05/12/2026", "TXT_NDOC_0", Site.NewNum("PQT"), "TXT_IMPORTO_0", "", "TXT_CODFORN_0", "F002", "TXT_DESCFORN_0", "x"))
             Assert.Contains("Campi non completati!", s.Html)
         End Using
     End Sub
@@ -189,7 +185,7 @@ Public Class WorkTests
             Next
         End Using
         ' A new user each run: the limit counts today's uploads.
-        Dim sUser = NewNum("lim")
+        Dim sUser = Site.NewNum("lim")
         Db.Execute("ComuneTDoc", "INSERT INTO UTENTI (ID, Utente, PassWord, NomeCognome, Supervisore, Protocollo, WebAttivo) SELECT MAX(ID) + 1, ?, ?, 'Utente Limitato', 0, 0, 1 FROM UTENTI", sUser, sUser)
         Db.Execute("ComuneTDoc", "INSERT INTO UserSoc (Utente, Societa) VALUES (?, 'DEMOTDOC')", sUser)
         Db.Execute("ComuneTDoc", "INSERT INTO DirittiWeb (Utente, LimitaUpload, MaxUpload) VALUES (?, 1, 1)", sUser)
@@ -209,8 +205,8 @@ Public Class WorkTests
     End Sub
     <Fact>
     Public Sub MultiInsertParksFilesThenCompletesThemOneByOne()
-        Dim sFile = NewNum("multi") & ".pdf"
-        Dim sNum = NewNum("IM")
+        Dim sFile = Site.NewNum("multi") & ".pdf"
+        Dim sNum = Site.NewNum("IM")
         Using s = Site.Open()
             s.GetPage("InserimentoMulti.aspx")
             s.Post("CmdCaricaDocumenti")
@@ -221,8 +217,7 @@ Public Class WorkTests
             Dim id = CInt(Db.Value("DEMOTDOC", "SELECT ID FROM DOCUMENTI WHERE NomeFileImg=? AND StatoDoc=2", sFile))
             ' The parked document is completed in the frame, through the edit page.
             s.Post("CmdCompilaDocumenti")
-            Dim sRow = Regex.Match(s.Html, "name=""(CHK_\d+)""(?:(?!</tr>).)*" & Regex.Escape(sFile), RegexOptions.Singleline).Groups(1).Value
-            s.Post(sRow & ".x")
+            s.Post(s.RowCheckBox(sFile) & ".x")
             s.Post("CmdParcSing")
             Dim sUrl = Net.WebUtility.HtmlDecode(Regex.Match(s.Html, "(?i)src=""(Variazione\.aspx\?[^""]*IDDOC=" & id & "[^""]*)""").Groups(1).Value)
             Assert.Contains("TipoVar=VM", sUrl)
@@ -234,12 +229,12 @@ Public Class WorkTests
     End Sub
     <Fact>
     Public Sub OneUploadedInvoiceIsParkedWithItsDateNumberAmountAndSupplier()
-        Dim sFile = NewNum("sing") & ".pdf"
-        Dim sNum = NewNum("PS")
+        Dim sFile = Site.NewNum("sing") & ".pdf"
+        Dim sNum = Site.NewNum("PS")
         Using s = Site.Open()
             s.GetPage("Parcheggio.aspx")
             s.Post("", Nothing, Site.Files("FileUpload2", sFile, Site.Pdf(sFile)))
-            s.Post(Regex.Match(s.Html, "name=""(CHK_\d+)""(?:(?!</tr>).)*" & Regex.Escape(sFile), RegexOptions.Singleline).Groups(1).Value & ".x")
+            s.Post(s.RowCheckBox(sFile) & ".x")
             s.Post("CmdParcSing")
             Dim sUrl = Net.WebUtility.HtmlDecode(Regex.Match(s.Html, "(?i)src=""(ParcSing\.aspx\?File=[^""]*)""").Groups(1).Value)
             Assert.Contains(sFile, sUrl)
@@ -254,8 +249,8 @@ Public Class WorkTests
     End Sub
     <Fact>
     Public Sub QualificaParksTheCheckedUploadsOneByOne()
-        Dim sFile = NewNum("qual") & ".pdf"
-        Dim sNum = NewNum("QU")
+        Dim sFile = Site.NewNum("qual") & ".pdf"
+        Dim sNum = Site.NewNum("QU")
         Using s = Site.Open()
             s.GetPage("Qualifica.aspx")
             s.Post("CmdCaricaDoc")
