@@ -1541,11 +1541,35 @@ namespace GaldeZo
         }
 
         /// <summary>
-        /// Only suppresses finalization; connections are ended one by one through the remove_
-        /// methods.
+        /// Ends every connection still open, releases the connection point and suppresses
+        /// finalization.
         /// </summary>
         public void Dispose()
         {
+            bool lockTaken = false;
+            try
+            {
+                Monitor.Enter(this, ref lockTaken);
+                if (this.m_ConnectionPoint != null)
+                {
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int index = 0; index < count; index++)
+                    {
+                        __BelveTor_SinkHelper helper = (__BelveTor_SinkHelper)this.m_aEventSinkHelpers[index];
+                        this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                    }
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                    this.m_ConnectionPoint = null;
+                    this.m_aEventSinkHelpers = null;
+                }
+            }
+            finally
+            {
+                if (lockTaken)
+                {
+                    Monitor.Exit(this);
+                }
+            }
             GC.SuppressFinalize(this);
             return;
         }
