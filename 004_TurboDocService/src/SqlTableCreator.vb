@@ -77,9 +77,9 @@ Public Class SqlTableCreator
 			Case "System.Decimal"
 				' Integral decimals split by precision, e.g. 18 gives BIGINT and 9 gives INT.
 				If numericScale > 0 Then
-					Return "REAL"
+					Return "DECIMAL(" & numericPrecision & "," & numericScale & ")"
 				Else
-					If numericPrecision > 10 Then
+					If numericPrecision >= 10 Then
 						Return "BIGINT"
 					Else
 						Return "INT"
@@ -110,7 +110,7 @@ Public Class SqlTableCreator
 	Public Shared Function SQLGetType(ByVal column As DataColumn) As String
 		Try
 
-			' Precision 10 and scale 2 are fixed here, so every Decimal column maps to REAL.
+			' Precision 10 and scale 2 are fixed here, so every Decimal column maps to DECIMAL(10,2).
 			Return SQLGetType(column.DataType, column.MaxLength, 10, 2)
 
 		Catch excpt As Exception
