@@ -348,14 +348,15 @@ Namespace DBConnection
         ''' Apre la connessione al database, se fallisce significa che le credenziali non sono corrette o server non disponibile, il database non esiste o è corrotto, etc.
         ''' </summary>
         Public Function OpenConnection(ByRef oConnectionInfo As ClsDBConnection) As Boolean
-            ' Each call creates a new OleDbConnection in oConnectionDB and drops the reference to
-            ' the previous one without closing it. If Open fails, ConnectionState keeps its
+            ' Each call creates a new OleDbConnection in oConnectionDB after disposing the
+            ' previous one, if any. If Open fails, ConnectionState keeps its
             ' previous value and oConnectionDB holds the unopened instance.
             Try
                 'Ottiene la stringa di connessione da passare all'oggetto Connection.
                 Dim sConnectionString As String = GetConnection()
 
                 'Istanzia l'oggetto.
+                If oConnectionDB IsNot Nothing Then oConnectionDB.Dispose()
                 oConnectionDB = New OleDbConnection
 
                 'Assegna la stringa di connessione.
@@ -513,10 +514,11 @@ Namespace DBConnection
             ' count is ignored, so a statement that changes zero rows still returns True.
             Try
                 'Comando.
-                Dim oComando As New OleDbCommand
-                oComando.Connection = oConnectionDB
-                oComando.CommandText = sQuerySql
-                oComando.ExecuteNonQuery()
+                Using oComando As New OleDbCommand
+                    oComando.Connection = oConnectionDB
+                    oComando.CommandText = sQuerySql
+                    oComando.ExecuteNonQuery()
+                End Using
 
                 Return True
             Catch ex As System.Exception
@@ -744,7 +746,7 @@ Namespace DBConnection
                     Find = -1
                     Exit Function
                 End If
-                For iL = 0 To Dt.Rows.Count
+                For iL = 0 To Dt.Rows.Count - 1
                     ' The comparison is exact text equality on ToString, so it is case-sensitive.
                     If Dt.Rows(iL).Item(sNameCol).ToString() = sValueCol Then
                         Find = iL
