@@ -130,9 +130,10 @@ Partial Public Class FrmList
             Timer.Enabled = True
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             ' The flag is reset in Finally, so it is cleared even when loading fails. Any
-            ' exception during load is swallowed and the form still opens.
+            ' exception during load is shown to the user and the form still opens.
             bLoadingList = False
         End Try
 
@@ -528,8 +529,7 @@ Partial Public Class FrmList
         Try
             Dim oMenu As ToolStripMenuItem = sender
             ' These names must match the Name values set in LoadLayoutListMenu. Renaming a menu
-            ' item there without changing it here silently disables that command, because
-            ' exceptions are swallowed.
+            ' item there without changing it here silently disables that command.
             Select Case oMenu.Name
                 Case "CmdSalvaConNome"
                     SaveList(True)
@@ -541,6 +541,7 @@ Partial Public Class FrmList
                     EliminaList()
             End Select
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
