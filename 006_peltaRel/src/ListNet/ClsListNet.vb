@@ -137,6 +137,7 @@ Public Class ClsListNet
                 ShowList = DialogLisResult.Cancel
             End If
 
+            oFrmList.Dispose()
             oFrmList = Nothing
 
         Catch ex As Exception
