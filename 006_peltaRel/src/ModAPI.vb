@@ -67,7 +67,7 @@ Module ModAPI
 
         ' Keeps the name as the API returned it, before the extension is changed, so the file
         ' actually created is the one deleted below.
-        sStr = sNomeTmpWithFull
+        sStr = Left(sNomeTmpWithFull, InStr(1, sNomeTmpWithFull, Chr(0)) - 1)
 
         ' A custom prefix also becomes the extension, matched case-insensitively. For example,
         ' prefix "LST" turns "...\LST1A.TMP" into "...\LST1A.LST".
