@@ -489,15 +489,15 @@ Public Class ClsDBAdoNet
         If IsNumeric(vValue) Then
             Select Case ServerType
                 Case TServer.SrvMsAccess
-                    vStrValue = Replace(CStr(vValue), ".", "", 1, -1, CompareMethod.Text)
-                    ' This turns a comma-decimal string into a SQL literal: every "." is dropped
-                    ' first, then "," becomes ".". For example, "1.234,5" becomes "1234,5" and
-                    ' then "1234.5". Swapping the two steps would delete the decimal point that
-                    ' was just created.
-                    Return Replace(CStr(vStrValue), ",", ".", 1, -1, CompareMethod.Text)
+                    vStrValue = Replace(CStr(vValue), Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberGroupSeparator, "", 1, -1, CompareMethod.Text)
+                    ' This turns a culture-formatted string into a SQL literal: every group separator
+                    ' is dropped first, then the decimal separator becomes ".". For example, with a
+                    ' comma-decimal culture "1.234,5" becomes "1234,5" and then "1234.5". Swapping
+                    ' the two steps could delete the decimal point that was just created.
+                    Return Replace(CStr(vStrValue), Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator, ".", 1, -1, CompareMethod.Text)
                 Case TServer.SrvMsSQL
-                    vStrValue = Replace(CStr(vValue), ".", "", 1, -1, CompareMethod.Text)
-                    Return Replace(CStr(vStrValue), ",", ".", 1, -1, CompareMethod.Text)
+                    vStrValue = Replace(CStr(vValue), Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberGroupSeparator, "", 1, -1, CompareMethod.Text)
+                    Return Replace(CStr(vStrValue), Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator, ".", 1, -1, CompareMethod.Text)
                 Case Else
                     Return "0"
             End Select
@@ -567,9 +567,9 @@ Public Class ClsDBAdoNet
             vValue = CDate(vValue)
             Select Case ServerType
                 Case TServer.SrvMsAccess
-                    Return "#" & Format(vValue, "hh:mm:ss") & "#"
+                    Return "#" & Format(vValue, "HH:mm:ss") & "#"
                 Case TServer.SrvMsSQL
-                    Return Replace("'" & Format(vValue, "hh:mm:ss") & "'", ".", ":", 1, -1, CompareMethod.Text)
+                    Return Replace("'" & Format(vValue, "HH:mm:ss") & "'", ".", ":", 1, -1, CompareMethod.Text)
                 Case Else
                     Return "NULL"
             End Select
