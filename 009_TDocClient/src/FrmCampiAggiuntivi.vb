@@ -121,6 +121,11 @@ Public Class FrmCampiAggiuntivi
 
             'Se il totale delle scadenze è uguale a zero
             If TotScad = 0 Then
+                If Not ConfigExe.CfgSC Then
+                    Me.DialogResult = Windows.Forms.DialogResult.OK
+                    Me.Close()
+                    Exit Sub
+                End If
                 If MsgBox("Non sono state generate le scadenze." & vbCrLf & "Vuoi azzerare lo scadenziario?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     Importo = 0
                     TotScad = 0
@@ -282,7 +287,7 @@ Public Class FrmCampiAggiuntivi
             If Importo <> 0 Then
                 PnlTotDoc.Text = FormattaImporto(Importo)
             End If
-            If Not IORec.Item("Scadenziario") Is Nothing Then
+            If Not IORec.IsNull("Scadenziario") Then
                 StrScad = IORec.Item("Scadenziario")
             Else
                 StrScad = ""
@@ -535,7 +540,7 @@ Public Class FrmCampiAggiuntivi
     Private Sub GrdScad_UserDeletingRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles GrdScad.UserDeletingRow
         Try
             Importo -= e.Row.Cells.Item(2).Value
-            PnlTotDoc.Text = FormattaImporto(Importo)
+            PnlTotDoc.Text = FormattaImporto(C2Dbl(PnlTotDoc.Text) - e.Row.Cells.Item(2).Value)
         Catch ex As Exception
             Dim strEx As String = ex.Message
         End Try
