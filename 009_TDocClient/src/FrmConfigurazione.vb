@@ -133,8 +133,8 @@ Public Class FrmConfigurazione
             Me.Close()
 
         Catch ex As Exception
-            ' sError holds the text CheckSettingForm returned, which is also the thrown message.
-            MsgBox(sError, MsgBoxStyle.Information)
+            ' The message is the text CheckSettingForm returned, or the error raised while saving.
+            MsgBox(ex.Message, MsgBoxStyle.Information)
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -194,6 +194,7 @@ Public Class FrmConfigurazione
             ModConfig.SaveSetting()
 
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
