@@ -51,6 +51,7 @@ Public Class FrmWait
     End Property
 
     Private Sub FrmWait_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        bLoading = False
         BackgroundRefresh.Dispose()
     End Sub
 
@@ -84,7 +85,11 @@ Public Class FrmWait
     Private Sub RefreshLoading()
 
         Try
-            PicCheck.Refresh()
+            If oOperazione = Operazione.TrasfDocument Then
+                PictureTrasf.Refresh()
+            Else
+                PicCheck.Refresh()
+            End If
         Catch ex As Exception
         End Try
 
