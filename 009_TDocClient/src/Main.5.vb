@@ -58,7 +58,7 @@ Partial Public Class Main
             oField = CollFieldDocument("N° Documento")
             ' Column names are the field labels passed through TrattaTextField, for example "N°
             ' Documento" becomes "N_-Documento".
-            sFiltro = "[" & TrattaTextField(oField.FldLabel, True) & "] = '" & record(oField.FldIndex) & "'"
+            sFiltro = "[" & TrattaTextField(oField.FldLabel, True) & "] = '" & Replace("" & record(oField.FldIndex), "'", "''") & "'"
             NDocumento = C2Str(record(oField.FldIndex))
 
             oField = CollFieldDocument("Data Documento")
@@ -77,7 +77,7 @@ Partial Public Class Main
             End If
 
             If Not bFoundCustomer Then
-                sFiltro = sFiltro & " AND [" & TrattaTextField(oField.FldLabel, True) & "] = '" & record(oField.FldIndex) & "'"
+                sFiltro = sFiltro & " AND [" & TrattaTextField(oField.FldLabel, True) & "] = '" & Replace("" & record(oField.FldIndex), "'", "''") & "'"
                 sCodiceRubrica = C2Str(record(oField.FldIndex))
             Else
                 sFiltro = sFiltro
@@ -184,7 +184,7 @@ Partial Public Class Main
             arrayFields(6) = "DescrizioneStato"
             arrayFields(7) = "Scadenziario"
 
-            For Each column In oTblDocument.Columns
+            For Each column In Me.GrdFiles.Splits(0).DisplayColumns
                 bUnbound = False
 
                 Try
@@ -225,11 +225,11 @@ Partial Public Class Main
                 prgDoc = prgDoc + 1
                 oRigaTable.Item(2) = prgDoc
                 ' Calling ToString turns an empty value into an empty string.
-                oRigaTable.Item(4) = oRigaTable.Item(4).ToString
+                oRigaTable.Item(4) = oTblDocument.Rows(indice).Item(4).ToString
                 oRigaTable.Item(5) = StatoDocumento.DocumentoNuovo
                 oRigaTable.Item(6) = "File da Trasferire"
-                oRigaTable.Item(3) = oRigaTable.Item(3).ToString
-                oRigaTable.Item(7) = oRigaTable.Item(7).ToString
+                oRigaTable.Item(3) = oTblDocument.Rows(indice).Item(3).ToString
+                oRigaTable.Item(7) = oTblDocument.Rows(indice).Item(7).ToString
 
                 AddRigaTable(oTblDocument, oRigaTable)
 
