@@ -144,8 +144,9 @@ Partial Public Class Main
                 oTxt.Focus()
             End If
         Catch ex As Exception
+            MsgBox("Errore imprevisto in fase di impostazione valori: " & ex.Message)
         Finally
-            ' The popup is hidden on every path, including after a swallowed error.
+            ' The popup is hidden on every path, including after an error.
             BoxList.Visible = False
         End Try
     End Sub
@@ -276,6 +277,8 @@ Partial Public Class Main
                         oTblDocument = Nothing
                         cmdPulisci.PerformClick()
                         cmdElimina.Enabled = False
+                    Else
+                        Throw New System.Exception("Errore in condizione di delete")
                     End If
                 End If
 
@@ -286,9 +289,12 @@ Partial Public Class Main
                         oTblDocument = Nothing
                         PulisciForm()
                         cmdElimina.Enabled = False
+                    Else
+                        Throw New System.Exception("Errore in condizione di delete")
                     End If
                 End If
             Catch ex As Exception
+                MsgBox("Errore in fase di eliminazione dati: " + ex.Message)
             Finally
                 PdfViewer.FileName = ""
             End Try
@@ -316,6 +322,7 @@ Partial Public Class Main
         Catch ex As Exception
 
         Finally
+            frmSynch.Dispose()
             frmSynch = Nothing
         End Try
 
