@@ -362,7 +362,7 @@ Partial Public Class Main
             If oListFld.bCallFromGrid Then
                 EseguiRicerca(FSearch)
             Else
-                If (FSearch.SrcValue <> MemStrSearch) Or (FSearch.SrcTipo <> MemTipoSearch) Or (FSearch.SearchField <> TrattaTextField(MemFieldSearch, False)) Then
+                If (FSearch.SrcValue <> MemStrSearch) Or (FSearch.SrcTipo <> MemIdxTipoSearch) Or (FSearch.SearchField <> TrattaTextField(MemFieldSearch, False)) Then
                     MemFieldSearch = FSearch.SearchField
                     MemIdxTipoSearch = FSearch.SrcTipo
                     MemStrSearch = FSearch.SrcValue
