@@ -280,6 +280,8 @@ Friend Module ModConnectionTD
                        "TDClient") <> 0 Then
                     Throw New Exception(sError)
                 End If
+            Else
+                Throw New Exception("Attenzione: nessuna connessione a TurboDoc.")
             End If
             '
             TransferDocument = True
