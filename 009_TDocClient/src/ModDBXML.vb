@@ -64,6 +64,7 @@ Module ModDBXML
             Ds.WriteXml(sFileDB)
             Return True
         Catch ex As Exception
+            sError = ex.Message
             Return False
         End Try
     End Function
@@ -181,12 +182,11 @@ Module ModDBXML
     Public Sub CloseDatabase_XML(ByVal sFileDB As String, ByRef Ds As DataSet)
         Try
             Ds.WriteXml(sFileDB)
-        Catch Ex As Exception
-
-        Finally
-            ' Because Ds is passed ByRef, the caller's reference is cleared even when the write
-            ' fails. The failure is not reported.
+            ' Because Ds is passed ByRef, the caller's reference is cleared only after a
+            ' successful write. A failure is shown in a message box.
             Ds = Nothing
+        Catch Ex As Exception
+            MsgBox("Errore in Fase di Salvataggio Database " & GetNomeFile(sFileDB, False) & ":" & vbCrLf & Ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -257,12 +257,10 @@ Module ModDBXML
                     End If
                 End If
             Next
-        Catch ex As Exception
-
-        Finally
-            ' This runs even when the loop fails partway, so any columns already added are saved
-            ' to the file.
+            ' The file is written only when every column has been handled.
             ds.WriteXml(sFileDB)
+        Catch ex As Exception
+            Throw
         End Try
     End Sub
 
