@@ -102,7 +102,7 @@ Module ModO2Solution
     Public Function NormalizePDFDocument(ByRef sFilePDF As String, _
                                          Optional ByVal bCheckPDFDocument As Boolean = True, _
                                          Optional ByRef sDescErr As String = "") As Boolean
-        Dim oPDFFile As PDFFile.PDFFile
+        Dim oPDFFile As PDFFile.PDFFile = Nothing
         Dim oNewPDF As PDFDocument
         Dim oPDFDocInfo As PDFDocumentInformation
         Dim oPDFPage As PDFFile.PDFImportedPage = Nothing
@@ -164,6 +164,9 @@ Module ModO2Solution
             Return False
         Finally
             oPDFDocInfo = Nothing
+            If Not oPDFFile Is Nothing Then
+                oPDFFile.Close()
+            End If
             oPDFFile = Nothing
             oNewPDF = Nothing
             oPDFPage = Nothing
