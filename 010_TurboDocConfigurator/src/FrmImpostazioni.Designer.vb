@@ -325,7 +325,7 @@ Partial Class FrmImpostazioni
         'txtPorta
         '
         Me.txtPorta.Location = New System.Drawing.Point(259, 46)
-        Me.txtPorta.MaxLength = 4
+        Me.txtPorta.MaxLength = 5
         Me.txtPorta.Name = "txtPorta"
         Me.txtPorta.Size = New System.Drawing.Size(84, 20)
         Me.txtPorta.TabIndex = 27
