@@ -233,7 +233,7 @@ Module ModGeneral
             objConfigXMLDoc = Nothing
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
