@@ -40,6 +40,7 @@ Module ModUtility
       Else
         ' Cancel returns "", not the old path.
         sPath = ""
+        .Dispose()
       End If
     End With
     OpenFolder = sPath
@@ -85,6 +86,7 @@ Module ModUtility
         MkDir(Destination)
       Catch IOe As System.IO.IOException
         MsgBox("Errore di accesso alla cartella: assicurarsi che non esista una cartella con lo stesso nome e di non stare modificando la suddetta mentre vengono eseguite le azioni di copia, quindi riprovare.", MsgBoxStyle.Exclamation)
+        Exit Sub
       End Try
     End If
 
@@ -153,6 +155,9 @@ Module ModUtility
       CheckURL = True
     Catch ex As Exception
       sError = Err.Description
+      If TypeOf ex Is System.Net.WebException AndAlso CType(ex, System.Net.WebException).Response IsNot Nothing Then
+        CType(ex, System.Net.WebException).Response.Close()
+      End If
       CheckURL = False
     End Try
   End Function
@@ -168,7 +173,11 @@ Module ModUtility
 
     Try
       'stringa di connessione
-      strConnect = "Provider=SQLOLEDB.1;User ID=" & sUser & ";Password=" & sPwdUser & ";Initial Catalog=master;Data Source=" & sServer & ";Use Procedure for Prepare=1;Auto Translate=True;Packet Size=4096;Use Encryption for Data=False;Tag with column collation when possible=False"
+      strConnect = "Provider=SQLOLEDB.1;Initial Catalog=master;Data Source=" & sServer & ";Use Procedure for Prepare=1;Auto Translate=True;Packet Size=4096;Use Encryption for Data=False;Tag with column collation when possible=False"
+      Dim csb As New System.Data.OleDb.OleDbConnectionStringBuilder(strConnect)
+      csb("User ID") = sUser
+      csb("Password") = sPwdUser
+      strConnect = csb.ConnectionString
 
       conn = New System.Data.OleDb.OleDbConnection()
       conn.ConnectionString = strConnect

@@ -277,4 +277,13 @@ Namespace Global.System.Data.OleDb
         End Sub
     End Class
 
+    ''' <summary>Mono's own builder throws NotImplementedException; the framework's base class quotes the values.</summary>
+    Public Class OleDbConnectionStringBuilder
+        Inherits System.Data.Common.DbConnectionStringBuilder
+
+        Public Sub New(ByVal connectionString As String)
+            Me.ConnectionString = connectionString
+        End Sub
+    End Class
+
 End Namespace
