@@ -43,7 +43,7 @@ Public Class Allegati
             End If
 
         Catch ex As Exception
-            oExcept = ex
+            Throw
         End Try
     End Sub
 
@@ -64,10 +64,12 @@ Public Class Allegati
                 'carico l'Iframe con il file preview
                 Me.FramePrew.Attributes.Item("Src") = "Preview.Aspx?sNomeFile=" & HttpUtility.UrlEncode(Me.ListAllegati.SelectedItem.Text)
                 Me.UpdatePrew.Update()
+            ElseIf sErrore <> "" Then
+                Throw New Exception(sErrore)
             End If
 
         Catch ex As Exception
-            oExcept = ex
+            Throw
         End Try
 
     End Sub
