@@ -41,7 +41,7 @@ Partial Public Class ClsTurboDoc
         Try
 
             '1) carico le informazione relative al protocollo
-            GetInfoProtocollo(sTipoDoc, bTipoProtGen, sTipoProt, sData)
+            If Not GetInfoProtocollo(sTipoDoc, bTipoProtGen, sTipoProt, sData) Then Err.Raise(1000, Description:="Errore nel caricamento delle informazioni sul protocollo")
 
             'ottengo l'ultimo o il primo numero di protocollo dal database
             ws = New Cls_WS_Client(sUrlService, sUserService, sPasswordService)
@@ -49,7 +49,7 @@ Partial Public Class ClsTurboDoc
             sSQL = sSQL & " WHERE TipoProt='" & sTipoProt & "'"
             If Not bTipoProtGen Then sSQL = sSQL & " AND TipoDoc='" & Apici(sTipoDoc) & "'"
             If Not ws.WebService.ExecuteSqlDataTable(ws.auth, sDatabase, sSQL, dt, sErrore) Then Err.Raise(1000, Description:=sErrore)
-            If dt.Rows.Count > 0 Then
+            If dt.Rows.Count > 0 AndAlso Not IsDBNull(dt.Rows(0)("NUMPROTOCOLLO")) Then
                 'ho trovato un protocollo, lo aumento di 1
                 iProt = dt.Rows(0)("NUMPROTOCOLLO") + 1
             Else
@@ -59,7 +59,7 @@ Partial Public Class ClsTurboDoc
             Return iProt
 
         Catch ex As Exception
-            Return 1
+            Throw
 
         Finally
             ws = Nothing
@@ -153,6 +153,7 @@ Partial Public Class ClsTurboDoc
 
                 'recupero la chiave primaria per la versione da salvare
                 iIDStorico = GetLastIDStoricoDoc(iIdDoc)
+                If iIDStorico = 0 Then Err.Raise(1000, Description:="Errore nel recupero della chiave dello Storico")
 
                 'copio la vecchia versione
                 If Not ClonaRecordDocumento(iIdDoc, iIDStorico) Then Err.Raise(1000, Description:="Errore nel salvataggio del vecchio documento")
@@ -198,7 +199,7 @@ Partial Public Class ClsTurboDoc
 
             Select Case nOper
                 Case 1 'INSERIMENTO
-                    sNoteAggiuntive = "Creato da "
+                    sNoteAggiuntive = "Creato da " & sUserWebName
                 Case 2 'AGGIORNAMENTO
                     sNoteAggiuntive = "Modificato da " & sUserWebName
                 Case 3 'ASSEGNAZIONE
@@ -224,7 +225,7 @@ Partial Public Class ClsTurboDoc
     End Function
 
     ''' <summary>
-    ''' Ritorna la prossima chiave primaria dello storico per un determinato documento
+    ''' Ritorna l'ultima chiave primaria dello storico per un determinato documento
     ''' </summary>
     Public Function GetLastIDStoricoDoc(ByVal iIDDoc As Integer) As Integer
 
@@ -240,7 +241,7 @@ Partial Public Class ClsTurboDoc
             sSQL = "SELECT MAX(PK_Storico) AS MAX_PK FROM Storico WHERE ID=" & iIDDoc
             If Not ws.WebService.ExecuteSqlDataTable(ws.auth, sDatabase, sSQL, dt, sErrore) Then Err.Raise(1000, Description:=sErrore)
             If dt.Rows.Count > 0 Then
-                Return dt.Rows(0)("MAX_PK") + 1
+                Return dt.Rows(0)("MAX_PK")
             Else
                 Return 1
             End If
