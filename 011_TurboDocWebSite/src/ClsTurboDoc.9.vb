@@ -139,7 +139,7 @@ Partial Public Class ClsTurboDoc
             Else
                 sSql = "SELECT TOP 15 " & Mid(sSql, InStr(sSql, "SELECT", vbTextCompare) + 6)
                 If sTrova <> "" Then
-                    sSql = sSql & " WHERE " & sOrdine & " LIKE '%" & ModUtility.Apici(sTrova) & "%' "
+                    sSql = AggiungiFiltroQuery(sSql, sOrdine & " LIKE '%" & ModUtility.Apici(sTrova) & "%'")
                 End If
             End If
             If bInComune Then
@@ -197,10 +197,23 @@ Partial Public Class ClsTurboDoc
             Else
                 Fine = Len(sSql) + 1
             End If
-            Return Trim(Mid(sSql, inizio + 5, Fine - inizio))
+            Return Trim(Mid(sSql, inizio + 5, Fine - inizio - 5))
         Catch ex As Exception
             Return ""
         End Try
+    End Function
+
+    Private Function AggiungiFiltroQuery(ByVal sSql As String, ByVal sFiltro As String) As String
+        Dim iWHERE As Integer = InStr(sSql, "WHERE", vbTextCompare)
+        Dim Fine As Integer = Len(sSql) + 1
+        For Each sChiave As String In New String() {"GROUP BY", "HAVING", "ORDER BY"}
+            Dim iPos As Integer = InStr(sSql, sChiave, vbTextCompare)
+            If iPos > 0 AndAlso iPos < Fine Then Fine = iPos
+        Next
+        If iWHERE > 0 AndAlso iWHERE < Fine Then
+            Return Left(sSql, iWHERE + 4) & " (" & Mid(sSql, iWHERE + 5, Fine - iWHERE - 5) & ") AND " & sFiltro & " " & Mid(sSql, Fine)
+        End If
+        Return Left(sSql, Fine - 1) & " WHERE " & sFiltro & " " & Mid(sSql, Fine)
     End Function
 
     Public Function GetIDList(ByVal sTipoDocumento As String) As Integer
@@ -262,6 +275,7 @@ Partial Public Class ClsTurboDoc
                 Next
             End If
         Catch ex As Exception
+            Throw
 
         Finally
             cWIP = Nothing
@@ -345,6 +359,9 @@ Partial Public Class ClsTurboDoc
             WorkTmpScadWeb = 0 'no error
             sDescErr = Err.Description
             WorkTmpScadWeb = 0
+        Catch ex As Exception
+            sDescErr = ex.Message
+            WorkTmpScadWeb = -1
         Finally
             cWIP = Nothing
         End Try
