@@ -15,7 +15,11 @@ Public Class DoLogout
 
             If Not IsPostBack Then
 
-                IWCL.ObjClsTDoc.WriteLog(5, "LogOut Effettuato", IWCL.objSession.UserWebName, Request.ServerVariables("REMOTE_ADDR"), "", "", 0)
+                Try
+                    IWCL.ObjClsTDoc.WriteLog(5, "LogOut Effettuato", IWCL.objSession.UserWebName, Request.ServerVariables("REMOTE_ADDR"), "", "", 0)
+                Catch logEx As Exception
+                    System.Diagnostics.Trace.TraceError(logEx.ToString())
+                End Try
 
                 IWCL.DistruggiSessione()
 
