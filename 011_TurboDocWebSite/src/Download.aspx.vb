@@ -100,9 +100,9 @@ Public Class Download
             Response.AddHeader("Accept-Ranges", "bytes")
             Response.AddHeader("Content-Length", cntDBBinary.Length.ToString)
             If Show Then
-                Response.AddHeader("Content-Disposition", "inline; filename=" & NomeFile)
+                Response.AddHeader("Content-Disposition", IntestazioneDisposition("inline", NomeFile))
             Else
-                Response.AddHeader("Content-Disposition", "attachment; filename=" & NomeFile)
+                Response.AddHeader("Content-Disposition", IntestazioneDisposition("attachment", NomeFile))
             End If
 
             Response.BinaryWrite(cntDBBinary)

@@ -341,4 +341,18 @@ exitf:
         End If
     End Function
 
+    Public Function IntestazioneDisposition(ByVal Tipo As String, ByVal Nome As String) As String
+        If Nome Is Nothing Then Nome = ""
+        Dim sAscii As String = ""
+        For Each c As Char In Nome
+            If AscW(c) < 32 OrElse AscW(c) > 126 OrElse c = """"c OrElse c = "\"c Then
+                sAscii &= "_"
+            Else
+                sAscii &= c
+            End If
+        Next
+        Dim sCodificato As String = Uri.EscapeDataString(Nome).Replace("'", "%27").Replace("(", "%28").Replace(")", "%29").Replace("*", "%2A")
+        Return Tipo & "; filename=""" & sAscii & """; filename*=UTF-8''" & sCodificato
+    End Function
+
 End Module
