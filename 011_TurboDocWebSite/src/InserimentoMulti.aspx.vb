@@ -120,7 +120,7 @@ Public Class InserimentoMulti
                             Frame.Attributes("src") = "Variazione.aspx?Soc=" & SelSoc & "&SelDoc=" & SelDoc & "&Variazione=1&IDDOC=" & RowSelString(0) & "&DocumentIsLocked=False&TipoVar=VM"
                         End If
                     Else
-                        Frame.Attributes("Src") = "Inserimento.aspx?Soc=" & SelSoc & "&SelDoc=" & SelDoc & "&TipoInsert=IM&FileDoc=" & RowSelEmpty
+                        Frame.Attributes("Src") = "Inserimento.aspx?Soc=" & SelSoc & "&SelDoc=" & SelDoc & "&TipoInsert=IM&FileDoc=" & Server.UrlEncode(RowSelEmpty)
                     End If
 
                     UpdatePanel.Update()
@@ -500,6 +500,8 @@ Public Class InserimentoMulti
         Dim rowSplitted() As String = {}
         Dim rowFile As String
         Dim filePath As String
+        Dim Selezionati As Integer = 0
+        Dim Inseriti As Integer = 0
 
         Try
 
@@ -519,6 +521,7 @@ Public Class InserimentoMulti
             For cIndex = ListaFile.Items.Count - 1 To 0 Step -1
                 If ListaFile.Items(cIndex).Selected = True Then
                     rowSplitted = Split(ListaFile.Items(cIndex).Text, "||", -1, CompareMethod.Text)
+                    Selezionati += 1
 
                     ImgFile = Nothing
 
@@ -537,6 +540,7 @@ Public Class InserimentoMulti
                                 LblMsg.Text = LblMsg.Text & "Documento " & Server.HtmlEncode(rowFile) & " inserito. </br>"
                                 ListaFile.Items.Remove(ListaFile.Items(cIndex).Text)
                                 ModUtility.DeleteFile(filePath)
+                                Inseriti += 1
                             End If
                         End If
                     End If
@@ -544,7 +548,13 @@ Public Class InserimentoMulti
             Next
 
             Frame.Attributes("Src") = "ABOUT:BLANK"
-            LblMsg.Text = LblMsg.Text & "</br>Documenti inseriti correttamente."
+            If Selezionati = 0 Then
+                LblMsg.Text = LblMsg.Text & "</br>Nessun documento selezionato."
+            ElseIf Inseriti < Selezionati Then
+                LblMsg.Text = LblMsg.Text & "</br>Riscontrato errore durante l'operazione di inserimento:" & Server.HtmlEncode(Msg)
+            Else
+                LblMsg.Text = LblMsg.Text & "</br>Documenti inseriti correttamente."
+            End If
 
             If ListaFile.Items.Count <> 0 Then
                 CaricaGriglia()
@@ -649,7 +659,7 @@ Public Class InserimentoMulti
                         Frame.Attributes("src") = "Variazione.aspx?Soc=" & SelSoc & "&SelDoc=" & SelDoc & "&Variazione=1&IDDOC=" & EmptyStr(0) & "&DocumentIsLocked=False&TipoVar=VM"
                     End If
                 Else
-                    Frame.Attributes("Src") = "Inserimento.aspx?Soc=" & SelSoc & "&SelDoc=" & SelDoc & "&TipoInsert=IM&FileDoc=" & rowSel
+                    Frame.Attributes("Src") = "Inserimento.aspx?Soc=" & SelSoc & "&SelDoc=" & SelDoc & "&TipoInsert=IM&FileDoc=" & Server.UrlEncode(rowSel)
                 End If
             Else
                 PnlElabDoc.Visible = True
@@ -661,6 +671,14 @@ Public Class InserimentoMulti
             PnlDocumeto.Update()
 
         Catch ex As Exception
+            CmdParcSing.Enabled = Not IWCL.objSession.LimitUploadUser
+            CmdSelDesel.Enabled = Not IWCL.objSession.LimitUploadUser
+            CmdParcheggia.Enabled = Not IWCL.objSession.LimitUploadUser
+            GrdFile.Enabled = True
+            CmdTermina.Visible = False
+            LblMsg.Text = "Riscontrato errore durante l'apertura del documento."
+            LblMsg.Visible = True
+            UpdatePanel.Update()
         End Try
     End Sub
 
@@ -686,7 +704,7 @@ Public Class InserimentoMulti
 
             EmptyStr = Split(HRowSel.Value, "||")
 
-            If Trim(EmptyStr(2)) = "DB_FILE" Then
+            If UBound(EmptyStr) >= 2 AndAlso Trim(EmptyStr(2)) = "DB_FILE" Then
                 For cIndex = ListaFile.Items.Count - 1 To 0 Step -1
                     If ListaFile.Items(cIndex).Text = HRowSel.Value Then
                         HFieldDel.Value = ListaFile.Items(cIndex).Text
