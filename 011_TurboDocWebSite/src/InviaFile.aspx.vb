@@ -45,6 +45,8 @@ Public Class InviaFile
             LblMsg.Visible = False
             LblErr.Text = Stringa
             LblErr.Visible = True
+            FileUpload1.Enabled = True
+            btnUpload.Enabled = True
             Return False
         Else
 
@@ -84,6 +86,8 @@ Public Class InviaFile
             Response.Write("Inserire IDDocumento")
             Response.End()
         End If
-        Label2.Text = Label2.Text + " - " + CStr(IDDocumento)
+        If Not IsPostBack Then
+            Label2.Text = Label2.Text + " - " + CStr(IDDocumento)
+        End If
     End Sub
 End Class
