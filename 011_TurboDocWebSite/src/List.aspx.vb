@@ -24,7 +24,7 @@ Public Class List
             Exit Sub
         End If
         nLista = CLng(Request("nLista"))
-        txtRet.Text = Request("ret")
+        txtRet.Text = HttpUtility.HtmlEncode(Request("ret"))
         Dim s As String
         Dim col As String
         ' Header buttons are named PrefixOrd plus the column name, so a posted key with that
