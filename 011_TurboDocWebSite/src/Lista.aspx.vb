@@ -133,7 +133,7 @@ Partial Public Class Lista
                 TagliaWRiga.Attributes.Add("onDblClick", "clearTable();")
                 ' The tooltip carries the record's Codice, the one place the code reaches the
                 ' rendered row.
-                TagliaWRiga.ToolTip = CType(Tovedi.Item("Codice"), String)
+                TagliaWRiga.ToolTip = Convert.ToString(Tovedi.Item("Codice"))
 
                 Me.TblCod.Rows.Add(TagliaWRiga)
                 I += 1
@@ -141,6 +141,7 @@ Partial Public Class Lista
             Loop
 
         Catch ex As Exception
+            ClientScript.RegisterStartupScript(Me.GetType(), "ErrRicerca", "alert('Errore durante la ricerca.');", True)
         End Try
 
         ' If no data row was added, because there were no matches or an error came before the
