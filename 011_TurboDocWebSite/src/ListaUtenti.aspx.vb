@@ -31,7 +31,7 @@ Partial Public Class ListaUtenti
                         Me.CheckUser.Items.Add(New ListItem("<BR>" & HttpUtility.HtmlEncode(s(i)) & "&nbsp", s(i)))
                         ' Y counts only the items added, because empty split entries are skipped.
                         ' For "a||b", b is item 1 while i is 2.
-                        If InStr(sDest, s(i), CompareMethod.Text) > 0 Then Me.CheckUser.Items(Y).Selected = True
+                        If InStr(";" & sDest & ";", ";" & Trim(s(i)) & ";", CompareMethod.Text) > 0 Then Me.CheckUser.Items(Y).Selected = True
                         Y += 1
                     End If
                 Next
