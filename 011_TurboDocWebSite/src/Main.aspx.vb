@@ -225,6 +225,7 @@ ErrRead:
             Me.CboDoc.Items(Index).Selected = True
 
         Catch ex As Exception
+            Throw
 
 
         Finally
