@@ -202,6 +202,7 @@ Public Class Parcheggio
         Dim idDocumento As Long
         Dim Img() As Byte
         Dim ErrMsg As String = ""
+        Dim Errore As Boolean = False
 
         Try
 
@@ -246,8 +247,14 @@ Public Class Parcheggio
                                 ' The temporary file is deleted only after UploadFile returns
                                 ' True, so a file that was not uploaded can still be parked later.
                                 DeleteFile(PathFile)
+                            Else
+                                Errore = True
+                                LblMsg.Text &= "Errore nel parcheggio del documento " & NomeFile & ": " & ErrMsg & " </br>"
                             End If
                         End If
+                    Else
+                        Errore = True
+                        LblMsg.Text &= "Errore nel parcheggio del documento " & NomeFile & ": " & ErrMsg & " </br>"
                     End If
 
                 End If
@@ -255,7 +262,9 @@ Public Class Parcheggio
 
             Frame.Attributes("Src") = "ABOUT:BLANK"
 
-            LblMsg.Text &= "Parcheggio avvenuto correttamente."
+            If Errore = False Then
+                LblMsg.Text &= "Parcheggio avvenuto correttamente."
+            End If
 
             If Me.ListaFile.Items.Count = 0 Then
                 Me.CmdParcheggia.Visible = False
