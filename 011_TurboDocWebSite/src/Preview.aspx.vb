@@ -46,6 +46,7 @@ Partial Public Class Preview
             End If
 
         Catch ex As System.Exception
+            Throw
         End Try
     End Sub
 
@@ -163,11 +164,11 @@ Partial Public Class Preview
             End If
 
             ' Carico la foto dal percorso che mi è stato passato
-            FileStrm = New System.IO.FileStream(NomeFileSrc, FileMode.OpenOrCreate, FileAccess.Read)
+            FileStrm = New System.IO.FileStream(NomeFileSrc, FileMode.Open, FileAccess.Read)
 
             ' ********************* Controllo la dimensione del file *********************
             If FileStrm.Length > dimmax Then
-                Exit Sub
+                Throw New System.IO.IOException("Dimensione massima del file superata")
             End If
 
             ReDim Foto(FileStrm.Length - 1)
@@ -211,8 +212,11 @@ Partial Public Class Preview
 
         Catch ex As Exception
             IWCL.objSession.DownloadInCorso = False
+            Throw
         Finally
-
+            If FileStrm IsNot Nothing Then
+                FileStrm.Close()
+            End If
         End Try
 
     End Sub
