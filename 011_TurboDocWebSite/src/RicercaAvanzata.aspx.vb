@@ -57,8 +57,8 @@ Partial Public Class RicercaAvanzata
             'Spanish quello principale sul quale è stato selezionato il tasto ricerca avanzata
 
             tmpCol = IWCL.ObjClsTDoc.LstDocumentiWeb
-            ' A key missing from the collection throws, and the empty Catch then leaves the grid
-            ' unfilled and the frame source unset.
+            ' A key missing from the collection throws, and the Catch below passes the error on
+            ' rather than leaving the grid unfilled without notice.
             Doc = tmpCol("K_" & IWCL.objSession.DocumentoSelezWeb)
 
             'Spanish Disegna le checkbox rappresentanti tutti i documenti FDRAF
@@ -124,11 +124,11 @@ Partial Public Class RicercaAvanzata
             'Spanish - Apre un Nuovo Iframe con il pianetta della ricerca avanzata
 
             If SelDoc <> "" Then
-                FrameRicerca.Attributes("Src") = "Ricerca.aspx?" & "Soc=" & Soc & "&SelDoc=" & SelDoc
+                FrameRicerca.Attributes("Src") = "Ricerca.aspx?" & "Soc=" & Server.UrlEncode(Soc) & "&SelDoc=" & Server.UrlEncode(SelDoc)
             End If
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
