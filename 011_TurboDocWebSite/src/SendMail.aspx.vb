@@ -13,7 +13,9 @@ Public Class SendMail
         End If
 
 
-        TxtOggetto.Text = IWCL.objSession.IDDocDaSend & " - " & IWCL.objSession.DocumentoWeb
+        If Not IsPostBack Then
+            TxtOggetto.Text = IWCL.objSession.IDDocDaSend & " - " & IWCL.objSession.DocumentoWeb
+        End If
         Dim Dest As String = IWCL.objSession.IndDaSend
         ' Recipients saved by CmdA_Click are copied back once, then cleared so later loads keep
         ' what the user typed.
