@@ -637,7 +637,7 @@ Public Class Visualizza
                                 Else
                                     If UCase(dReader.GetName(I)) = "STATODOC" Then
                                         tcVis.Controls.Add(New LiteralControl("<nobr><b>&nbsp;" & TrovaStato(dReader(I)) & "</font></b>"))
-                                    ElseIf UCase(TestataCampo) = "NOTEDOC" Then
+                                    ElseIf UCase(dReader.GetName(I)) = "NOTEDOC" Then
                                         TestataCampo = TestataCampo
                                         SeparaScadenziario(dReader(I).ToString, StrOut1, StrOut2, False)
                                         tcVis.Controls.Add(New LiteralControl("<b>&nbsp;" & AnalizzaTesto(StrOut1) & "</font></b>"))
@@ -1048,7 +1048,9 @@ Public Class Visualizza
     ''' Keeps the typed page within range and moves the window to match.
     ''' </summary>
     Protected Sub TxtPag_TextChanged(sender As Object, e As EventArgs) Handles TxtPag.TextChanged
-        IWCL.objSession.PagCorr = TxtPag.Text
+        Dim nPag As Integer
+        If Not Integer.TryParse(TxtPag.Text, nPag) Then nPag = IWCL.objSession.PagCorr
+        TxtPag.Text = nPag
         If TxtPag.Text = "1" Then
             IWCL.objSession.RecordInizio = 1
         ElseIf TxtPag.Text = LblTotPag.Text Then
@@ -1056,13 +1058,14 @@ Public Class Visualizza
         ElseIf CInt(TxtPag.Text) > CInt(LblTotPag.Text) Then
             TxtPag.Text = LblTotPag.Text
             IWCL.objSession.RecordInizio = nMaxRecord * (CInt(LblTotPag.Text) - 1) + 1
-        ElseIf TxtPag.Text < 0 Then
+        ElseIf CInt(TxtPag.Text) < 1 Then
             TxtPag.Text = "1"
             IWCL.objSession.RecordInizio = 1
         Else
             ' First row of page p is 100 * p - 99, so page 4 starts at 301.
             IWCL.objSession.RecordInizio = (nMaxRecord * TxtPag.Text) - 99
         End If
+        IWCL.objSession.PagCorr = CInt(TxtPag.Text)
         CaricaTabella(IWCL.objSession.DataSetRicerca)
         PannelloTabella.Update()
     End Sub
