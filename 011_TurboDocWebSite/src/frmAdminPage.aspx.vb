@@ -56,13 +56,13 @@ Public Class AdminPage
 
 
     Private Sub cboUser_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboUser.SelectedIndexChanged
+        lblMsg.Visible = False
         If sender.text = "Tutti" Then
             PnlParam.Visible = False
         Else
             PnlParam.Visible = True
             LoadImpostazioniUtenti()
         End If
-        lblMsg.Visible = False
 
     End Sub
     Private Function LoadImpostazioniUtenti() As Boolean
@@ -99,6 +99,8 @@ Public Class AdminPage
 
         Catch ex As Exception
             LoadImpostazioniUtenti = False
+            lblMsg.Text = "Riscontrato errore nel caricamento dei parametri"
+            lblMsg.Visible = True
 
         End Try
 
@@ -276,15 +278,15 @@ Public Class AdminPage
                                 Case "UTENTE"
                                     NewTC.Width = Unit.Pixel("400")
                                     NewTC.Height = Unit.Pixel("3")
-                                    NewTC.Controls.Add(New LiteralControl("<b>&nbsp;" & UCase(C2Str(MyDataReader(i))) & "</font>"))
+                                    NewTC.Controls.Add(New LiteralControl("<b>&nbsp;" & Server.HtmlEncode(UCase(C2Str(MyDataReader(i)))) & "</font>"))
                                 Case "OPERAZIONE"
                                     NewTC.Width = Unit.Pixel("400")
                                     NewTC.Height = Unit.Pixel("3")
-                                    NewTC.Controls.Add(New LiteralControl("<b>&nbsp;" & C2Str(MyDataReader(i)) & "</font>"))
+                                    NewTC.Controls.Add(New LiteralControl("<b>&nbsp;" & Server.HtmlEncode(C2Str(MyDataReader(i))) & "</font>"))
                                 Case Else
                                     NewTC.Width = Unit.Pixel("400")
                                     NewTC.Height = Unit.Pixel("3")
-                                    NewTC.Controls.Add(New LiteralControl("<b>&nbsp;" & C2Str(MyDataReader(i)) & "</font>"))
+                                    NewTC.Controls.Add(New LiteralControl("<b>&nbsp;" & Server.HtmlEncode(C2Str(MyDataReader(i))) & "</font>"))
                             End Select
                             NewTC.ToolTip = C2Str(MyDataReader(i))
                             NewTR.Cells.Add(NewTC)
@@ -300,7 +302,10 @@ Public Class AdminPage
             End If
 
         Catch ex As Exception
-
+            TblRic.Rows.Clear()
+            lblMsg.Text = "Riscontrato errore nella ricerca del log"
+            lblMsg.Visible = True
+            UpdParam.Update()
         End Try
 
     End Function
@@ -318,7 +323,6 @@ Public Class AdminPage
             arrCampi(6) = ChkSearchAllUser.Checked
 
             If iWCl.ObjClsTDoc.InserisciDirittiUtenti(arrCampi, RetError) Then
-                iWCl.ObjClsTDoc.InserisciDirittiUtenti(arrCampi, RetError)
                 System.Threading.Thread.Sleep(1000)
                 lblMsg.Text = "Salvataggio avvenuto correttamente"
                 lblMsg.Visible = True
