@@ -15,7 +15,7 @@ Public Class prova
         '**              nessuno
         '*** 
         Dim dtsCli As DataSet = Nothing
-        Dim TipoEstr As String = ""
+        Dim TipoEstr As String = Me.TipoEstr
         Dim rdrCli As DataTableReader = Nothing
         Dim i As Integer = 0
         Try
@@ -101,13 +101,13 @@ Public Class prova
 
                 clmTbl = New TableCell()
                 clmTbl.HorizontalAlign = HorizontalAlign.Right
-                clmTbl.Controls.Add(New LiteralControl("<nobr><b>&nbsp;" & rdrCli.Item("Codice") & "</font>"))
+                clmTbl.Controls.Add(New LiteralControl("<nobr><b>&nbsp;" & Server.HtmlEncode(Convert.ToString(rdrCli.Item("Codice"))) & "</font>"))
                 drrTbl.Cells.Add(clmTbl)
                 clmTbl = Nothing
 
                 clmTbl = New TableCell()
                 clmTbl.HorizontalAlign = HorizontalAlign.Right
-                clmTbl.Controls.Add(New LiteralControl("<nobr><b>&nbsp;" & rdrCli.Item("Denominazione") & "</font>"))
+                clmTbl.Controls.Add(New LiteralControl("<nobr><b>&nbsp;" & Server.HtmlEncode(Convert.ToString(rdrCli.Item("Denominazione"))) & "</font>"))
                 drrTbl.Cells.Add(clmTbl)
 
                 If HF.Value = i.ToString Then
