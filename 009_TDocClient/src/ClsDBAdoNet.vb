@@ -670,8 +670,8 @@ Public Class ClsDBAdoNet
             ' bCheck stays False for every server type other than Access and SQL Server. Those
             ' types raise here, so the method returns "".
             If bCheck = True Then
-                sConnectionString = Replace(sConnectionString, "%UID", sUID)
-                sConnectionString = Replace(sConnectionString, "%PWD", sPWD)
+                sConnectionString = Replace(sConnectionString, "%UID", """" & Replace(sUID, """", """""") & """")
+                sConnectionString = Replace(sConnectionString, "%PWD", """" & Replace(sPWD, """", """""") & """")
                 sConnectionString = Replace(sConnectionString, "%CATA", sCATA)
                 sConnectionString = Replace(sConnectionString, "%SRC", sSRC)
 

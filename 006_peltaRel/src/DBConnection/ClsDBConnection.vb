@@ -324,10 +324,10 @@ Namespace DBConnection
                 If bDataBase = True Then
                     'Stringa di connessione
                     'Imposta i parametri.
-                    sConnection = Replace(sConnection, "%UID", sUid)
-                    sConnection = Replace(sConnection, "%PWD", sPwd)
+                    sConnection = Replace(sConnection, "%UID", """" & Replace(sUid, """", """""") & """")
+                    sConnection = Replace(sConnection, "%PWD", """" & Replace(sPwd, """", """""") & """")
                     sConnection = Replace(sConnection, "%CATA", sCataName)
-                    ' Placeholder values are inserted as plain text, without quoting.
+                    ' User and password are quoted, so a ";" in them stays in the value.
                     sConnection = Replace(sConnection, "%SRC", sFile)
 
                     'Restituisce la stringa di connessione all'Engine ActiveX Data Objects (ADO).
