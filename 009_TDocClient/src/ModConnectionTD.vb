@@ -81,6 +81,7 @@ Friend Module ModConnectionTD
             Return True
         Catch ex As Exception
             sError = ex.Message
+            If TypeOf ex Is System.Net.WebException AndAlso CType(ex, System.Net.WebException).Response IsNot Nothing Then CType(ex, System.Net.WebException).Response.Close()
             Return False
         End Try
     End Function
