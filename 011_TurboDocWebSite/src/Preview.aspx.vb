@@ -105,7 +105,7 @@ Partial Public Class Preview
 
             Response.AddHeader("Accept-Ranges", "bytes")
             Response.AddHeader("Content-Length", photo.Length.ToString)
-            Response.AddHeader("Content-Disposition", "inline; filename=" & sNomeFile)
+            Response.AddHeader("Content-Disposition", IntestazioneDisposition("inline", sNomeFile))
 
             ' ********************* Scarico del file in locale *********************
             Response.BinaryWrite(photo)
@@ -202,7 +202,7 @@ Partial Public Class Preview
             Response.AddHeader("Accept-Ranges", "bytes")
 
             Response.AddHeader("Content-Length", Foto.Length.ToString)
-            Response.AddHeader("Content-Disposition", "inline; filename=" & NomeFileBin)
+            Response.AddHeader("Content-Disposition", IntestazioneDisposition("inline", NomeFileBin))
 
             ' ********************* Scarico del file in locale *********************
             Response.BinaryWrite(Foto)
