@@ -884,11 +884,36 @@ internal sealed partial class __TDViewer_EventProvider : __TDViewer_Event, Syste
     }
 
     /// <summary>
-    /// Runs Finalize through reflection, then suppresses finalization so the garbage collector does not run
+    /// Ends every connection still open and releases the connection point. Runs Finalize
+    /// through reflection, then suppresses finalization so the garbage collector does not run
     /// it a second time.
     /// </summary>
     public void Dispose()
     {
+        bool lockTaken = false;
+        try
+        {
+            System.Threading.Monitor.Enter(this, ref lockTaken);
+            if (this.m_ConnectionPoint != null)
+            {
+                int count = this.m_aEventSinkHelpers.Count;
+                for (int index = 0; index < count; index++)
+                {
+                    GaldeZo.__TDViewer_SinkHelper helper = (GaldeZo.__TDViewer_SinkHelper)this.m_aEventSinkHelpers[index];
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                }
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+        finally
+        {
+            if (lockTaken)
+            {
+                System.Threading.Monitor.Exit(this);
+            }
+        }
         typeof(object).GetMethod("Finalize", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(this, null);
         System.GC.SuppressFinalize(this);
     }
