@@ -129,8 +129,9 @@ Public Class ServiceJobTests
             Assert.Equal("-1", CStr(oRow("Stato")))
             Assert.Contains("obbligatorio", CStr(oRow("DescrizioneStato")))
 
-            ' The same number, date and supplier as a document already sent is not sent again.
-            Dim sNum As String = Numero("D")
+            ' The same number (one with an apostrophe), date and supplier as a document already sent
+            ' is not sent again.
+            Dim sNum As String = Numero("D'")
             LocalJobTests.SetRow(h, 1, sNum, "01/02/2024", "F001")
             Assert.Equal("2", CStr(Send(h, 1)("Stato")))
             h.Invoke("LoadDocumentiPDF", ClientHarness.MakePdf("c3.pdf"))
@@ -138,7 +139,7 @@ Public Class ServiceJobTests
             LocalJobTests.SetRow(h, iNew, sNum, "01/02/2024", "F001")
             Assert.Equal("-1", CStr(Send(h, iNew)("Stato")))
             Assert.Contains("già stato storicizzato", File.ReadAllText(ClientHarness.Root & "LogTrasf.log"))
-            Assert.Single(Documenti().Select("NumDoc = '" & sNum & "'"))
+            Assert.Single(Documenti().Select("NumDoc = '" & sNum.Replace("'", "''") & "'"))
         End Using
     End Sub
 
@@ -224,6 +225,22 @@ Public Class ServiceJobTests
             Dim sScad As String = CStr(h.Table.Rows(0)("Scadenziario"))
             Assert.Equal("@CCACQ   @SCRB28/02/202450,00|RB31/03/202450,00|", sScad)
             Assert.Contains(sScad, File.ReadAllText(ClientHarness.Root & "TDocClientDB.xml"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DueDates_Off_TheCostCentreIsSavedAlone()
+        If RunInChild() Then Return
+        Using h As New ClientHarness(ClientHarness.Conf().Replace("<FlgSC Value=""True"" />", "<FlgSC Value=""False"" />"))
+            LocalJobTests.LoadTwo(h)
+            LocalJobTests.SetRow(h, 0, "S2", "01/02/2024", "F001")
+            h.Grid.Row = 0
+            h.OnDialog = Sub(f)
+                             ClientHarness.Part(Of TextBox)(f, "txtCC").Text = "ACQ"
+                             f.BeginInvoke(New Action(Sub() ClientHarness.CallOn(f, "cmdConferma_Click", f, EventArgs.Empty)))
+                         End Sub
+            h.Invoke("ChiamaFormScadenziario")
+            Assert.Equal("@CCACQ   ", CStr(h.Table.Rows(0)("Scadenziario")))
         End Using
     End Sub
 

@@ -25,6 +25,7 @@ Public Class WorkTests
             ' The version before the edit is in the history, under the document's own id.
             Assert.Equal(1L, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM Storico WHERE ID=? AND Operazione=2", id)))
             Assert.Equal("Causale di prova", CStr(Db.Value("DEMOTDOC", "SELECT campokey5 FROM Storico_DOCUMENTI WHERE NumDoc=?", sNum)))
+            Assert.Equal(CLng(Db.Value("DEMOTDOC", "SELECT PK_Storico FROM Storico WHERE ID=? AND Operazione=2", id)), CLng(Db.Value("DEMOTDOC", "SELECT IDStorico FROM Storico_DOCUMENTI WHERE NumDoc=?", sNum)))
         End Using
         Finally
             Db.Execute("ComuneTDoc", "UPDATE TDocumenti SET Storico=0 WHERE TipoDoc='Fattura di Acquisto'")
@@ -119,6 +120,15 @@ Public Class WorkTests
             Assert.Contains("Cartiera Rossi S.r.l.", s.Html)
             Assert.Contains("Tipografia Bianchi S.p.A.", s.Html)
             Assert.Contains("Codice||TXT_0_4;", s.Html)
+            s.Post("button", Site.Values("txtb", "Tipografia"))
+            Assert.DoesNotContain("Cartiera Rossi S.r.l.", s.Html)
+            Assert.Contains("Tipografia Bianchi S.p.A.", s.Html)
+            ' A stored query with its own WHERE and ORDER BY takes the search into its WHERE.
+            Db.Execute("DEMOTDOC", "DELETE FROM Lists WHERE ID=?", 3)
+            Db.Execute("DEMOTDOC", "INSERT INTO Lists (ID, LayoutID, Caption, SQL, TipoList, Standard, AttivaWeb, NomeTab) VALUES (?, 0, ?, ?, 'T', 1, 1, ?)",
+                       3, "Fornitori attivi", "SELECT CodFor AS Codice, Denom AS Denominazione FROM Fornito WHERE FlagAnnullo=0 ORDER BY Denom", "Fornito")
+            Db.Execute("DEMOTDOC", "INSERT INTO ListOrders (ListID, Caption, SQLOrder) SELECT ?, Caption, SQLOrder FROM ListOrders WHERE ListID=1 AND NOT EXISTS (SELECT 1 FROM ListOrders WHERE ListID=?)", 3, 3)
+            s.GetPage("List.aspx?nLista=3&Ret=Codice||TXT_0_4;")
             s.Post("button", Site.Values("txtb", "Tipografia"))
             Assert.DoesNotContain("Cartiera Rossi S.r.l.", s.Html)
             Assert.Contains("Tipografia Bianchi S.p.A.", s.Html)
