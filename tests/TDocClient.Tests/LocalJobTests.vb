@@ -1,6 +1,6 @@
 Imports System.Xml
 
-''' <summary>The jobs of the client that need no service (issue 7), through Main as the program runs it.</summary>
+''' <summary>The jobs of the client that need no service, through Main as the program runs it.</summary>
 <Collection("TDocClient")>
 Public Class LocalJobTests
 

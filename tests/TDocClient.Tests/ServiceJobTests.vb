@@ -1,7 +1,7 @@
 Imports System.Xml
 
 ''' <summary>
-''' The jobs that reach the service, the value lists, the due dates and "Send To" (issue 8), against the
+''' The jobs that reach the service, the value lists, the due dates and "Send To", against the
 ''' service at TURBODOC_URL on a database made by 004's create-db.sh (company DEMO, user admin).
 ''' </summary>
 <Collection("TDocClient")>

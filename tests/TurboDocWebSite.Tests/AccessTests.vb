@@ -1,4 +1,4 @@
-''' <summary>Issue 9: log in, main page, administration, log out, error pages.</summary>
+''' <summary>Log in, main page, administration, log out, error pages.</summary>
 Public Class AccessTests
 
     Private Shared Function Logins(ByVal sUser As String, ByVal sOp As String) As Long

@@ -1,4 +1,4 @@
-''' <summary>Issues 10 and 11: insert, search, results, view and download, attachments, export, edit, due dates, notify.</summary>
+''' <summary>Insert, search, results, view and download, attachments, export, edit, due dates, notify.</summary>
 Public Class DocumentTests
 
     <Fact>

@@ -1,4 +1,4 @@
-''' <summary>Issue 11: edit, due dates, insert and notify, lookup lists, upload to a document, parking and qualifica of invoices.</summary>
+''' <summary>Edit, due dates, insert and notify, lookup lists, upload to a document, parking and qualifica of invoices.</summary>
 Public Class WorkTests
 
     <Fact>
