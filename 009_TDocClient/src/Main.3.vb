@@ -326,7 +326,6 @@ Partial Public Class Main
                                 If Not AddRigaTable(oDB, NomeFileDB, ArFieldTable) Then
                                     Throw New Exception("Errore nell'inserimento del file " & GetNomeFile(sFilePDF, False))
                                 End If
-                                i = i
                             Else
                                 ' Topo Ad esistenza
                                 If (Not FileEsiste = 2) And Not FileEsiste = 3 Then

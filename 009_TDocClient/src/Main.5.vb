@@ -80,7 +80,6 @@ Partial Public Class Main
                 sFiltro = sFiltro & " AND [" & TrattaTextField(oField.FldLabel, True) & "] = '" & Replace("" & record(oField.FldIndex), "'", "''") & "'"
                 sCodiceRubrica = C2Str(record(oField.FldIndex))
             Else
-                sFiltro = sFiltro
                 sCodiceRubrica = ""
             End If
 

@@ -623,7 +623,6 @@ Public Class Visualizza
                                         If UCase(dReader.GetName(I)) = "STATODOC" Then
                                             tcVis.Controls.Add(New LiteralControl("<nobr><b>&nbsp;" & TrovaStato(dReader(I)) & "</font></b>"))
                                         ElseIf UCase(TestataCampo) = "NOTEDOC" Then
-                                            TestataCampo = TestataCampo
                                             ' For NOTEDOC, the text before "||" goes in this cell
                                             ' and the text after it goes in the hidden cell.
                                             SeparaScadenziario(dReader(I).ToString, StrOut1, StrOut2, False)
@@ -638,7 +637,6 @@ Public Class Visualizza
                                     If UCase(dReader.GetName(I)) = "STATODOC" Then
                                         tcVis.Controls.Add(New LiteralControl("<nobr><b>&nbsp;" & TrovaStato(dReader(I)) & "</font></b>"))
                                     ElseIf UCase(dReader.GetName(I)) = "NOTEDOC" Then
-                                        TestataCampo = TestataCampo
                                         SeparaScadenziario(dReader(I).ToString, StrOut1, StrOut2, False)
                                         tcVis.Controls.Add(New LiteralControl("<b>&nbsp;" & AnalizzaTesto(StrOut1) & "</font></b>"))
                                         tbGrndCodSca.Controls.Add(New LiteralControl("<b>&nbsp;" & AnalizzaTesto(StrOut2) & "</font></b>"))
