@@ -39,11 +39,11 @@ Module ModAPI
         Dim gCambiamento As Boolean = True
         If frm Is Nothing Then Exit Sub
         If VF = False Then
-            ' Flag 3 is SWP_NOSIZE (1) Or SWP_NOMOVE (2), so the zero position and size are
-            ' ignored and only the z-order changes.
-            SetWindowPos(frm.Handle, HWND_NOTOPMOST, 0, 0, 0, 0, 3 Or SWP_NOACTIVATE Or SWP_SHOWWINDOW)
+            ' SWP_NOSIZE Or SWP_NOMOVE: the zero position and size are ignored and only the
+            ' z-order changes.
+            SetWindowPos(frm.Handle, HWND_NOTOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_NOACTIVATE Or SWP_SHOWWINDOW)
         ElseIf VF = gCambiamento Then
-            SetWindowPos(frm.Handle, HWND_TOPMOST, 0, 0, 0, 0, 3 Or SWP_NOACTIVATE Or SWP_SHOWWINDOW)
+            SetWindowPos(frm.Handle, HWND_TOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_NOACTIVATE Or SWP_SHOWWINDOW)
         End If
 
     End Sub
