@@ -15,7 +15,6 @@ Public Class prova
         '**              nessuno
         '*** 
         Dim dtsCli As DataSet = Nothing
-        Dim TipoEstr As String = Me.TipoEstr
         Dim rdrCli As DataTableReader = Nothing
         Dim i As Integer = 0
         Try
