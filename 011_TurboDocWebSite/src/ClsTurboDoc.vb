@@ -21,7 +21,7 @@ Partial Public Class ClsTurboDoc
     Const DOCARCHIVIAZIONE = 3
     Const DOCVISUALIZZAZIONE = 4
 
-    Const CONST_SCAMPI_F = "D.id,Count(I.IdDocumento)as Img,Count(A.IdDocumento) AS Allegati,  D.TipoDoc, D.StatoDoc, " & _
+    Const CONST_SCAMPI_F = "D.id,Count(DISTINCT I.ID)as Img,Count(DISTINCT A.ID) AS Allegati,  D.TipoDoc, D.StatoDoc, " & _
                            "D.campokey3, D.campokey2,D.NumDoc,D.DataDoc,DA.dato2,D.campokey5,D.NumProt, D.DataProt, D.Oggetto,D.campokey1,D.campokey4,D.campokey6,D.campokey7,D.campokey8, " & _
                            "D.campokey9, DA.dato1, DA.dato3, DA.dato4, DA.lista1, DA.lista2, DA.lista3,D.NomeFileImg,cast(D.NoteDoc AS nvarchar(MAX)) AS NoteDoc"
 
@@ -29,7 +29,7 @@ Partial Public Class ClsTurboDoc
     ''' Both SELECT lists mix Count aggregates with plain columns, so any query built on them must
     ''' GROUP BY every non-aggregated column it selects.
     ''' </summary>
-    Const CONST_SCAMPI = " D.id,Count(I.IdDocumento)as Img,Count(A.IdDocumento) AS Allegati,  D.TipoDoc, D.StatoDoc,  " & _
+    Const CONST_SCAMPI = " D.id,Count(DISTINCT I.ID)as Img,Count(DISTINCT A.ID) AS Allegati,  D.TipoDoc, D.StatoDoc,  " & _
                          "D.NumDoc, D.DataDoc,  D.campokey1,D.campokey2,D.campokey3,D.campokey4,D.campokey5,  " & _
                         "D.campokey6, D.campokey7, D.campokey8, D.campokey9, D.NumProt, D.DataProt, D.Oggetto,  " & _
                         "DA.dato1, DA.dato2, DA.dato3, DA.dato4, DA.lista1, DA.lista2, DA.lista3,D.NomeFileImg,cast(D.NoteDoc AS nvarchar(MAX)) AS NoteDoc "
@@ -298,9 +298,9 @@ Partial Public Class ClsTurboDoc
                         ' When PWDCodificata is set, the stored value first goes through
                         ' CryptDecryptStringa. Both branches end in Crypto.Encrypt with the same
                         ' key, so callers always receive one form.
-                        sValoreInsert(2) = Crypto.Encrypt(ModUtility.CryptDecryptStringa(oRow(2), False), "TurboDoc")
+                        sValoreInsert(2) = Crypto.Encrypt(ModUtility.CryptDecryptStringa(oRow(2), False), Crypto.ChiaveProcesso)
                     Else
-                        sValoreInsert(2) = Crypto.Encrypt(oRow(2), "TurboDoc")
+                        sValoreInsert(2) = Crypto.Encrypt(oRow(2), Crypto.ChiaveProcesso)
                     End If
                     ' Keys are "K_" plus the user name. Collection keys compare
                     ' case-insensitively, so two names differing only in case raise an error here,

@@ -2,6 +2,8 @@ Public Class Crypto
 
     Private Shared DES As New System.Security.Cryptography.TripleDESCryptoServiceProvider
     Private Shared MD5 As New System.Security.Cryptography.MD5CryptoServiceProvider
+    ''' <summary>Key for values held only in memory: made anew by each process and written nowhere.</summary>
+    Public Shared ReadOnly ChiaveProcesso As String = Guid.NewGuid().ToString("N")
 
     Public Shared Function MD5Hash(ByVal value As String) As Byte()
         Return MD5.ComputeHash(System.Text.Encoding.ASCII.GetBytes(value))

@@ -77,7 +77,7 @@ Partial Public Class Inserimento
             If sTipoInsert = "IM" Then
                 'SE E' STATO SELEZIONATO DALL'UTENTE IN VISUALIZZAZIONE
                 'MEMORIZZA IL FILE NELLA SESSIONE
-                If FileExists(sArrFile(2)) Then
+                If FileCaricato(sArrFile(2)) Then
                     sFileDoc = sArrFile(2)
                     LblDoc.Text = "Documento selezionato:" & sArrFile(1)
                     FramePrew.Attributes("Src") = "Preview.aspx?bParc=True&sNomeFile=" & sArrFile(2)

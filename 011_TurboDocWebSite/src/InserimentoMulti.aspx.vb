@@ -528,20 +528,26 @@ Public Class InserimentoMulti
                     rowFile = rowSplitted(1)
                     filePath = rowSplitted(2)
 
-                    Parcheggiato = IWCL.ObjClsTDoc.Inserimento(SelDoc, StatoDocumento.DocumentoParcheggiatoWebInc, _
+                    ' The file is read first: a file that cannot be read makes no record.
+                    CaricaImmagine(ImgFile, filePath)
+                    Parcheggiato = 0
+                    If ImgFile IsNot Nothing Then
+                        Parcheggiato = IWCL.ObjClsTDoc.Inserimento(SelDoc, StatoDocumento.DocumentoParcheggiatoWebInc, _
                                                           "", "", oCampiVar, _
                                                           oCampiVarSel, _
                                                           oCampiVal, Msg, False)
+                    End If
                     If Parcheggiato > 0 Then
                         ListaFile.Items(cIndex).Selected = False
-                        CaricaImmagine(ImgFile, filePath)
-                        If ImgFile IsNot Nothing Then
-                            If IWCL.ObjClsTDoc.UploadFile(True, Parcheggiato, ImgFile, Msg, rowFile, SelSoc, False) Then
-                                LblMsg.Text = LblMsg.Text & "Documento " & Server.HtmlEncode(rowFile) & " inserito. </br>"
-                                ListaFile.Items.Remove(ListaFile.Items(cIndex).Text)
-                                ModUtility.DeleteFile(filePath)
-                                Inseriti += 1
-                            End If
+                        If IWCL.ObjClsTDoc.UploadFile(True, Parcheggiato, ImgFile, Msg, rowFile, SelSoc, False) Then
+                            LblMsg.Text = LblMsg.Text & "Documento " & Server.HtmlEncode(rowFile) & " inserito. </br>"
+                            ListaFile.Items.Remove(ListaFile.Items(cIndex).Text)
+                            ModUtility.DeleteFile(filePath)
+                            Inseriti += 1
+                        Else
+                            ' A record whose file was not stored is removed, so parking the file again makes no second one.
+                            Dim oDoc As New ClsTurboDoc With {.Database = SelSoc}
+                            oDoc.EliminaDocumento(Parcheggiato, IWCL.objSession.UserWebName, Msg, True)
                         End If
                     End If
                 End If

@@ -98,7 +98,7 @@ Public Class Login
 
                 Ris = collUtenti.Item("K_" & txtUser.Text)
                 If Not Ris Is Nothing Then
-                    If Crypto.Decrypt(Ris(2), "TurboDoc") = TxtPwd.Text Then
+                    If Crypto.Decrypt(Ris(2), Crypto.ChiaveProcesso) = TxtPwd.Text Then
                         IWCL.objSession.UserWebName = txtUser.Text
 
                         FormsAuthentication.RedirectFromLoginPage(txtUser.Text, True)

@@ -260,6 +260,11 @@ exitf:
         End If
         Return False
     End Function
+    ''' <summary>True when the file exists in the folder where the upload controls keep the files they
+    ''' receive (the temp folder's CuteWebUI): the only files that the pages read, park or delete by path.</summary>
+    Public Function FileCaricato(ByVal sFileName As String) As Boolean
+        Return FileExists(sFileName) AndAlso Path.GetDirectoryName(Path.GetFullPath(sFileName)) = Path.Combine(Path.GetTempPath(), "CuteWebUI")
+    End Function
     Public Function Apici(ByVal Str)
         Apici = Replace(C2Str(Str), "'", "''")
     End Function

@@ -35,7 +35,7 @@ Public Class ParcSing
 
         If Not IsPostBack Then
             If lblMsg.Text = "" Then
-                If FileExists(Mid(sFile, InStr(sFile, "||", CompareMethod.Text) + 2)) Then
+                If FileCaricato(Mid(sFile, InStr(sFile, "||", CompareMethod.Text) + 2)) Then
                     'VISUALIZZO IMMAGINE PARCHEGGIATO
                     FramePrew.Attributes("Src") = "Preview.aspx?bParc=True&sNomeFile=" & sFile
                     UpdateParcSing.Update()
@@ -77,6 +77,8 @@ Public Class ParcSing
 
             NomeFile = Left(sFile, InStr(sFile, "||", CompareMethod.Text) - 1)
             fullpathFile = Mid(sFile, InStr(sFile, "||", CompareMethod.Text) + 2)
+            ' Only a file received by the upload control is parked, and then deleted.
+            If Not FileCaricato(fullpathFile) Then sRisultato = "File non trovato" : Throw New IO.FileNotFoundException(sRisultato)
 
             Dim aByteFile As Byte() = Nothing
 
@@ -102,6 +104,10 @@ Public Class ParcSing
                         FramePrew.Attributes("Src") = "ABOUT:BLANK"
                         Pulisci()
                         ScriptManager.RegisterStartupScript(Page, Me.GetType, "xxx", "RefreshGrd();", True)
+                    Else
+                        ' The record without its file is removed, so parking the file again makes no second one.
+                        Dim oDoc As New ClsTurboDoc With {.Database = SelSoc}
+                        oDoc.EliminaDocumento(lngIDDocumentoTestata, IWCL.objSession.UserWebName, "", True)
                     End If
                 End If
             End If

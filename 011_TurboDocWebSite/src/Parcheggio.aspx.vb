@@ -230,7 +230,10 @@ Public Class Parcheggio
                     NomeFile = Left(Me.ListaFile.Items(i).Text, InStr(Me.ListaFile.Items(i).Text, "||", CompareMethod.Text) - 1)
                     PathFile = Mid(Me.ListaFile.Items(i).Text, InStr(Me.ListaFile.Items(i).Text, "||", CompareMethod.Text) + 2)
 
-                    idDocumento = IWCL.ObjClsTDoc.Inserimento(SelDoc, ClsTurboDocWeb.StatoDocumento.DocumentoParcheggiatoWeb, "", "", Blocco, TabTesEstesa, CliFor, ErrMsg)
+                    ' The file is read first: a file that cannot be read makes no record.
+                    CaricaImmagine(Img, PathFile)
+                    idDocumento = 0
+                    If Not Img Is Nothing Then idDocumento = IWCL.ObjClsTDoc.Inserimento(SelDoc, ClsTurboDocWeb.StatoDocumento.DocumentoParcheggiatoWeb, "", "", Blocco, TabTesEstesa, CliFor, ErrMsg)
 
                     If idDocumento > 0 Then
 
@@ -239,18 +242,18 @@ Public Class Parcheggio
                         Me.ListaFile.Items(i).Selected = False
 
                         'UPLOAD
-                        CaricaImmagine(Img, PathFile)
-                        If Not Img Is Nothing Then
-                            If IWCL.ObjClsTDoc.UploadFile(True, idDocumento, Img, ErrMsg, NomeFile, SelSoc) = True Then
-                                LblMsg.Text &= "Documento " & NomeFile & " parcheggiato. </br>"
-                                Me.ListaFile.Items.Remove(CStr(Me.ListaFile.Items(i).Text))
-                                ' The temporary file is deleted only after UploadFile returns
-                                ' True, so a file that was not uploaded can still be parked later.
-                                DeleteFile(PathFile)
-                            Else
-                                Errore = True
-                                LblMsg.Text &= "Errore nel parcheggio del documento " & NomeFile & ": " & ErrMsg & " </br>"
-                            End If
+                        If IWCL.ObjClsTDoc.UploadFile(True, idDocumento, Img, ErrMsg, NomeFile, SelSoc) = True Then
+                            LblMsg.Text &= "Documento " & NomeFile & " parcheggiato. </br>"
+                            Me.ListaFile.Items.Remove(CStr(Me.ListaFile.Items(i).Text))
+                            ' The temporary file is deleted only after UploadFile returns
+                            ' True, so a file that was not uploaded can still be parked later.
+                            DeleteFile(PathFile)
+                        Else
+                            Errore = True
+                            LblMsg.Text &= "Errore nel parcheggio del documento " & NomeFile & ": " & ErrMsg & " </br>"
+                            ' The record without its file is removed, so parking the file again makes no second one.
+                            Dim oDoc As New ClsTurboDoc With {.Database = SelSoc}
+                            oDoc.EliminaDocumento(idDocumento, IWCL.objSession.UserWebName, ErrMsg, True)
                         End If
                     Else
                         Errore = True

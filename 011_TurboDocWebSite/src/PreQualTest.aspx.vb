@@ -407,8 +407,11 @@ Public Class PreQualTest
 
             Next
 
-            lblMsg.ForeColor = Drawing.Color.Blue
-            lblMsg.Text = "Documenti inseriti correttamente."
+            ' Parcheggia leaves its error in lblMsg, which is emptied at the start.
+            If lblMsg.Text = "" Then
+                lblMsg.ForeColor = Drawing.Color.Blue
+                lblMsg.Text = "Documenti inseriti correttamente."
+            End If
 
             LoadGrid()
 

@@ -163,7 +163,8 @@ Partial Public Class Preview
 
             End If
 
-            ' Carico la foto dal percorso che mi è stato passato
+            ' Carico la foto dal percorso che mi è stato passato, se è un file ricevuto dall'upload
+            If Not FileCaricato(NomeFileSrc) Then Throw New System.IO.FileNotFoundException("File non trovato")
             FileStrm = New System.IO.FileStream(NomeFileSrc, FileMode.Open, FileAccess.Read)
 
             ' ********************* Controllo la dimensione del file *********************

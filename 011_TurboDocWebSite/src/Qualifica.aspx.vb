@@ -160,6 +160,10 @@ Public Class Qualifica
                                 lblMsg.Text = lblMsg.Text & "Documento " & Server.HtmlEncode(Item.FileName) & " parcheggiato. </br>"
                                 UpdatePreview.Update()
                                 Attachments1.Items.Item(i).Remove()
+                            Else
+                                ' The record without its file is removed, so filing the file again makes no second one.
+                                Dim oDoc As New ClsTurboDoc With {.Database = IWCL.objSession.SocietaWeb}
+                                oDoc.EliminaDocumento(lngIdPref, IWCL.objSession.UserWebName, "", True)
                             End If
                         End If
                     End If

@@ -78,7 +78,7 @@ Partial Public Class Variazione
         If FileUpload2.FileName <> "" And FileUpload2.FileName <> iWCl.objSession.OldFileName Then
             CaricaImmagine(FileUpload2.FileName, FileUpload2.FileBytes, True)
             CmdVisDoc.Visible = True
-            LblDoc.Text = "Documento selezionato:" & FileUpload2.FileName
+            LblDoc.Text = "Documento selezionato:" & Server.HtmlEncode(FileUpload2.FileName)
             iWCl.objSession.OldFileName = FileUpload2.FileName
         End If
 
@@ -136,7 +136,7 @@ Partial Public Class Variazione
                 CaricaImmagine(NomeFile, Schema, True)
                 iWCl.objSession.PhotoDoc = Schema
                 UpdatePreview.Update()
-                LblDoc.Text = NomeFile
+                LblDoc.Text = Server.HtmlEncode(NomeFile)
                 HIdDoc.Value = Request("IDDOC")
             End If
         Else
@@ -469,7 +469,7 @@ Partial Public Class Variazione
                 End If
             Next
             strNomeFile = ""
-            strNomeFile = Me.LblDoc.Text.Replace("Documento selezionato:", "")
+            strNomeFile = Server.HtmlDecode(Me.LblDoc.Text).Replace("Documento selezionato:", "")
             If bri Then
                 IdNewDoc = iWCl.ObjClsTDoc.Variazione(SelDoc, ClsTurboDocWeb.StatoDocumento.DocumentoParcheggiatoWeb, HIdDoc.Value, NumProt, NumDoc, DataDoc, vVettKey, vVettDatiAgg, vVettList, sError, strNomeFile, False)
             Else
@@ -601,7 +601,7 @@ Partial Public Class Variazione
         Try
             If FileUpload2.FileName <> "" And FileUpload2.FileName <> iWCl.objSession.OldFileName Then
                 CaricaImmagine(FileUpload2.FileName, FileUpload2.FileBytes, True)
-                LblDoc.Text = "Documento selezionato:" & FileUpload2.FileName
+                LblDoc.Text = "Documento selezionato:" & Server.HtmlEncode(FileUpload2.FileName)
                 iWCl.objSession.OldFileName = FileUpload2.FileName
             Else
                 Dim Photo() As Byte = iWCl.objSession.PhotoDoc
@@ -634,7 +634,7 @@ Partial Public Class Variazione
         Try
             If FileUpload2.FileName <> "" And FileUpload2.FileName <> iWCl.objSession.OldFileName Then
                 CaricaImmagine(FileUpload2.FileName, FileUpload2.FileBytes, True)
-                LblDoc.Text = "Documento selezionato:" & FileUpload2.FileName
+                LblDoc.Text = "Documento selezionato:" & Server.HtmlEncode(FileUpload2.FileName)
                 iWCl.objSession.OldFileName = FileUpload2.FileName
             Else
                 Dim Photo() As Byte = iWCl.objSession.PhotoDoc
@@ -716,6 +716,7 @@ Partial Public Class Variazione
                         If txtTmp Is Nothing Then
                             vVettKey(ChiaveLogica) = ddlList.Text
                         Else
+                            If UCase(Me.TrovaTestataColonna(LblTmp.ID)) = "NOTEDOC" Then SeparaScadenziario(txtTmp.Text, txtTmp.Text, Me.HFStrScad.Value, True)
                             vVettKey(ChiaveLogica) = txtTmp.Text
                         End If
                     ElseIf InStr(UCase(LblTmp.ID), "DATO", vbTextCompare) > 0 Then
@@ -734,7 +735,7 @@ Partial Public Class Variazione
                 End If
             Next
             strNomeFile = ""
-            strNomeFile = Me.LblDoc.Text.Replace("Documento selezionato:", "")
+            strNomeFile = Server.HtmlDecode(Me.LblDoc.Text).Replace("Documento selezionato:", "")
             If bri Then
                 IdNewDoc = iWCl.ObjClsTDoc.Variazione(SelDoc, ClsTurboDocWeb.StatoDocumento.DocumentoParcheggiatoWeb, HIdDoc.Value, NumProt, NumDoc, DataDoc, vVettKey, vVettDatiAgg, vVettList, sError, strNomeFile, False)
             Else

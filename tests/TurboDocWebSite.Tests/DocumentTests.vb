@@ -35,8 +35,11 @@ Public Class DocumentTests
         Dim sTag = Site.NewNum("CSV")
         Dim sImporto = CStr(New Random().Next(100000, 999999))
         Using s = Site.Open()
-            s.Insert(sTag & "-B", Site.Pdf("b"), sTag, sImporto)
-            s.Insert(sTag & "-A", Site.Pdf("a"), sTag, sImporto)
+            Dim idB = s.Insert(sTag & "-B", Site.Pdf("b"), sTag, sImporto)
+            Dim idA = s.Insert(sTag & "-A", Site.Pdf("a"), sTag, sImporto)
+            ' B gets a second image and a second attachment, A two more images.
+            Db.Execute("DEMOTDOC", "INSERT INTO ArchivioImg (IDDocumento, NomeFile) VALUES (?, 'b2.pdf'), (?, 'a2.pdf'), (?, 'a3.pdf')", idB, idA, idA)
+            Db.Execute("DEMOTDOC", "INSERT INTO Allegati_New (IDDocumento, NomeFile) VALUES (?, 'b2.txt')", idB)
             ' Free text as a phrase: both documents, also after a sort, which runs the search again.
             s.Search(Site.Values("Tabs$TabGrd$TxtRicFree", sTag, "Tabs$TabGrd$CboRicFree", "0"))
             Assert.Matches("Documenti Trovati per [^:<]*: 2<", s.Html)
@@ -62,6 +65,11 @@ Public Class DocumentTests
             Assert.Contains("Tipo Documento;", sCsv)
             Assert.Contains("Fattura di Acquisto;" & sTag & "-A;", sCsv)
             Assert.DoesNotContain("<html", sCsv)
+            ' Sorted on the view column, by the number of images: A has 3, B 2 (each counted once).
+            s.Search(Site.Values("Tabs$TabGrd$TXT_1_3", "", "Tabs$TabGrd$TxtRicFree", sTag, "Tabs$TabGrd$CboRicFree", "0"))
+            s.Post("ORD_Img.x")
+            Assert.Matches("Ordinamento per Img\s+Decrescente", s.Html)
+            Assert.True(s.Html.IndexOf(sTag & "-A") < s.Html.IndexOf(sTag & "-B"))
         End Using
     End Sub
 

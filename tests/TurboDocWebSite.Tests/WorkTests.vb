@@ -9,6 +9,9 @@ Public Class WorkTests
         Try
         Using s = Site.Open()
             Dim id = s.Insert(sNum, Site.Pdf(sNum))
+            ' The stored file name has markup in it: shown as text, and kept as it is.
+            Dim sNome = "<b>" & sNum & "</b>.pdf"
+            Db.Execute("DEMOTDOC", "UPDATE ArchivioImg SET NomeFile=? WHERE IDDocumento=?", sNome, id)
             ' Notes and schedule that the edit form does not show (the type has no notes box).
             Db.Execute("DEMOTDOC", "UPDATE DOCUMENTI SET NoteDoc=? WHERE ID=?", "Da pagare||@SCRB31/01/2027300,00|", id)
             s.Search(Site.Values("Tabs$TabGrd$TXT_0_2", sNum))
@@ -16,11 +19,13 @@ Public Class WorkTests
             Assert.Contains("Variazione.aspx?SelDoc=Fattura di Acquisto&amp;Variazione=1&amp;IDDOC=" & id, s.Html)
             s.GetPage("Variazione.aspx?SelDoc=Fattura%20di%20Acquisto&Variazione=1&IDDOC=" & id & "&DocumentIsLocked=False")
             Assert.Contains("value=""" & sNum & """", s.Html)
+            Assert.Contains("&lt;b&gt;" & sNum, s.Html)
+            Assert.DoesNotContain("<b>" & sNum, s.Html)
             s.Post("CmdVaria", Site.Values("TXT_0_6", "Causale variata"))
             Assert.Contains("Variazione avvenuta correttamente", s.Html)
             Assert.Equal("Causale variata", CStr(Db.Value("DEMOTDOC", "SELECT campokey5 FROM DOCUMENTI WHERE ID=?", id)))
             Assert.Equal("Da pagare||@SCRB31/01/2027300,00|", CStr(Db.Value("DEMOTDOC", "SELECT NoteDoc FROM DOCUMENTI WHERE ID=?", id)))
-            Assert.Equal(sNum & ".pdf", CStr(Db.Value("DEMOTDOC", "SELECT NomeFileImg FROM DOCUMENTI WHERE ID=?", id)))
+            Assert.Equal(sNome, CStr(Db.Value("DEMOTDOC", "SELECT NomeFileImg FROM DOCUMENTI WHERE ID=?", id)))
             Assert.Equal(Site.Pdf(sNum), s.GetBytes("Download.aspx?IDDocumento=" & id & "&ForzaDownload=1"))
             ' The version before the edit is in the history, under the document's own id.
             Assert.Equal(1L, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM Storico WHERE ID=? AND Operazione=2", id)))
@@ -182,6 +187,17 @@ Public Class WorkTests
             s.GetPage("PreQualTest.aspx")
             s.Post("CmdConferma", Site.Values("TXT_DATA_0", "05/12/2026", "TXT_NDOC_0", Site.NewNum("PQT"), "TXT_IMPORTO_0", "", "TXT_CODFORN_0", "F002", "TXT_DESCFORN_0", "x"))
             Assert.Contains("Campi non completati!", s.Html)
+            ' A row that the archive refuses is told, not reported as inserted.
+            Dim sNo = Site.NewNum("PQT")
+            Db.Execute("DEMOTDOC", "CREATE TRIGGER rifiuta_pqt BEFORE INSERT ON DOCUMENTI WHEN NEW.NumDoc = '" & sNo & "' BEGIN SELECT RAISE(ABORT, 'rifiutato'); END")
+            Try
+                s.GetPage("PreQualTest.aspx")
+                s.Post("CmdConferma", Site.Values("TXT_DATA_0", "05/12/2026", "TXT_NDOC_0", sNo, "TXT_IMPORTO_0", "45,00", "TXT_CODFORN_0", "F002", "TXT_DESCFORN_0", "Tipografia Bianchi S.p.A."))
+                Assert.Contains("Riscontrato errore", s.Html)
+                Assert.DoesNotContain("Documenti inseriti correttamente.", s.Html)
+            Finally
+                Db.Execute("DEMOTDOC", "DROP TRIGGER rifiuta_pqt")
+            End Try
         End Using
     End Sub
 
@@ -222,6 +238,17 @@ Public Class WorkTests
             s.Post("CmdCaricaDocumenti")
             s.Post("", Nothing, Site.Files("FileUpload2", sFile, Site.Pdf(sFile)))
             s.Post("CmdSelDesel")
+            ' A file that the archive does not store leaves no record; parked again, it makes one.
+            Dim nBefore = CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM DOCUMENTI"))
+            Db.Execute("DEMOTDOC", "CREATE TRIGGER rifiuta_img BEFORE INSERT ON ArchivioImg WHEN NEW.NomeFile = '" & sFile & "' BEGIN SELECT RAISE(ABORT, 'rifiutato'); END")
+            Try
+                s.Post("CmdParcheggia")
+                Assert.Contains("Riscontrato errore", s.Html)
+                Assert.Equal(nBefore, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM DOCUMENTI")))
+            Finally
+                Db.Execute("DEMOTDOC", "DROP TRIGGER rifiuta_img")
+            End Try
+            s.Post(s.RowCheckBox(sFile) & ".x")
             s.Post("CmdParcheggia")
             Assert.Contains("Documento " & sFile & " inserito.", s.Html)
             Dim id = CInt(Db.Value("DEMOTDOC", "SELECT ID FROM DOCUMENTI WHERE NomeFileImg=? AND StatoDoc=2", sFile))
@@ -255,6 +282,21 @@ Public Class WorkTests
             Dim id = CInt(Db.Value("DEMOTDOC", "SELECT ID FROM DOCUMENTI WHERE NumDoc=? AND StatoDoc=9 AND campokey1='F002' AND NomeFileImg=?", sNum, sFile))
             Assert.Equal("77,00", CStr(Db.Value("DEMOTDOC", "SELECT dato2 FROM DATI WHERE IdProt=?", id)))
             Assert.Equal(Site.Pdf(sFile), s.GetBytes("Download.aspx?IDDocumento=" & id & "&ForzaDownload=1"))
+            ' A file that the upload did not receive is not shown, parked, deleted or offered for insertion.
+            Dim sFuori = IO.Path.Combine(IO.Path.GetTempPath(), sFile)
+            IO.File.WriteAllBytes(sFuori, Site.Pdf("fuori"))
+            Try
+                Assert.NotEqual(Site.Pdf("fuori"), s.GetBytes("Preview.aspx?bParc=True&sNomeFile=" & Uri.EscapeDataString(sFuori)))
+                s.GetPage("ParcSing.aspx?File=" & Uri.EscapeDataString("fuori.pdf||" & sFuori))
+                s.Post("CmdParcheggia", Site.Values("txt_1_1", "03/12/2026", "txtNumDoc", sNum & "-F", "txtImp", "1,00", "txtcod", "F002", "txtdesc", "x"))
+                Assert.Contains("Riscontrato errore", s.Html)
+                Assert.True(IO.File.Exists(sFuori))
+                Assert.Equal(0L, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM DOCUMENTI WHERE NumDoc=?", sNum & "-F")))
+                s.GetPage("Inserimento.aspx?TipoInsert=IM&FileDoc=" & Uri.EscapeDataString("0||fuori.pdf||" & sFuori))
+                Assert.DoesNotContain("Documento selezionato:fuori.pdf", s.Html)
+            Finally
+                IO.File.Delete(sFuori)
+            End Try
         End Using
     End Sub
     <Fact>
