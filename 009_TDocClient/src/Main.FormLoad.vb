@@ -30,8 +30,9 @@ Partial Public Class Main
                 DeallocateTable()
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         Finally
-            ' Runs even when saving fails: errors above are dropped, and the viewer zoom, mode and
+            ' Runs even when saving fails: the error above is shown, and the viewer zoom, mode and
             ' area and the grid layout are still stored.
             If Not (objFrmWait Is Nothing) Then
                 objFrmWait.Close()

@@ -166,10 +166,11 @@ Partial Public Class Main
                 CollTableDatabase = Nothing
                 CollTableDatabase = New Collection
 
-                ' Index 0 stays Nothing here, unlike the general header. The local catalog has 8
-                ' fixed entries.
+                ' Index 0 is Sca, as in the general header, where OpenDatabase_XML looks for it when
+                ' a catalog of this minute is opened again. The local catalog has 8 fixed entries.
                 iCntField = 7 'Pdf, PrgDoc, PathFile, NomeFile, Stato, DescrizioneStato, Scadenziario
                 ReDim sAry2(iCntField)
+                sAry2(0) = "Sca" 'Pdf
                 sAry2(1) = "Sel" 'Chk Sel
                 sAry2(2) = "PrgDoc" 'PrgDoc
                 sAry2(3) = "PathFile"
@@ -241,6 +242,7 @@ Partial Public Class Main
                     iCnt = 0
                     iCntField = 7 'Pdf, PrgDoc, PathFile, NomeFile, Stato, DescrizioneStato, Scadenziario
                     ReDim sAry2(iCntField)
+                    sAry2(0) = ""
                     sAry2(1) = row(1).ToString() 'ChkSel
                     sAry2(2) = CStr(Cnt)
                     sAry2(3) = row(3).ToString()

@@ -914,8 +914,9 @@ Module ModConfig
                 ' Fields are matched by position. Grid column i is compared only with the i-th
                 ' child of Documento, and i moves on only when they match, so the Field nodes must
                 ' be in the same order as their columns in the grid. Columns with no Field node,
-                ' such as the built-in ones, are passed over without moving i.
-                If oField.Name = oXmlNodeList(0).ChildNodes(i).Attributes("FldLabel").Value Then
+                ' such as the built-in ones and all of them when Documento has no Field, are
+                ' passed over without moving i.
+                If i < oXmlNodeList(0).ChildNodes.Count AndAlso oField.Name = oXmlNodeList(0).ChildNodes(i).Attributes("FldLabel").Value Then
                     oXmlNode = oXmlNodeList(0).ChildNodes(i)
                     ' The width is stored as text; LoadSetting reads it back with C2Lng.
                     oXmlNode.Attributes("FldWidth").Value = CStr(oField.Width)

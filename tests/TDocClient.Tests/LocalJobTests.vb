@@ -21,13 +21,20 @@ Public Class LocalJobTests
     End Sub
 
     <Fact>
-    Public Sub StartUp_CreatesTheSettingsOrUpgradesThemAndBuildsOneBoxPerField()
+    Public Sub StartUp_CreatesTheSettingsOrUpgradesThemAndBuildsOneBoxPerField_AndSavesThemOnClosing()
         If RunInChild() Then Return
         Using h As New ClientHarness()
             Dim oXml As New XmlDocument
             oXml.Load(ClientHarness.Root & "TDocClientConf.xml")
             Assert.NotNull(oXml.SelectSingleNode("TDocClient/Documento[@TipoDocumento='']"))
             Assert.NotEqual("", oXml.SelectSingleNode("TDocClient/Connection/PasswordService/@Value").Value)
+            ' Closed with a list, the new file (its Documento has no Field yet) keeps the viewer's zoom.
+            LoadTwo(h)
+            h.GetValue(Of Object)("PdfViewer").Zoom = 150
+            h.Answers.Enqueue(DialogResult.No)
+            h.Client.Close()
+            oXml.Load(ClientHarness.Root & "TDocClientConf.xml")
+            Assert.Equal("150", oXml.SelectSingleNode("TDocClient/Setting/ZoomSetting/@Value").Value)
         End Using
 
         ' An invoice type without the invoice flags gets them at start-up, and its fields get their boxes.
@@ -234,7 +241,7 @@ Public Class LocalJobTests
     End Sub
 
     <Fact>
-    Public Sub Exit_ClosesWithNoList_AndStaysOpenOnDuplicates()
+    Public Sub Exit_ClosesWithNoList_StaysOpenOnDuplicates_AndTellsASaveThatFails()
         If RunInChild() Then Return
         Using h As New ClientHarness(ClientHarness.Conf())
             File.WriteAllText(ClientHarness.Root & "TDocClientDB.xml", "<NewDataSet />")
@@ -253,6 +260,21 @@ Public Class LocalJobTests
             Dim oXml As New XmlDocument
             oXml.Load(ClientHarness.Root & "TDocClientConf.xml")
             Assert.Equal("123", oXml.SelectSingleNode("TDocClient/Documento/Field[@FldLabel='N° Documento']/@FldWidth").Value)
+        End Using
+
+        ' Saving the list on closing fails (the file is a folder here): the user is told.
+        Using h As New ClientHarness(ClientHarness.Conf())
+            LoadTwo(h)
+            Directory.CreateDirectory(ClientHarness.Root & "TDocClientDB.xml")
+            Try
+                h.Answers.Enqueue(DialogResult.Yes)
+                h.Client.Close()
+                ClientHarness.Pump()
+                Assert.Equal(2, h.Messages.Count)
+                Assert.StartsWith("ATTENZIONE: Salvare", h.Messages(0))
+            Finally
+                Directory.Delete(ClientHarness.Root & "TDocClientDB.xml")
+            End Try
         End Using
     End Sub
 

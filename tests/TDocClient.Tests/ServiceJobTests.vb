@@ -107,6 +107,19 @@ Public Class ServiceJobTests
             Assert.Single(Directory.GetFiles(ClientHarness.Root & "DEMO/Trasferiti", sFile, SearchOption.AllDirectories))
             Assert.Contains(sNum, File.ReadAllText(ClientHarness.Root & "DEMO/Trasferiti_Generale/Trasferiti_Generale.xml"))
             Assert.Contains("Documento Trasferito", File.ReadAllText(ClientHarness.Root & "TDocClientDB.xml"))
+            ' A second document sent in the same minute joins the same local catalog.
+            Dim sNum2 As String = Numero("T")
+            LocalJobTests.SetRow(h, 1, sNum2, "02/02/2024", "F001")
+            Dim oRow2 As DataRow = Send(h, 1)
+            Assert.True(CStr(oRow2("Stato")) = "2", CStr(oRow2("DescrizioneStato")) & String.Join("|", h.Messages))
+            Assert.Contains(sNum2, File.ReadAllText(ClientHarness.Root & "DEMO/Trasferiti_Generale/Trasferiti_Generale.xml"))
+            Dim lNomi As New List(Of String)
+            For Each sXml As String In Directory.GetFiles(ClientHarness.Root & "DEMO/Trasferiti", "*.xml")
+                Dim oLocal As New DataSet
+                oLocal.ReadXml(sXml)
+                lNomi.AddRange(oLocal.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("NomeFile"))))
+            Next
+            Assert.Equal({sFile, CStr(oRow2("NomeFile"))}.OrderBy(Function(s) s), lNomi.OrderBy(Function(s) s))
 
             ' The history view shows the sent document in the boxes, the title and the preview.
             h.GetValue(Of ComboBox)("cbFiltri").SelectedIndex = 4
