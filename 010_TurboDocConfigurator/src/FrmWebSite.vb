@@ -197,11 +197,11 @@ Public Class FrmWebSite
             End If
 
 
-            ' A missing folder skips the later steps and still returns True.
+            ' A folder that the copy did not make is an error, as is a Web.config not written.
             If Directory.Exists(sSitoDir) Then
 
                 If CreateVirtualDir(RootSite.Server, TxtAliasSito.Text, sSitoDir) Then
-                    WriteConfigServiceToWebSite(sSitoDir)
+                    If Not WriteConfigServiceToWebSite(sSitoDir) Then Err.Raise(1000, , "Errore nella scrittura di '" & sSitoDir & "Web.config'")
                     If Not InstallaWebService(sErrore) Then
                         ' Err.Raise turns the service error text into an exception, so the Catch
                         ' below reports it through Err.Description.
@@ -210,6 +210,8 @@ Public Class FrmWebSite
                 Else
                     Err.Raise(1000, , "Errore nella creazione della cartella virtuale '" & TxtAliasSito.Text & "'")
                 End If
+            Else
+                Err.Raise(1000, , "Cartella '" & sSitoDir & "' non creata")
             End If
 
             Return True
@@ -248,10 +250,12 @@ Public Class FrmWebSite
                 ' The virtual folder name must stay alias plus "Service", because the UrlService
                 ' value and CheckService build the URL from the same name.
                 If CreateVirtualDir(RootSite.Server, TxtAliasSito.Text & "Service", sWebDir) Then
-                    WriteConfigService(sWebDir)
+                    If Not WriteConfigService(sWebDir) Then Err.Raise(1000, , "Errore nella scrittura di '" & sWebDir & "Web.config'")
                 Else
                     Err.Raise(1000, , "Errore nella creazione della cartella virtuale '" & TxtAliasSito.Text & "Service'")
                 End If
+            Else
+                Err.Raise(1000, , "Cartella '" & sWebDir & "' non creata")
             End If
 
             Return True

@@ -7,9 +7,8 @@ Module ModIIS
 
             Dim root As New DirectoryEntry("IIS://" + server + "/W3SVC")
             ' The new ID is one above the highest existing site ID. For example, with sites 1 and
-            ' 3 the new site gets 4. An ID above 32767 makes the Int16 conversion throw, and the
-            ' function returns False.
-            Dim newSiteId As Int16 = 1
+            ' 3 the new site gets 4.
+            Dim newSiteId As Integer = 1
 
             For Each vDir As DirectoryEntry In root.Children
                 If vDir.SchemaClassName = "IIsWebServer" Then
@@ -22,7 +21,7 @@ Module ModIIS
                     Dim vSiteId As Integer = Convert.ToInt32(vDir.Name)
                     If vSiteId >= newSiteId Then
                         'new site id must be greater then all other
-                        newSiteId = CType(vSiteId + 1, Int16)
+                        newSiteId = vSiteId + 1
                     End If
                 End If
             Next
@@ -222,7 +221,8 @@ Module ModIIS
 
         If Not Exist Then
             NewAppPoolCreato = objAppPoolsRoot.Children.Add(AppName, "IIsApplicationPool")
-            NewAppPoolCreato.Properties("AppPoolIdentityType").Item(0) = 2
+            ' 3: the pool runs as the account given by WAMUserName and WAMUserPass.
+            NewAppPoolCreato.Properties("AppPoolIdentityType").Item(0) = 3
             NewAppPoolCreato.Properties("WAMUserName").Item(0) = UserName
             NewAppPoolCreato.Properties("WAMUserPass").Item(0) = Password
             NewAppPoolCreato.CommitChanges()

@@ -29,6 +29,26 @@ Public Class ErrorTests
     End Sub
 
     <Fact>
+    Public Sub NewSite_FolderNotMadeOrConfigNotWritten_IsAnError()
+        Dim sRoot As String = NewRoot()
+        CreateRootSite()
+        ' A file stands where the site's folder goes, so the copy cannot make it.
+        File.WriteAllText(Path.Combine(sRoot, "www", "Docs"), "")
+        Dim frm As FrmWebSite = NewSiteForm("Docs")
+        Dim lMsg = Messages(frm, Sub() Click(frm.cmdConferma))
+        Assert.EndsWith("non creata", lMsg.Last())
+        Assert.False(frm.ResultForm)
+
+        ' A comment among the site's settings: its Web.config is not written.
+        Dim sConfig As String = Path.Combine(sRoot, "base", "site", "Web.config")
+        File.WriteAllText(sConfig, File.ReadAllText(sConfig).Replace("<appSettings>", "<appSettings><!-- servizio -->"))
+        frm = NewSiteForm("Docs2")
+        lMsg = Messages(frm, Sub() Click(frm.cmdConferma))
+        Assert.StartsWith("Errore nella scrittura di", lMsg.Last())
+        Assert.False(frm.ResultForm)
+    End Sub
+
+    <Fact>
     Public Sub TestService_WrongPassword_IsRefused()
         Dim sMsg As String = Assert.Single(JobTests.TestService("sbagliata"))
         Assert.StartsWith("TurboDoc Service:", sMsg)

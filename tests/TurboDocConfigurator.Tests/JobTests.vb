@@ -27,6 +27,16 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub RootSettings_BesideASiteNumberedAbove32767_TakesTheNextNumber()
+        NewRoot()
+        Dim oOther As Object = New DirectoryServices.DirectoryEntry("IIS://localhost/W3SVC").Invoke("Create", "IIsWebServer", 70000)
+        oOther.Invoke("Put", "ServerComment", "Altro")
+        oOther.Invoke("SetInfo", New Object() {})
+        CreateRootSite()
+        Assert.Equal("TurboDocWeb", Metabase()("W3SVC/70001")("ServerComment"))
+    End Sub
+
+    <Fact>
     Public Sub NewSite_CopiesTheBasesRegistersTheirFoldersAndWritesTheKeys()
         Dim sRoot As String = NewRoot()
         Assert.Equal({"Sito Web 'Docs' installato correttamente."}, InstallSite("Docs"))
