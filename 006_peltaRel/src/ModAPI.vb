@@ -58,12 +58,13 @@ Module ModAPI
         ' must be at least as long as the longest path.
         sNomeTmpWithFull = Space(512)
 
-        ' With wUnique = 0 the API creates an empty file to make the name unique. The return value
-        ' is not checked.
+        ' With wUnique = 0 the API creates an empty file to make the name unique. It returns 0
+        ' when it fails (a folder that does not exist, say), and writes nothing: no name then.
         lRipVal = GetTempFileName(sPercorso,
                                   sFilePrefix,
                                   0,
                                   sNomeTmpWithFull)
+        If lRipVal = 0 Then Return ""
 
         ' Keeps the name as the API returned it, before the extension is changed, so the file
         ' actually created is the one deleted below.
