@@ -582,9 +582,7 @@ Partial Public Class OCR_Pdf
         Try
             Me.Panel2.Refresh()
 
-            ' Aggiusto l'offset con l;autoscroll
-            SP.Y -= pnl.AutoScrollPosition.Y
-            SP.X -= pnl.AutoScrollPosition.X
+            ' SP comes in image pixels: DoScanningFromImg has already taken off the scroll offset.
             pnl.Controls.Clear()
             Me.picLoc.Visible = False
             pnl.Controls.Add(Me.picLoc)
@@ -628,8 +626,6 @@ Partial Public Class OCR_Pdf
             ' in.
             SP.X = MiX
             SP.Width = MaX - SP.X
-            SP.Y += pnl.AutoScrollPosition.Y
-            SP.X += pnl.AutoScrollPosition.X
             Return True
 
         Catch ex As Exception

@@ -105,6 +105,27 @@ Public Class OcrJobTests
     End Sub
 
     <Fact>
+    Public Sub HostDrag_OnAScrolledPanel_IsNarrowedBetweenTheRules()
+        Using h As New Harness()
+            ' A box with its rules only around the amount, and other figures beside it on the line.
+            Dim b As New Bitmap(600, 400)
+            Using g = Graphics.FromImage(b), f As New Font("DejaVu Sans", 36)
+                g.Clear(Color.White)
+                g.DrawLine(New Pen(Color.Black, 2), 150, 200, 150, 300)
+                g.DrawLine(New Pen(Color.Black, 2), 450, 200, 450, 300)
+                g.DrawString("77", f, Brushes.Black, 20, 215)
+                g.DrawString("1.234,56", f, Brushes.Black, 170, 215)
+                g.DrawString("99", f, Brushes.Black, 480, 215)
+            End Using
+            h.Host.AutoScroll = True
+            h.Host.AutoScrollMinSize = New Size(600, 600)
+            h.Host.AutoScrollPosition = New Point(0, 150)
+            h.Trascina(b, 0, 70, 590, 140)
+            Assert.Equal("1.234,56", h.Attendi())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub HostDragOutsideTheImage_IsANullRectangle()
         Using h As New Harness()
             Dim b = Harness.Immagine("1.234,56")
