@@ -557,6 +557,17 @@ Public Class ClsTurboDocWeb : Implements IDisposable
 
     End Function
 
+    'eliminazione dal database di un documento il cui file non è stato archiviato
+    Public Function EliminaDocumento(ByVal IDDocumento As Long) As Boolean
+        Dim oTurboDoc As New ClsTurboDoc
+        Try
+            oTurboDoc.Database = IWCL.objSession.SocietaWeb
+            Return oTurboDoc.EliminaDocumento(IDDocumento, IWCL.objSession.UserWebName, "", True)
+        Finally
+            oTurboDoc = Nothing
+        End Try
+    End Function
+
     'upload dei file nella cartella interessata
     Public Function UploadFile(ByVal IsAggiunta As Boolean, ByVal IDDocumento As Long, _
                                     ByRef objFile As Byte(), ByRef sDescErr As String, ByVal NomeFile As String, _

@@ -546,8 +546,7 @@ Public Class InserimentoMulti
                             Inseriti += 1
                         Else
                             ' A record whose file was not stored is removed, so parking the file again makes no second one.
-                            Dim oDoc As New ClsTurboDoc With {.Database = SelSoc}
-                            oDoc.EliminaDocumento(Parcheggiato, IWCL.objSession.UserWebName, Msg, True)
+                            IWCL.ObjClsTDoc.EliminaDocumento(Parcheggiato)
                         End If
                     End If
                 End If

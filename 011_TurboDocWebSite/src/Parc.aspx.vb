@@ -106,8 +106,7 @@ Public Class ParcSing
                         ScriptManager.RegisterStartupScript(Page, Me.GetType, "xxx", "RefreshGrd();", True)
                     Else
                         ' The record without its file is removed, so parking the file again makes no second one.
-                        Dim oDoc As New ClsTurboDoc With {.Database = SelSoc}
-                        oDoc.EliminaDocumento(lngIDDocumentoTestata, IWCL.objSession.UserWebName, "", True)
+                        IWCL.ObjClsTDoc.EliminaDocumento(lngIDDocumentoTestata)
                     End If
                 End If
             End If

@@ -252,8 +252,7 @@ Public Class Parcheggio
                             Errore = True
                             LblMsg.Text &= "Errore nel parcheggio del documento " & NomeFile & ": " & ErrMsg & " </br>"
                             ' The record without its file is removed, so parking the file again makes no second one.
-                            Dim oDoc As New ClsTurboDoc With {.Database = SelSoc}
-                            oDoc.EliminaDocumento(idDocumento, IWCL.objSession.UserWebName, ErrMsg, True)
+                            IWCL.ObjClsTDoc.EliminaDocumento(idDocumento)
                         End If
                     Else
                         Errore = True

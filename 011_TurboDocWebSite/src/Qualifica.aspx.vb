@@ -162,8 +162,7 @@ Public Class Qualifica
                                 Attachments1.Items.Item(i).Remove()
                             Else
                                 ' The record without its file is removed, so filing the file again makes no second one.
-                                Dim oDoc As New ClsTurboDoc With {.Database = IWCL.objSession.SocietaWeb}
-                                oDoc.EliminaDocumento(lngIdPref, IWCL.objSession.UserWebName, "", True)
+                                IWCL.ObjClsTDoc.EliminaDocumento(lngIdPref)
                             End If
                         End If
                     End If
