@@ -334,6 +334,7 @@ Partial Public Class ClsTurboDoc
 
             'recupero il volume
             Volume = GetVolumeAttivo("", False)
+            If Volume = -1 Then Err.Raise(1000, , "Impossibile reperire le informazioni relative al volume per il salvataggio del documento")
 
 
             ' The column list and the VALUES list below must stay in the same order and the same

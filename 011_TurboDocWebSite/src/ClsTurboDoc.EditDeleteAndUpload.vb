@@ -74,6 +74,7 @@ Partial Public Class ClsTurboDoc
 
 
             IDVolume = GetVolumeAttivo()
+            If IDVolume = -1 Then Err.Raise(1000, , "Impossibile reperire le informazioni relative al volume per il salvataggio del documento")
             'La versione precedente va nello storico prima dell'aggiornamento
             If bStorico Then
                 AggiornaStorico(StatoDoc.VARIAZIONE, IdProt, StatoDoc.IMPOSTATO)

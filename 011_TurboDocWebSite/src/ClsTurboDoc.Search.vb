@@ -279,6 +279,8 @@ Partial Public Class ClsTurboDoc
                         Dim sSplit() As String = Split(sRicFree.Trim, " ", -1, CompareMethod.Text)
                         Dim i As Integer
                         For i = 0 To sSplit.Length - 1
+                            ' Two spaces in a row leave an empty word, which would match every document.
+                            If sSplit(i) = "" Then Continue For
                             If i = 0 Then
                                 vSplit = "SELECT '%" & sSplit(i) & "%' Col "
                             Else
@@ -411,6 +413,8 @@ Partial Public Class ClsTurboDoc
                 ' Quotes are doubled after splitting because each alternative goes inside its own
                 ' literal.
                 Dim sIt As String = Replace(arrValue(j), "'", "''")
+                ' An empty alternative, as after a trailing comma, adds no condition.
+                If sIt = "" Then Continue For
                 Dim iSeparate As Integer
                 iSeparate = InStr(sIt, ":")
                 ' Text ranges (iType 1) compare as strings, so "1:9" also takes "10", which sorts
@@ -481,8 +485,9 @@ Partial Public Class ClsTurboDoc
                 End If
                 vRet = vRet & sNomeCampo & sAnd & " OR "
             Next
-            ' Drops the trailing " OR " (4 characters) left by the loop.
-            If vRet.Length > 0 Then vRet = vRet.Substring(0, Len(vRet) - 4)
+            ' Drops the trailing " OR " (4 characters) left by the loop; the brackets keep the
+            ' alternatives together when the caller joins this filter to others with AND.
+            If vRet.Length > 0 Then vRet = "(" & vRet.Substring(0, Len(vRet) - 4) & ")"
             AnalizzaFiltroCampo = vRet
         Catch ex As Exception
             AnalizzaFiltroCampo = ""

@@ -92,8 +92,7 @@ Partial Public Class Inserimento
             IWCL.objSession.OldFileNameAllegato = FileUpload1.FileName
             CaricaAllegato()
         End If
-        If FileUpload2.FileName <> "" And FileUpload2.FileName <> IWCL.objSession.OldFileName Then
-            CaricaImmagine(FileUpload2.FileName, FileUpload2.FileBytes, True, True)
+        If FileUpload2.FileName <> "" And FileUpload2.FileName <> IWCL.objSession.OldFileName AndAlso CaricaImmagine(FileUpload2.FileName, FileUpload2.FileBytes, True, True) Then
             CmdVisDoc.Visible = True
             LblDoc.Text = "Documento selezionato:" & FileUpload2.FileName
             IWCL.objSession.OldFileName = FileUpload2.FileName
@@ -509,6 +508,7 @@ none:           'salta i campi notedoc che non
             LblDoc.Text = ""
 
             IWCL.objSession.Allegati = Nothing
+            IWCL.objSession.PhotoDoc = Nothing
             IWCL.objSession.PhotoTmp = Nothing
             IWCL.objSession.OldFileName = ""
             IWCL.objSession.OldFileNameAllegato = ""
@@ -519,7 +519,8 @@ none:           'salta i campi notedoc che non
 
         End Try
     End Sub
-    Public Sub CaricaImmagine(ByVal sNomeFile As String, ByVal Photo() As Byte, Optional ByVal bDocumento As Boolean = False, Optional ByVal bVis As Boolean = True)
+    ''' <summary>Returns False when the file is over the upload limit and was not taken.</summary>
+    Public Function CaricaImmagine(ByVal sNomeFile As String, ByVal Photo() As Byte, Optional ByVal bDocumento As Boolean = False, Optional ByVal bVis As Boolean = True) As Boolean
 
 
         Dim sNote As String = ""
@@ -530,7 +531,7 @@ none:           'salta i campi notedoc che non
         Try
             If sNomeFile <> "" Then
                 Information = Photo
-                If Photo.Length > LimitLimitUpload Then Exit Sub
+                If Photo.Length > LimitLimitUpload Then Exit Function
                 If bVis Then FramePrew.Attributes("Src") = "Preview.aspx?sNomeFile=" & sNomeFile & "&bVisDoc=" & bDocumento
                 If bDocumento = True Then
                     IWCL.objSession.PhotoDoc = Photo
@@ -542,20 +543,20 @@ none:           'salta i campi notedoc che non
                 UpdatePreview.Update()
 
             End If
+            CaricaImmagine = True
 
         Catch ex As Exception
             'gestione Errore
         End Try
 
 
-    End Sub
+    End Function
     Public Sub VisualizzaDocumento()
 
         Try
 
 
-            If FileUpload2.FileName <> "" And FileUpload2.FileName <> IWCL.objSession.OldFileName Then
-                CaricaImmagine(FileUpload2.FileName, FileUpload2.FileBytes, True, True)
+            If FileUpload2.FileName <> "" And FileUpload2.FileName <> IWCL.objSession.OldFileName AndAlso CaricaImmagine(FileUpload2.FileName, FileUpload2.FileBytes, True, True) Then
                 LblDoc.Text = "Documento selezionato:" & FileUpload2.FileName
                 IWCL.objSession.OldFileName = FileUpload2.FileName
                 Exit Sub
@@ -630,8 +631,7 @@ none:           'salta i campi notedoc che non
         Try
 
 
-            If FileUpload2.FileName <> "" And FileUpload2.FileName <> IWCL.objSession.OldFileName Then
-                CaricaImmagine(FileUpload2.FileName, FileUpload2.FileBytes, True, True)
+            If FileUpload2.FileName <> "" And FileUpload2.FileName <> IWCL.objSession.OldFileName AndAlso CaricaImmagine(FileUpload2.FileName, FileUpload2.FileBytes, True, True) Then
                 LblDoc.Text = "Documento selezionato:" & FileUpload2.FileName
                 IWCL.objSession.OldFileName = FileUpload2.FileName
                 Exit Sub

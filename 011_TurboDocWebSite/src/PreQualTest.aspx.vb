@@ -181,7 +181,8 @@ Public Class PreQualTest
             cellGrid.Height = System.Web.UI.WebControls.Unit.Pixel("3")
             Txt.ID = "TXT_DESCFORN_" & si
             Txt.Width = 450
-            Txt.Enabled = False
+            ' Read-only, not disabled: the browser posts the description that the supplier list fills in.
+            Txt.Attributes("readonly") = "readonly"
             Txt.CausesValidation = False
             Txt.Attributes("AutoCompleteType") = "Disabled"
             Txt.Attributes("autocomplete") = "off"

@@ -123,6 +123,7 @@ Public Class Qualifica
         Dim Stream As Object
         Dim FileData As Byte()
         Dim strMsgErr As String = ""
+        Dim bErrore As Boolean = False
 
         Try
             ' Blocks the upload area while filing; the Finally block enables it again on every
@@ -149,8 +150,7 @@ Public Class Qualifica
 
                     If lngIdPref > 0 Then
                         Stream = Item.OpenStream()
-                        ' The item is unchecked before the upload, so a failed upload leaves it in
-                        ' the list but unchecked.
+                        ' The item is unchecked before the upload; a failed upload checks it again.
                         Item.Checked = False
                         ReDim FileData(Item.FileSize - 1)
                         Stream.Read(FileData, 0, Convert.ToInt32(Item.FileSize))
@@ -163,13 +163,19 @@ Public Class Qualifica
                             Else
                                 ' The record without its file is removed, so filing the file again makes no second one.
                                 IWCL.ObjClsTDoc.EliminaDocumento(lngIdPref)
+                                Item.Checked = True
+                                bErrore = True
+                                lblMsg.Text = lblMsg.Text & "Errore nel parcheggio del documento " & Server.HtmlEncode(Item.FileName) & ": " & strMsgErr & " </br>"
                             End If
                         End If
+                    Else
+                        bErrore = True
+                        lblMsg.Text = lblMsg.Text & "Errore nel parcheggio del documento " & Server.HtmlEncode(Item.FileName) & ": " & strMsgErr & " </br>"
                     End If
                 End If
             Next
 
-            lblMsg.Text = lblMsg.Text & "Parcheggio avvenuto correttamente."
+            If Not bErrore Then lblMsg.Text = lblMsg.Text & "Parcheggio avvenuto correttamente."
             LoadTab()
         Catch ex As Exception
             lblMsg.Text = "Riscontrato errore durante l'operazione di parcheggio:" & strMsgErr
@@ -261,12 +267,16 @@ Public Class Qualifica
 
             If sNomeFile <> "" Then
                 Dim newPhoto() As Byte = Photo
-                ' 3 * 1024 * 1024 = 3,145,728 bytes. A larger file gets no preview and leaves the
-                ' session's PhotoDoc and NomeFile unchanged.
+                ' 3 * 1024 * 1024 = 3,145,728 bytes. A larger file gets no preview and is not kept
+                ' for filing: the session no longer holds the file before it.
                 Dim MaxSize As Long = 3 * 1024 * 1024
 
                 ' Controllo che non superi la dimensione massima
                 If Photo.Length > MaxSize Then
+                    IWCL.objSession.PhotoDoc = Nothing
+                    IWCL.objSession.NomeFile = ""
+                    FramePrew.Attributes("Src") = ""
+                    lblMsg.Text = "Dimensione massima del file superata"
                     Return
                 End If
 
@@ -336,26 +346,28 @@ Public Class Qualifica
                                                     strRefCom, strRif, strRefForn, strMsgErr, False)
 
             If lngIdPref > 0 Then
-                ' The bytes and name come from the session, set by the last CaricaImmagine call
-                ' that passed the size check.
+                ' The bytes and name come from the session, set by the last CaricaImmagine call;
+                ' a file over the size limit left none.
                 FileData = IWCL.objSession.PhotoDoc
 
-                If Not FileData Is Nothing Then
-                    If IWCL.ObjClsTDoc.UploadFile(True, lngIdPref, FileData, strMsgErr, IWCL.objSession.NomeFile, IWCL.objSession.SocietaWeb, False) Then
-                        txt_1_1.Text = ""
-                        txtNumDoc.Text = ""
-                        txtImp.Text = ""
-                        txtb.Text = ""
+                If Not FileData Is Nothing AndAlso IWCL.ObjClsTDoc.UploadFile(True, lngIdPref, FileData, strMsgErr, IWCL.objSession.NomeFile, IWCL.objSession.SocietaWeb, False) Then
+                    txt_1_1.Text = ""
+                    txtNumDoc.Text = ""
+                    txtImp.Text = ""
+                    txtb.Text = ""
 
-                        ' Filing succeeded, so the filed item is dropped and the next checked one
-                        ' is previewed. When none is left, the bulk button comes back.
-                        If Not CaricaPrimo(False) Then
+                    ' Filing succeeded, so the filed item is dropped and the next checked one
+                    ' is previewed. When none is left, the bulk button comes back.
+                    If Not CaricaPrimo(False) Then
 
-                            PnlParc.Visible = False
-                            BtnQualifica.Enabled = True
-                            UpdatePreview.Update()
-                        End If
+                        PnlParc.Visible = False
+                        BtnQualifica.Enabled = True
+                        UpdatePreview.Update()
                     End If
+                Else
+                    ' The record without its file is removed, so filing the file again makes no second one.
+                    IWCL.ObjClsTDoc.EliminaDocumento(lngIdPref)
+                    Err.Raise(1000, , strMsgErr)
                 End If
             End If
 

@@ -375,7 +375,7 @@ exitif2:
                                 cell2.Controls.Add(lbl)
                                 rtb1.Cells.Add(cell2)
                                 cCombo = New DropDownList
-                                cCombo.ID = "Cbo_" & vDoc(y).StrutDoc(i).IDtipoCampo
+                                cCombo.ID = "Cbo_" & i
                                 For q = 0 To UBound(x1)
                                     If x1(q) <> "" Then cCombo.Items.Add(x1(q))
                                 Next q

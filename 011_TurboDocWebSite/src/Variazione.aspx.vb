@@ -75,8 +75,7 @@ Partial Public Class Variazione
             CaricaAllegato()
         End If
 
-        If FileUpload2.FileName <> "" And FileUpload2.FileName <> iWCl.objSession.OldFileName Then
-            CaricaImmagine(FileUpload2.FileName, FileUpload2.FileBytes, True)
+        If FileUpload2.FileName <> "" And FileUpload2.FileName <> iWCl.objSession.OldFileName AndAlso CaricaImmagine(FileUpload2.FileName, FileUpload2.FileBytes, True) Then
             CmdVisDoc.Visible = True
             LblDoc.Text = "Documento selezionato:" & Server.HtmlEncode(FileUpload2.FileName)
             iWCl.objSession.OldFileName = FileUpload2.FileName
@@ -137,6 +136,8 @@ Partial Public Class Variazione
                 iWCl.objSession.PhotoDoc = Schema
                 UpdatePreview.Update()
                 LblDoc.Text = Server.HtmlEncode(NomeFile)
+                ' Kept for the save: under the daily upload limit the label shows the notice instead.
+                iWCl.objSession.NomeFile = NomeFile
                 HIdDoc.Value = Request("IDDOC")
             End If
         Else
@@ -470,6 +471,7 @@ Partial Public Class Variazione
             Next
             strNomeFile = ""
             strNomeFile = Server.HtmlDecode(Me.LblDoc.Text).Replace("Documento selezionato:", "")
+            If iWCl.objSession.LimitUploadUser Then strNomeFile = iWCl.objSession.NomeFile
             If bri Then
                 IdNewDoc = iWCl.ObjClsTDoc.Variazione(SelDoc, ClsTurboDocWeb.StatoDocumento.DocumentoParcheggiatoWeb, HIdDoc.Value, NumProt, NumDoc, DataDoc, vVettKey, vVettDatiAgg, vVettList, sError, strNomeFile, False)
             Else
@@ -505,13 +507,14 @@ Partial Public Class Variazione
         End Try
 
     End Sub
-    Public Sub CaricaImmagine(ByVal sNomeFile As String, ByVal Photo() As Byte, Optional ByVal bDocumento As Boolean = False)
+    ''' <summary>Returns False when the file is over 3 MB and was not taken.</summary>
+    Public Function CaricaImmagine(ByVal sNomeFile As String, ByVal Photo() As Byte, Optional ByVal bDocumento As Boolean = False) As Boolean
         Dim tmpStr As String = ""
         Dim objId As Object = Nothing
         Try
             If sNomeFile <> "" Then
                 If Photo.Length > 3145728L Then
-                    Exit Sub
+                    Exit Function
                 End If
 
                 FramePrew.Attributes("Src") = "Preview.aspx?sNomeFile=" & sNomeFile & "&bVisDoc=" & bDocumento
@@ -523,11 +526,12 @@ Partial Public Class Variazione
                 End If
                 UpdatePreview.Update()
             End If
+            CaricaImmagine = True
 
         Catch ex As Exception
 
         End Try
-    End Sub
+    End Function
 
     Public Sub CaricaAllegato()
         Dim allegati As New Collection
@@ -599,8 +603,7 @@ Partial Public Class Variazione
     End Sub
     Public Sub VisualizzaDocumento()
         Try
-            If FileUpload2.FileName <> "" And FileUpload2.FileName <> iWCl.objSession.OldFileName Then
-                CaricaImmagine(FileUpload2.FileName, FileUpload2.FileBytes, True)
+            If FileUpload2.FileName <> "" And FileUpload2.FileName <> iWCl.objSession.OldFileName AndAlso CaricaImmagine(FileUpload2.FileName, FileUpload2.FileBytes, True) Then
                 LblDoc.Text = "Documento selezionato:" & Server.HtmlEncode(FileUpload2.FileName)
                 iWCl.objSession.OldFileName = FileUpload2.FileName
             Else
@@ -632,8 +635,7 @@ Partial Public Class Variazione
     End Sub
     Protected Sub VisualizzaDocumento(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmdVisDoc.Click
         Try
-            If FileUpload2.FileName <> "" And FileUpload2.FileName <> iWCl.objSession.OldFileName Then
-                CaricaImmagine(FileUpload2.FileName, FileUpload2.FileBytes, True)
+            If FileUpload2.FileName <> "" And FileUpload2.FileName <> iWCl.objSession.OldFileName AndAlso CaricaImmagine(FileUpload2.FileName, FileUpload2.FileBytes, True) Then
                 LblDoc.Text = "Documento selezionato:" & Server.HtmlEncode(FileUpload2.FileName)
                 iWCl.objSession.OldFileName = FileUpload2.FileName
             Else
@@ -736,6 +738,7 @@ Partial Public Class Variazione
             Next
             strNomeFile = ""
             strNomeFile = Server.HtmlDecode(Me.LblDoc.Text).Replace("Documento selezionato:", "")
+            If iWCl.objSession.LimitUploadUser Then strNomeFile = iWCl.objSession.NomeFile
             If bri Then
                 IdNewDoc = iWCl.ObjClsTDoc.Variazione(SelDoc, ClsTurboDocWeb.StatoDocumento.DocumentoParcheggiatoWeb, HIdDoc.Value, NumProt, NumDoc, DataDoc, vVettKey, vVettDatiAgg, vVettList, sError, strNomeFile, False)
             Else

@@ -119,6 +119,7 @@ Public Class prova
                 i += 1
             Loop
         Catch ex As Exception
+            ClientScript.RegisterStartupScript(Me.GetType(), "ErrRicerca", "alert('Errore durante la ricerca.');", True)
         End Try
         If i = 0 Then
             TblCod.Rows.Clear()

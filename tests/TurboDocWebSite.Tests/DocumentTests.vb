@@ -6,10 +6,18 @@ Public Class DocumentTests
         Dim sNum = Site.NewNum("INS")
         Dim aPdf = Site.Pdf(sNum)
         Using s = Site.Open()
+            Dim nLog = CLng(Db.Value("ComuneTDoc", "SELECT IFNULL(MAX(Id), 0) FROM LogWeb"))
             Dim id = s.Insert(sNum, aPdf)
+            ' The next document on the same form, with no file chosen, gets no file; one over 3 MB is not taken.
+            Dim sNum2 = Site.NewNum("INS")
+            s.Post("CmdInserisci", Site.Values("TXT_0_2", sNum2, "TXT_1_3", "10/12/2026", "TXT_0_4", "F001"))
+            Assert.Contains("Inserimento Avvenuto Correttamente", s.Html)
+            Assert.Equal(0L, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM ArchivioImg I INNER JOIN DOCUMENTI D ON D.ID = I.IDDocumento WHERE D.NumDoc = ?", sNum2)))
+            s.Post("CmdVisDoc", Nothing, Site.Files("FileUpload2", "grande.pdf", New Byte(3 * 1024 * 1024 + 10) {}))
+            Assert.DoesNotContain("Documento selezionato:grande.pdf", s.Html)
             Assert.Equal(9L, CLng(Db.Value("DEMOTDOC", "SELECT StatoDoc FROM DOCUMENTI WHERE ID=?", id)))
             Assert.Equal("300,00", CStr(Db.Value("DEMOTDOC", "SELECT dato2 FROM DATI WHERE IdProt=?", id)))
-            Assert.Equal(1L, CLng(Db.Value("ComuneTDoc", "SELECT COUNT(*) FROM LogWeb WHERE Tipo='INSDOC' AND IDDoc=?", id)))
+            Assert.Equal(1L, CLng(Db.Value("ComuneTDoc", "SELECT COUNT(*) FROM LogWeb WHERE Tipo='INSDOC' AND IDDoc=? AND Id>?", id, nLog)))
             ' Search on the document number, results page.
             s.Search(Site.Values("Tabs$TabGrd$TXT_0_2", sNum))
             Assert.Matches("Documenti Trovati per [^:<]*: 1<", s.Html)
@@ -55,6 +63,13 @@ Public Class DocumentTests
             ' A search on an additional-data field (Importo, a column of Dati).
             s.Search(Site.Values("Tabs$TabDati$TXT_2_7", sImporto))
             Assert.Matches("Documenti Trovati per [^:<]*: 2<", s.Html)
+            ' Words with two spaces between them, a value with a trailing comma, and two values with a state.
+            s.Search(Site.Values("Tabs$TabDati$TXT_2_7", "", "Tabs$TabGrd$TxtRicFree", sTag & "-A  " & sTag & "-Z", "Tabs$TabGrd$CboRicFree", "1"))
+            Assert.Matches("Documenti Trovati per [^:<]*: 1<", s.Html)
+            s.Search(Site.Values("Tabs$TabGrd$TXT_0_2", sTag & "-A,"))
+            Assert.Matches("Documenti Trovati per [^:<]*: 1<", s.Html)
+            s.Search(Site.Values("Tabs$TabGrd$TXT_0_2", sTag & "-A," & sTag & "-B", "Tabs$TabGrd$CboStatoDoc", "Archiviato"))
+            Assert.Matches("Documenti Trovati per [^:<]*: 0<", s.Html)
             ' The export button sends the CSV of a date-filtered search's results, and nothing after it.
             s.Search(Site.Values("Tabs$TabDati$TXT_2_7", "", "Tabs$TabGrd$TXT_1_3", "10/12/2026"))
             s.Post("CmdExportGriglia")
@@ -81,6 +96,18 @@ Public Class DocumentTests
             s.Search(Site.Values("Tabs$TabRicAvan$TxtDaData", Now.AddDays(1).ToString("dd/MM/yyyy"), "Tabs$TabRicAvan$TxtAData", Now.AddDays(-1).ToString("dd/MM/yyyy")))
             Assert.Matches("Documenti Trovati per [^:<]*: 0<", s.Html)
         End Using
+        ' A type with two choice fields shows both on the search form.
+        Db.Execute("ComuneTDoc", "UPDATE TDocumenti SET TCAMPO_5=3, TCAMPO_6=3, COMBO_1='C001;C002', COMBO_2='Verdi;Neri' WHERE TipoDoc='Fattura di Vendita'")
+        Try
+            Using s = Site.Open(sDoc:="Fattura di Vendita")
+                s.GetPage("Ricerca.aspx")
+                Dim oNomi = Regex.Matches(s.Html, "<select name=""([^""]*Cbo_[^""]*)""").Cast(Of Match)().Select(Function(m) m.Groups(1).Value)
+                Assert.Equal(2, oNomi.Distinct().Count())
+                Assert.Contains(">Neri</option>", s.Html)
+            End Using
+        Finally
+            Db.Execute("ComuneTDoc", "UPDATE TDocumenti SET TCAMPO_5=0, TCAMPO_6=0, COMBO_1='', COMBO_2='' WHERE TipoDoc='Fattura di Vendita'")
+        End Try
     End Sub
 
     <Fact>

@@ -21,7 +21,10 @@ Public Class WorkTests
             Assert.Contains("value=""" & sNum & """", s.Html)
             Assert.Contains("&lt;b&gt;" & sNum, s.Html)
             Assert.DoesNotContain("<b>" & sNum, s.Html)
-            s.Post("CmdVaria", Site.Values("TXT_0_6", "Causale variata"))
+            ' The save's upload reaches a daily limit of one: the next edit form shows the notice.
+            Db.Execute("ComuneTDoc", "UPDATE DirittiWeb SET LimitaUpload=1, MaxUpload=1 WHERE Utente='admin'")
+            ' A file over 3 MB chosen on the form is not taken: the stored file keeps its name.
+            s.Post("CmdVaria", Site.Values("TXT_0_6", "Causale variata"), Site.Files("FileUpload2", "grande.pdf", New Byte(3 * 1024 * 1024 + 10) {}))
             Assert.Contains("Variazione avvenuta correttamente", s.Html)
             Assert.Equal("Causale variata", CStr(Db.Value("DEMOTDOC", "SELECT campokey5 FROM DOCUMENTI WHERE ID=?", id)))
             Assert.Equal("Da pagare||@SCRB31/01/2027300,00|", CStr(Db.Value("DEMOTDOC", "SELECT NoteDoc FROM DOCUMENTI WHERE ID=?", id)))
@@ -31,9 +34,15 @@ Public Class WorkTests
             Assert.Equal(1L, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM Storico WHERE ID=? AND Operazione=2", id)))
             Assert.Equal("Causale di prova", CStr(Db.Value("DEMOTDOC", "SELECT campokey5 FROM Storico_DOCUMENTI WHERE NumDoc=?", sNum)))
             Assert.Equal(CLng(Db.Value("DEMOTDOC", "SELECT PK_Storico FROM Storico WHERE ID=? AND Operazione=2", id)), CLng(Db.Value("DEMOTDOC", "SELECT IDStorico FROM Storico_DOCUMENTI WHERE NumDoc=?", sNum)))
+            s.GetPage("Variazione.aspx?SelDoc=Fattura%20di%20Acquisto&Variazione=1&IDDOC=" & id & "&DocumentIsLocked=False")
+            Assert.Contains("Limite upload giornaliero raggiunto", s.Html)
+            s.Post("CmdVaria", Site.Values("TXT_0_6", "Causale variata ancora"))
+            Assert.Contains("Variazione avvenuta correttamente", s.Html)
+            Assert.Equal(sNome, CStr(Db.Value("DEMOTDOC", "SELECT NomeFileImg FROM DOCUMENTI WHERE ID=?", id)))
         End Using
         Finally
             Db.Execute("ComuneTDoc", "UPDATE TDocumenti SET Storico=0 WHERE TipoDoc='Fattura di Acquisto'")
+            Db.Execute("ComuneTDoc", "UPDATE DirittiWeb SET LimitaUpload=0, MaxUpload=0 WHERE Utente='admin'")
         End Try
     End Sub
 
@@ -115,6 +124,22 @@ Public Class WorkTests
             Dim sNum = Site.NewNum("DATA")
             s.Post("CmdInserisci", Site.Values("TXT_0_2", sNum, "TXT_1_3", "31/02/2026"))
             Assert.True(IsDBNull(Db.Value("DEMOTDOC", "SELECT DataDoc FROM DOCUMENTI WHERE NumDoc=?", sNum)))
+            ' With no current volume a document is neither inserted nor varied.
+            Dim id = CInt(Db.Value("DEMOTDOC", "SELECT ID FROM DOCUMENTI WHERE NumDoc=?", sNum))
+            s.Search(Site.Values("Tabs$TabGrd$TXT_0_2", sNum))
+            Db.Execute("ComuneTDoc", "UPDATE Volumi_New SET VolumeCorrente=0")
+            Try
+                s.GetPage("Inserimento.aspx")
+                s.Post("CmdInserisci", Site.Values("TXT_0_2", sNum & "-V", "TXT_1_3", "10/12/2026", "TXT_0_4", "F001"))
+                Assert.Contains("Impossibile reperire le informazioni relative al volume", s.Html)
+                Assert.Equal(0L, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM DOCUMENTI WHERE NumDoc=?", sNum & "-V")))
+                s.GetPage("Variazione.aspx?SelDoc=Fattura%20di%20Acquisto&Variazione=1&IDDOC=" & id & "&DocumentIsLocked=False")
+                s.Post("CmdVaria", Site.Values("TXT_1_3", "10/12/2026"))
+                Assert.Contains("Impossibile reperire le informazioni relative al volume", s.Html)
+                Assert.Equal(1L, CLng(Db.Value("DEMOTDOC", "SELECT Volume FROM DOCUMENTI WHERE ID=?", id)))
+            Finally
+                Db.Execute("ComuneTDoc", "UPDATE Volumi_New SET VolumeCorrente=1 WHERE ID=1")
+            End Try
         End Using
     End Sub
 
@@ -181,6 +206,8 @@ Public Class WorkTests
         Dim sNum = Site.NewNum("PQT")
         Using s = Site.Open()
             s.GetPage("PreQualTest.aspx")
+            ' The description that the supplier list fills in is posted by the browser: the box is not disabled.
+            Assert.DoesNotMatch("<input[^>]*name=""TXT_DESCFORN_0""[^>]*disabled", s.Html)
             s.Post("CmdConferma", Site.Values("TXT_DATA_0", "05/12/2026", "TXT_NDOC_0", sNum, "TXT_IMPORTO_0", "45,00", "TXT_CODFORN_0", "F002", "TXT_DESCFORN_0", "Tipografia Bianchi S.p.A."))
             Assert.Equal(1L, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM DOCUMENTI WHERE NumDoc=? AND StatoDoc=9 AND campokey1='F002'", sNum)))
             ' A row with a field missing is refused.
@@ -316,6 +343,26 @@ Public Class WorkTests
             ' The amount goes to the field labelled Importo (dato2), whatever its place in the structure.
             Assert.Equal("88,00", CStr(Db.Value("DEMOTDOC", "SELECT dato2 FROM DATI WHERE IdProt=?", id)))
             Assert.Equal(Site.Pdf(sFile), s.GetBytes("Download.aspx?IDDocumento=" & id & "&ForzaDownload=1"))
+            ' Filing all at once tells a file that the archive does not store, and no success; the file stays checked.
+            Dim sGrande = Site.NewNum("grande") & ".pdf", sPiccolo = Site.NewNum("piccolo") & ".pdf"
+            s.Post("", Nothing, Site.Files("Attachments1", sGrande, New Byte(3 * 1024 * 1024 + 10) {}))
+            Db.Execute("DEMOTDOC", "CREATE TRIGGER rifiuta_qual BEFORE INSERT ON ArchivioImg WHEN NEW.NomeFile = '" & sGrande & "' BEGIN SELECT RAISE(ABORT, 'rifiutato'); END")
+            Try
+                s.Post("BtnQualifica")
+                Assert.Contains("Errore nel parcheggio del documento " & sGrande, s.Html)
+                Assert.DoesNotContain("Parcheggio avvenuto correttamente.", s.Html)
+            Finally
+                Db.Execute("DEMOTDOC", "DROP TRIGGER rifiuta_qual")
+            End Try
+            ' One by one, the next checked file is over 3 MB: it is not previewed, and filing it stores no other file.
+            s.Post("", Nothing, Site.Files("Attachments1", sPiccolo, Site.Pdf(sPiccolo)))
+            s.Post("BtnQualSing")
+            Assert.Contains("Preview.aspx?sNomeFile=" & sPiccolo, s.Html)
+            s.Post("CmdParcheggia", Site.Values("txt_1_1", "04/12/2026", "txtNumDoc", sNum & "-P", "txtImp", "1,00"))
+            Assert.Contains("Dimensione massima del file superata", s.Html)
+            s.Post("CmdParcheggia", Site.Values("txt_1_1", "04/12/2026", "txtNumDoc", sNum & "-G", "txtImp", "2,00"))
+            Assert.Equal(1L, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM DOCUMENTI WHERE NomeFileImg=?", sPiccolo)))
+            Assert.Equal(0L, CLng(Db.Value("DEMOTDOC", "SELECT COUNT(*) FROM DOCUMENTI WHERE NumDoc=?", sNum & "-G")))
         End Using
     End Sub
 End Class
