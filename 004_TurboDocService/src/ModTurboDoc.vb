@@ -684,8 +684,9 @@ Module ModTurboDoc
                             If (ListDataTable.Rows.Count > 0) Then
                                 Dim sDataType As String = ListDataTable.Columns(pStrFld.LstValueFld).DataType.Name
                                 If sDataType = System.Type.GetType("System.String").Name Then
-                                    Conditions = pStrFld.LstValueFld & "='" & pStrFld.ValueDocument & "'"
-                                Else
+                                    Conditions = pStrFld.LstValueFld & "='" & Replace(pStrFld.ValueDocument, "'", "''") & "'"
+                                ElseIf IsNumeric(pStrFld.ValueDocument) Then
+                                    ' An empty or non-numeric value matches no row of a numeric column.
                                     Conditions = pStrFld.LstValueFld & "=" & pStrFld.ValueDocument & ""
                                 End If
 
@@ -1802,7 +1803,8 @@ Module ModTurboDoc
                 Query = Query & "'" & Replace(drwStorico("NoteDoc").ToString(), "'", "''") & "'"
                 Query = Query & ")"
 
-                oConnection.ExecuteSql(Query, 0)
+                ' A row the history refuses stops the save before TmpQualifica is emptied.
+                If Not oConnection.ExecuteSql(Query, 0) Then Throw New Exception(oConnection.DescriptionError)
                 'inserisco l'immagine corrispondente
                 bImgStorico = False
                 ' A row that comes from a saved history copies its image from that history.
@@ -1880,7 +1882,7 @@ Module ModTurboDoc
                 'cancello il cotenuto della tabella Com.TmpQualifica
                 Query = "DELETE FROM TmpQualifica WHERE TipoDoc='" & Replace(sTipoDoc, "'", "''") & "'"
                 oConnection.ExecuteSql(Query, 0)
-                oConnection.ExecuteSql(sTmpQura, 0)
+                If Not oConnection.ExecuteSql(sTmpQura, 0) Then Throw New Exception(oConnection.DescriptionError)
             End If
 
             SalvaStoricoQualifica = True

@@ -125,5 +125,14 @@ Public Class ServiceHeaderTests
         Assert.True(oService.GetDocumentiQualifica("DEMOTDOC", "Fattura di Acquisto", 0, oDocs, sError), sError)
         Assert.Equal(1, oDocs.Rows.Count)
         Assert.Equal({True, 1, oDocs.Rows(0)("HashKey")}, {oDocs.Rows(0)("Sospeso"), oDocs.Rows(0)("IndexStorico"), oService.GetFileHash("DEMO", 1, sError)})
+
+        ' A row that the history or the work table refuses is a failure; the history's refusal keeps the work table.
+        oDb.Execute("DEMOTDOC", "CREATE TRIGGER rifiuta_dett BEFORE INSERT ON Storico_Qualifica_Dett BEGIN SELECT RAISE(ABORT, 'rifiutato'); END")
+        Assert.False(oService.SaveStoricoQualifica("DEMOTDOC", "admin", "FTA", "U", "seconda", oDocs, sError))
+        Assert.Equal(1L, oDb.Scalar("DEMOTDOC", "SELECT COUNT(*) FROM TmpQualifica"))
+        oDb.Execute("DEMOTDOC", "DROP TRIGGER rifiuta_dett")
+        oDb.Execute("DEMOTDOC", "CREATE TRIGGER rifiuta_tmp BEFORE INSERT ON TmpQualifica BEGIN SELECT RAISE(ABORT, 'rifiutato'); END")
+        Assert.False(oService.SaveStoricoQualifica("DEMOTDOC", "admin", "FTA", "U", "terza", oDocs, sError))
+        Assert.Contains("rifiutato", sError)
     End Sub
 End Class

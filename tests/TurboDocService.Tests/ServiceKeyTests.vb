@@ -12,12 +12,12 @@ Public Class ServiceKeyTests
         oDb.Dispose()
     End Sub
 
-    Private Function Insert(ByVal sTipoDoc As String, ByVal sDataDoc As String, ByRef sError As String, Optional ByVal bTD As Boolean = False) As Integer
+    Private Function Insert(ByVal sTipoDoc As String, ByVal sDataDoc As String, ByRef sError As String, Optional ByVal bTD As Boolean = False, Optional ByVal sFornitore As String = "F001") As Integer
         Dim aFile() As Byte = Text.Encoding.ASCII.GetBytes("%PDF-1.4 prova")
         If bTD Then
             Return oService.InserisciDocTD(KEY, "DEMO", "admin", sTipoDoc, "A/12", sDataDoc, "F001", "", "", "", "ACQ", "", "", "", "", "Carta", "", "120,50", "", "", "", "", "", "f12.pdf", aFile, "nota", sError, "TDClient")
         End If
-        Return oService.InserisciDoc(KEY, "DEMO", "admin", sTipoDoc, "A/12", sDataDoc, "F001", "", "", "", "ACQ", "", "", "", "", "Carta", "", "120,50", "", "", "", "", "", "f12.pdf", aFile, "nota", sError)
+        Return oService.InserisciDoc(KEY, "DEMO", "admin", sTipoDoc, "A/12", sDataDoc, sFornitore, "", "", "", "ACQ", "", "", "", "", "Carta", "", "120,50", "", "", "", "", "", "f12.pdf", aFile, "nota", sError)
     End Function
 
     <Fact>
@@ -57,6 +57,9 @@ Public Class ServiceKeyTests
         ' The supplier's name is completed from list 1, the parent field's list.
         Assert.Equal({"F001", "Cartiera Rossi S.r.l.", "120,50", "f12.pdf"}, {oRow("campokey1"), oRow("campokey2"), oRow("dato2"), oRow("NomeFile")})
         Assert.Equal("%PDF-1.4 prova", Text.Encoding.ASCII.GetString(oRow("FileASCII")))
+        ' A code with an apostrophe matches no supplier: the document is stored with no name.
+        Assert.Equal(0, Insert("Fattura di Acquisto", "17/01/2024", sError, sFornitore:="F'01"))
+        Assert.Equal("", oDb.Scalar("DEMOTDOC", "SELECT campokey2 FROM DOCUMENTI WHERE campokey1 = 'F''01'"))
     End Sub
 
     <Fact>
