@@ -184,8 +184,16 @@ Partial Public Class OCR_Pdf
         RaiseEvent Errore(Messaggio)
     End Sub
     ''' <summary>
+    ''' Disposes the DisegnaPunto markers, which Controls.Clear only takes off Panel2.
+    ''' </summary>
+    Private Sub LiberaPunti()
+        For i As Integer = Me.Panel2.Controls.Count - 1 To 0 Step -1
+            If Me.Panel2.Controls(i) IsNot Me.picLoc Then Me.Panel2.Controls(i).Dispose()
+        Next
+    End Sub
+    ''' <summary>
     ''' Draws a 3×3 marker as a child of Panel2, converted to panel coordinates. It stays until the
-    ''' next Controls.Clear.
+    ''' next LiberaPunti.
     ''' </summary>
     Private Sub DisegnaPunto(ByVal X As Long, ByVal Y As Long, ByVal Cl As Color)
         Dim bErr As Boolean = False
@@ -213,8 +221,9 @@ Partial Public Class OCR_Pdf
             ' Aggiusto l'offset con l;autoscroll
             SP.Y -= Me.Panel2.AutoScrollPosition.Y
             SP.X -= Me.Panel2.AutoScrollPosition.X
-            ' Controls.Clear removes the DisegnaPunto markers and picLoc along with them, so
+            ' The DisegnaPunto markers are disposed, and Controls.Clear takes picLoc off too, so
             ' picLoc is added back.
+            LiberaPunti()
             Me.Panel2.Controls.Clear()
             Me.picLoc.Visible = False
             Me.Panel2.Controls.Add(Me.picLoc)
@@ -361,6 +370,7 @@ Partial Public Class OCR_Pdf
             ' Aggiusto l'offset con l;autoscroll
             SP.Y -= Me.Panel2.AutoScrollPosition.Y
             SP.X -= Me.Panel2.AutoScrollPosition.X
+            LiberaPunti()
             Me.Panel2.Controls.Clear()
             Me.picLoc.Visible = False
             Me.Panel2.Controls.Add(Me.picLoc)
@@ -1049,6 +1059,7 @@ Partial Public Class OCR_Pdf
         m_image = Nothing
         m_imageOrig = Nothing
         m_words = Nothing
+        LiberaPunti()
         Me.Panel2.Controls.Clear()
         Me.picLoc.Visible = False
         Me.Panel2.Controls.Add(Me.picLoc)
@@ -1134,6 +1145,7 @@ Partial Public Class OCR_Pdf
     ''' </summary>
     Private Sub Panel2_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel2.MouseDown
         If Me.isWorking Then Exit Sub
+        LiberaPunti()
         Me.Panel2.Controls.Clear()
         Me.Panel2.Controls.Add(Me.picLoc)
 

@@ -51,6 +51,11 @@ Public Class OcrJobTests
             Harness.Mouse(h.Panel2, "DoubleClick", p.X, p.Y, 2)
             Harness.Mouse(h.Panel2, "Up", p.X, p.Y, 2)
             Assert.Equal("Importo", h.Attendi())
+            ' The scan's markers are disposed when the next selection starts, not only taken off the panel.
+            Dim oPunti = h.Panel2.Controls.OfType(Of PictureBox)().Where(Function(c) c.Width = 3).ToList()
+            Assert.NotEmpty(oPunti)
+            Harness.Mouse(h.Panel2, "Down", p.X, p.Y)
+            Assert.All(oPunti, Sub(c) Assert.True(c.IsDisposed))
         End Using
     End Sub
 
