@@ -355,8 +355,9 @@ Partial Public Class FrmList
         Dim MyRightAlignment As Integer = 340
 
         Try
-            ' Set Document Unit to Millimeters (Default is Display Pixels
-            e.Graphics.PageUnit = GraphicsUnit.Millimeter
+            ' The positions below are in hundredths of an inch, the printer's Display unit, as the
+            ' page margins are.
+            e.Graphics.PageUnit = GraphicsUnit.Display
 
             ' No more pages to Print - this just ensures we loose nothing.
             e.HasMorePages = False
